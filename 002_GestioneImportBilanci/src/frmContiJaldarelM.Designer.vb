@@ -1,0 +1,315 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmContiJaldarelM
+#Region "Windows Form Designer generated code "
+	'Form overrides dispose to clean up the component list.
+	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+		Try
+			If Disposing Then
+				If Not components Is Nothing Then
+					components.Dispose()
+				End If
+			End If
+		Finally
+			MyBase.Dispose(Disposing)
+		End Try
+	End Sub
+	'Required by the Windows Form Designer
+	Private components As System.ComponentModel.IContainer
+	Public WithEvents _lstvDatabase_ColumnHeader_1 As System.Windows.Forms.ColumnHeader
+	'NOTE: The following procedure is required by the Windows Form Designer
+	'It can be modified using the Windows Form Designer.
+	'Do not modify it using the code editor.
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmContiJaldarelM))
+        Me._lstvDatabase_ColumnHeader_1 = New System.Windows.Forms.ColumnHeader
+        Me.Frame2 = New System.Windows.Forms.GroupBox
+        Me.txtDato_0 = New System.Windows.Forms.TextBox
+        Me.txtDato_1 = New System.Windows.Forms.TextBox
+        Me.cmbDato_1 = New System.Windows.Forms.ComboBox
+        Me.cmbDato_0 = New System.Windows.Forms.ComboBox
+        Me._lblFieldLabel_0 = New System.Windows.Forms.Label
+        Me._lblFieldLabel_1 = New System.Windows.Forms.Label
+        Me._lblFieldLabel_3 = New System.Windows.Forms.Label
+        Me._lblFieldLabel_2 = New System.Windows.Forms.Label
+        Me._lstvDatabase_ColumnHeader_2 = New System.Windows.Forms.ColumnHeader
+        Me._lstvDatabase_ColumnHeader_3 = New System.Windows.Forms.ColumnHeader
+        Me._lstvDatabase_ColumnHeader_4 = New System.Windows.Forms.ColumnHeader
+        Me.lstvDatabase = New System.Windows.Forms.ListView
+        Me.fraComandi = New System.Windows.Forms.GroupBox
+        Me.cmdComando4 = New Janus.Windows.EditControls.UIButton
+        Me.cmdComando3 = New Janus.Windows.EditControls.UIButton
+        Me.cmdComando5 = New Janus.Windows.EditControls.UIButton
+        Me.cmdComando2 = New Janus.Windows.EditControls.UIButton
+        Me.Frame2.SuspendLayout()
+        Me.fraComandi.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        '_lstvDatabase_ColumnHeader_1
+        '
+        Me._lstvDatabase_ColumnHeader_1.Text = "St."
+        Me._lstvDatabase_ColumnHeader_1.Width = 59
+        '
+        'Frame2
+        '
+        Me.Frame2.Anchor = ((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right)
+        Me.Frame2.BackColor = System.Drawing.Color.White
+        Me.Frame2.Controls.Add(Me.txtDato_0)
+        Me.Frame2.Controls.Add(Me.txtDato_1)
+        Me.Frame2.Controls.Add(Me.cmbDato_1)
+        Me.Frame2.Controls.Add(Me.cmbDato_0)
+        Me.Frame2.Controls.Add(Me._lblFieldLabel_0)
+        Me.Frame2.Controls.Add(Me._lblFieldLabel_1)
+        Me.Frame2.Controls.Add(Me._lblFieldLabel_3)
+        Me.Frame2.Controls.Add(Me._lblFieldLabel_2)
+        Me.Frame2.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Frame2.Location = New System.Drawing.Point(10, 0)
+        Me.Frame2.Name = "Frame2"
+        Me.Frame2.Padding = New System.Windows.Forms.Padding(0)
+        Me.Frame2.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Frame2.Size = New System.Drawing.Size(592, 118)
+        Me.Frame2.TabIndex = 15
+        Me.Frame2.TabStop = False
+        Me.Frame2.Text = "Mastri B.Point"
+        '
+        'txtDato_0
+        '
+        Me.txtDato_0.AcceptsReturn = True
+        Me.txtDato_0.BackColor = System.Drawing.SystemColors.Window
+        Me.txtDato_0.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.txtDato_0.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.txtDato_0.Location = New System.Drawing.Point(80, 64)
+        Me.txtDato_0.MaxLength = 1
+        Me.txtDato_0.Name = "txtDato_0"
+        Me.txtDato_0.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.txtDato_0.Size = New System.Drawing.Size(57, 20)
+        Me.txtDato_0.TabIndex = 11
+        '
+        'txtDato_1
+        '
+        Me.txtDato_1.AcceptsReturn = True
+        Me.txtDato_1.Anchor = ((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right)
+        Me.txtDato_1.BackColor = System.Drawing.SystemColors.Window
+        Me.txtDato_1.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.txtDato_1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.txtDato_1.Location = New System.Drawing.Point(80, 88)
+        Me.txtDato_1.MaxLength = 50
+        Me.txtDato_1.Name = "txtDato_1"
+        Me.txtDato_1.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.txtDato_1.Size = New System.Drawing.Size(506, 20)
+        Me.txtDato_1.TabIndex = 10
+        '
+        'cmbDato_1
+        '
+        Me.cmbDato_1.Anchor = ((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right)
+        Me.cmbDato_1.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbDato_1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmbDato_1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbDato_1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbDato_1.Location = New System.Drawing.Point(80, 40)
+        Me.cmbDato_1.Name = "cmbDato_1"
+        Me.cmbDato_1.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.cmbDato_1.Size = New System.Drawing.Size(506, 21)
+        Me.cmbDato_1.TabIndex = 8
+        '
+        'cmbDato_0
+        '
+        Me.cmbDato_0.Anchor = ((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right)
+        Me.cmbDato_0.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbDato_0.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmbDato_0.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbDato_0.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbDato_0.Location = New System.Drawing.Point(80, 16)
+        Me.cmbDato_0.Name = "cmbDato_0"
+        Me.cmbDato_0.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.cmbDato_0.Size = New System.Drawing.Size(506, 21)
+        Me.cmbDato_0.TabIndex = 6
+        '
+        '_lblFieldLabel_0
+        '
+        Me._lblFieldLabel_0.AutoSize = True
+        Me._lblFieldLabel_0.BackColor = System.Drawing.Color.White
+        Me._lblFieldLabel_0.Cursor = System.Windows.Forms.Cursors.Default
+        Me._lblFieldLabel_0.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._lblFieldLabel_0.Location = New System.Drawing.Point(8, 64)
+        Me._lblFieldLabel_0.Name = "_lblFieldLabel_0"
+        Me._lblFieldLabel_0.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._lblFieldLabel_0.Size = New System.Drawing.Size(43, 13)
+        Me._lblFieldLabel_0.TabIndex = 13
+        Me._lblFieldLabel_0.Text = "Codice:"
+        Me._lblFieldLabel_0.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        '_lblFieldLabel_1
+        '
+        Me._lblFieldLabel_1.AutoSize = True
+        Me._lblFieldLabel_1.BackColor = System.Drawing.Color.White
+        Me._lblFieldLabel_1.Cursor = System.Windows.Forms.Cursors.Default
+        Me._lblFieldLabel_1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._lblFieldLabel_1.Location = New System.Drawing.Point(8, 88)
+        Me._lblFieldLabel_1.Name = "_lblFieldLabel_1"
+        Me._lblFieldLabel_1.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._lblFieldLabel_1.Size = New System.Drawing.Size(68, 13)
+        Me._lblFieldLabel_1.TabIndex = 12
+        Me._lblFieldLabel_1.Text = "Descrizione :"
+        Me._lblFieldLabel_1.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        '_lblFieldLabel_3
+        '
+        Me._lblFieldLabel_3.AutoSize = True
+        Me._lblFieldLabel_3.BackColor = System.Drawing.Color.White
+        Me._lblFieldLabel_3.Cursor = System.Windows.Forms.Cursors.Default
+        Me._lblFieldLabel_3.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._lblFieldLabel_3.Location = New System.Drawing.Point(8, 40)
+        Me._lblFieldLabel_3.Name = "_lblFieldLabel_3"
+        Me._lblFieldLabel_3.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._lblFieldLabel_3.Size = New System.Drawing.Size(69, 13)
+        Me._lblFieldLabel_3.TabIndex = 9
+        Me._lblFieldLabel_3.Text = "PDC B.Point:"
+        Me._lblFieldLabel_3.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        '_lblFieldLabel_2
+        '
+        Me._lblFieldLabel_2.AutoSize = True
+        Me._lblFieldLabel_2.BackColor = System.Drawing.Color.White
+        Me._lblFieldLabel_2.Cursor = System.Windows.Forms.Cursors.Default
+        Me._lblFieldLabel_2.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._lblFieldLabel_2.Location = New System.Drawing.Point(11, 16)
+        Me._lblFieldLabel_2.Name = "_lblFieldLabel_2"
+        Me._lblFieldLabel_2.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._lblFieldLabel_2.Size = New System.Drawing.Size(40, 13)
+        Me._lblFieldLabel_2.TabIndex = 7
+        Me._lblFieldLabel_2.Text = "Studio:"
+        Me._lblFieldLabel_2.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        '_lstvDatabase_ColumnHeader_2
+        '
+        Me._lstvDatabase_ColumnHeader_2.Text = "PDC"
+        Me._lstvDatabase_ColumnHeader_2.Width = 59
+        '
+        '_lstvDatabase_ColumnHeader_3
+        '
+        Me._lstvDatabase_ColumnHeader_3.Text = "Conti"
+        Me._lstvDatabase_ColumnHeader_3.Width = 59
+        '
+        '_lstvDatabase_ColumnHeader_4
+        '
+        Me._lstvDatabase_ColumnHeader_4.Text = "Descrizione"
+        Me._lstvDatabase_ColumnHeader_4.Width = 353
+        '
+        'lstvDatabase
+        '
+        Me.lstvDatabase.AllowColumnReorder = True
+        Me.lstvDatabase.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lstvDatabase.BackColor = System.Drawing.SystemColors.Window
+        Me.lstvDatabase.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me._lstvDatabase_ColumnHeader_1, Me._lstvDatabase_ColumnHeader_2, Me._lstvDatabase_ColumnHeader_3, Me._lstvDatabase_ColumnHeader_4})
+        Me.lstvDatabase.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.lstvDatabase.FullRowSelect = True
+        Me.lstvDatabase.Location = New System.Drawing.Point(10, 124)
+        Me.lstvDatabase.Name = "lstvDatabase"
+        Me.lstvDatabase.Size = New System.Drawing.Size(770, 437)
+        Me.lstvDatabase.TabIndex = 17
+        Me.lstvDatabase.UseCompatibleStateImageBehavior = False
+        Me.lstvDatabase.View = System.Windows.Forms.View.Details
+        '
+        'fraComandi
+        '
+        Me.fraComandi.Anchor = (System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right)
+        Me.fraComandi.BackColor = System.Drawing.Color.White
+        Me.fraComandi.Controls.Add(Me.cmdComando4)
+        Me.fraComandi.Controls.Add(Me.cmdComando3)
+        Me.fraComandi.Controls.Add(Me.cmdComando5)
+        Me.fraComandi.Controls.Add(Me.cmdComando2)
+        Me.fraComandi.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.fraComandi.Location = New System.Drawing.Point(608, 1)
+        Me.fraComandi.Name = "fraComandi"
+        Me.fraComandi.Padding = New System.Windows.Forms.Padding(0)
+        Me.fraComandi.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.fraComandi.Size = New System.Drawing.Size(171, 117)
+        Me.fraComandi.TabIndex = 18
+        Me.fraComandi.TabStop = False
+        '
+        'cmdComando4
+        '
+        Me.cmdComando4.Icon = CType(resources.GetObject("cmdComando4.Icon"), System.Drawing.Icon)
+        Me.cmdComando4.Location = New System.Drawing.Point(88, 45)
+        Me.cmdComando4.Name = "cmdComando4"
+        Me.cmdComando4.Size = New System.Drawing.Size(75, 29)
+        Me.cmdComando4.TabIndex = 16
+        Me.cmdComando4.Text = "&Esci"
+        Me.cmdComando4.VisualStyle = Janus.Windows.UI.VisualStyle.Office2003
+        '
+        'cmdComando3
+        '
+        Me.cmdComando3.Icon = CType(resources.GetObject("cmdComando3.Icon"), System.Drawing.Icon)
+        Me.cmdComando3.Location = New System.Drawing.Point(88, 10)
+        Me.cmdComando3.Name = "cmdComando3"
+        Me.cmdComando3.Size = New System.Drawing.Size(75, 29)
+        Me.cmdComando3.TabIndex = 15
+        Me.cmdComando3.Text = "&Annulla"
+        Me.cmdComando3.VisualStyle = Janus.Windows.UI.VisualStyle.Office2003
+        '
+        'cmdComando5
+        '
+        Me.cmdComando5.Icon = CType(resources.GetObject("cmdComando5.Icon"), System.Drawing.Icon)
+        Me.cmdComando5.Location = New System.Drawing.Point(7, 45)
+        Me.cmdComando5.Name = "cmdComando5"
+        Me.cmdComando5.Size = New System.Drawing.Size(75, 29)
+        Me.cmdComando5.TabIndex = 14
+        Me.cmdComando5.Text = "E&limina"
+        Me.cmdComando5.VisualStyle = Janus.Windows.UI.VisualStyle.Office2003
+        '
+        'cmdComando2
+        '
+        Me.cmdComando2.Icon = CType(resources.GetObject("cmdComando2.Icon"), System.Drawing.Icon)
+        Me.cmdComando2.Location = New System.Drawing.Point(7, 10)
+        Me.cmdComando2.Name = "cmdComando2"
+        Me.cmdComando2.Size = New System.Drawing.Size(75, 29)
+        Me.cmdComando2.TabIndex = 13
+        Me.cmdComando2.Text = "&Salva"
+        Me.cmdComando2.VisualStyle = Janus.Windows.UI.VisualStyle.Office2003
+        '
+        'frmContiJaldarelM
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(792, 573)
+        Me.Controls.Add(Me.fraComandi)
+        Me.Controls.Add(Me.Frame2)
+        Me.Controls.Add(Me.lstvDatabase)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmContiJaldarelM"
+        Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Show
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Mastri B.Point"
+        Me.Frame2.ResumeLayout(False)
+        Me.Frame2.PerformLayout()
+        Me.fraComandi.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+	Public WithEvents Frame2 As System.Windows.Forms.GroupBox
+    Public WithEvents txtDato_0 As System.Windows.Forms.TextBox
+    Public WithEvents txtDato_1 As System.Windows.Forms.TextBox
+	Public WithEvents cmbDato_1 As System.Windows.Forms.ComboBox
+	Public WithEvents cmbDato_0 As System.Windows.Forms.ComboBox
+	Public WithEvents _lblFieldLabel_0 As System.Windows.Forms.Label
+	Public WithEvents _lblFieldLabel_1 As System.Windows.Forms.Label
+	Public WithEvents _lblFieldLabel_3 As System.Windows.Forms.Label
+	Public WithEvents _lblFieldLabel_2 As System.Windows.Forms.Label
+	Public WithEvents lstvDatabase As System.Windows.Forms.ListView
+    Public WithEvents _lstvDatabase_ColumnHeader_2 As System.Windows.Forms.ColumnHeader
+    Public WithEvents _lstvDatabase_ColumnHeader_3 As System.Windows.Forms.ColumnHeader
+	Public WithEvents _lstvDatabase_ColumnHeader_4 As System.Windows.Forms.ColumnHeader
+	Public WithEvents fraComandi As System.Windows.Forms.GroupBox
+	Friend WithEvents cmdComando4 As Janus.Windows.EditControls.UIButton
+	Friend WithEvents cmdComando3 As Janus.Windows.EditControls.UIButton
+	Friend WithEvents cmdComando5 As Janus.Windows.EditControls.UIButton
+	Friend WithEvents cmdComando2 As Janus.Windows.EditControls.UIButton
+#End Region 
+End Class

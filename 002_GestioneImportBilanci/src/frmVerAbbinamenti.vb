@@ -1,0 +1,257 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Imports System.IO
+Imports ADODB
+Public Class frmVerAbbinamenti
+    Inherits System.Windows.Forms.Form
+    Private lvwColumnSorter As ListViewColumnSorter
+    Private Contr As Boolean
+
+    Private Sub CaricaLoad()
+        On Error GoTo errBeep
+        Dim Rs0 As New ADODB.Recordset
+
+        lstvDatabase.Items.Clear()
+        cmbAzienda.Items.Clear()
+
+        Rs0.Open("[Aziende] ORDER BY [CodAzienda]", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+
+        While Not Rs0.EOF()
+            cmbAzienda.Items.Add(Rs0.Fields(1).Value & " - " & Rs0.Fields(2).Value)
+            Rs0.MoveNext()
+        End While
+        Rs0.Close()
+
+        ' A single company is selected automatically, which also fills the labels; with more
+        ' companies the user must choose one.
+        If cmbAzienda.Items.Count = 1 Then cmbAzienda.SelectedIndex = 0
+
+        Exit Sub
+errBeep:
+        GestioneErrore(Err.Number, Err.Description, Me.Text, False)
+        ' Every error is reported and execution then continues with the next line, so later steps
+        ' still run after a failed one.
+        Resume Next
+
+    End Sub
+
+    Private Sub frmVerAbbinamenti_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        On Error GoTo errBeep
+
+        CaricaLoad()
+        Exit Sub
+errBeep:
+        GestioneErrore(Err.Number, Err.Description, Me.Text, False)
+        Resume Next
+    End Sub
+
+    Private Function SqlText(ByVal Value As Object) As String
+        ' Doubles single quotes so the value fits inside a quoted SQL literal: l'IVA becomes
+        ' l''IVA. Appending "" turns a null value into an empty string.
+        Return Replace(Value & "", "'", "''")
+    End Function
+
+    Private Sub cmbAzienda_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbAzienda.SelectedIndexChanged
+        Dim Rs0 As New ADODB.Recordset
+        Dim Rs1 As New ADODB.Recordset
+        Dim Rs2 As New ADODB.Recordset
+        Dim Rs3 As New ADODB.Recordset
+
+        On Error GoTo errBeep
+        lstvDatabase.Items.Clear()
+
+        If Len(cmbAzienda.Text) > 0 Then
+            ' The company code is the text before the first hyphen, matching the "code - name"
+            ' format that CaricaLoad puts in the combo.
+            Rs0.Open("[Aziende] WHERE [CodAzienda]='" & FmtSQLPar(Trim(VB.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+
+            If Not Rs0.EOF Then
+                Rs1 = New ADODB.Recordset
+                ' The company's field 0 is the studio code, field 6 the external chart and field 5
+                ' the internal chart.
+                Rs1.Open("[StudiJaldarel] WHERE [Codice] = '" & SqlText(Rs0.Fields(0).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+
+                If Not Rs1.EOF Then
+                    lblStudio(0).Text = Rs1.Fields(0).Value
+                    lblStudio(1).Text = Rs1.Fields(1).Value
+                End If
+                Rs1.Close()
+
+                Rs2 = New ADODB.Recordset
+                Rs2.Open("[PDCEsterno] WHERE [Codice] = '" & SqlText(Rs0.Fields(6).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+
+                If Not Rs2.EOF Then
+                    lblPDCEsterno(0).Text = Rs2.Fields(0).Value
+                    lblPDCEsterno(1).Text = Rs2.Fields(1).Value
+                End If
+                Rs2.Close()
+
+                Rs3 = New ADODB.Recordset
+                Rs3.Open("[PDCJaldarel] WHERE [Codice] = '" & SqlText(Rs0.Fields(5).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+
+                If Not Rs3.EOF Then
+                    lblPDCJaldarel(0).Text = Rs3.Fields(0).Value
+                    lblPDCJaldarel(1).Text = Rs3.Fields(1).Value
+                End If
+                Rs3.Close()
+            End If
+        End If
+
+        Rs0 = Nothing
+        Rs1 = Nothing
+        Rs2 = Nothing
+        Rs3 = Nothing
+        Exit Sub
+errBeep:
+        GestioneErrore(Err.Number, Err.Description, Me.Text, False)
+        Resume Next
+
+    End Sub
+    ''' <summary>
+    ''' Index 0 builds the list, 1 writes the file and 3 closes the form.
+    ''' </summary>
+    Private Sub cmdComando_Click(ByVal Index As Short)
+        Dim objx As ListViewItem
+        Dim Rs0 As New ADODB.Recordset
+        Dim Rs1 As New ADODB.Recordset
+        Dim Contr As Boolean
+
+        On Error GoTo errBeep
+
+        Select Case Index
+            Case 0
+                ' Stays True only while no unmatched account has been listed, so the message
+                ' appears only when the list is empty.
+                Contr = True
+                Me.Cursor = Cursors.WaitCursor
+
+                Rs0.Open("[ContiEsterno] WHERE [CodPDC]='" & SqlText(Trim(lblPDCEsterno(0).Text)) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+
+                While Not Rs0.EOF
+                    Rs1 = New ADODB.Recordset
+                    ' An external account counts as matched only if a row has the same studio,
+                    ' internal chart, external chart and account code; one query runs per account.
+                    Rs1.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & SqlText(lblStudio(0).Text) & "' AND [CodPDCJaldarel] ='" & SqlText(lblPDCJaldarel(0).Text) & "' AND [CodPDCEsterno]='" & SqlText(lblPDCEsterno(0).Text) & "' AND [ContiEsterno]='" & SqlText(Rs0.Fields(1).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                    If Rs1.EOF Then
+                        objx = New ListViewItem
+                        objx.Text = Rs0.Fields(1).Value
+                        ' A subitem is always added, empty for a null description, so Stampa can
+                        ' read SubItems(1) on every row.
+                        If Not IsDBNull(Rs0.Fields(2).Value) Then
+                            objx.SubItems.Add(Rs0.Fields(2).Value)
+                        Else
+                            objx.SubItems.Add("")
+                        End If
+                        lstvDatabase.Items.Add(objx)
+                        Contr = False
+                    End If
+                    Rs1.Close()
+                    Rs1 = Nothing
+                    Rs0.MoveNext()
+                End While
+                Rs0.Close()
+                Rs0 = Nothing
+                If Contr Then MsgBox("Non esistono conti non abbinati.", MsgBoxStyle.Information, "Controllo")
+                Me.Cursor = Cursors.Default
+
+            Case 1
+                Stampa()
+            Case 3
+                Me.Close()
+                Me.Dispose()
+        End Select
+        Exit Sub
+errBeep:
+        GestioneErrore(Err.Number, Err.Description, Me.Text, False)
+        Resume Next
+    End Sub
+    Private Sub Stampa()
+        Dim StrOut As StreamWriter
+        Dim y As Short
+        On Error GoTo errBeep
+        ' The report file is deleted and rewritten on every run, so it only ever holds the current
+        ' list.
+        If VerifyFile(CartellaDtb & "\VerAbbinamenti.txt") Then Kill(CartellaDtb & "\VerAbbinamenti.txt")
+
+        StrOut = File.CreateText(CartellaDtb & "\VerAbbinamenti.txt")
+
+        StrOut.WriteLine("                                ")
+        StrOut.WriteLine("                                ")
+        StrOut.WriteLine("________________________________")
+        StrOut.WriteLine("                                ")
+        StrOut.WriteLine("Conti Non Abbinati              ")
+        StrOut.WriteLine("________________________________")
+        StrOut.WriteLine("Azienda: " & cmbAzienda.Text)
+        StrOut.WriteLine("Studio: " & lblStudio(0).Text & " - " & lblStudio(1).Text)
+        StrOut.WriteLine("PDC B.Point: " & lblPDCJaldarel(0).Text & " - " & lblPDCJaldarel(1).Text)
+        StrOut.WriteLine("PDC Esterno: " & lblPDCEsterno(0).Text & " - " & lblPDCEsterno(1).Text)
+        StrOut.WriteLine("                                ")
+
+        ' Rows are written in the list's current order, so a sort by column carries into the file.
+        For y = 0 To lstvDatabase.Items.Count - 1
+            StrOut.WriteLine(lstvDatabase.Items(y).Text & " - " & lstvDatabase.Items(y).SubItems(1).Text)
+        Next
+        StrOut.Flush()
+        StrOut.Close()
+
+        ' The file is opened only if it exists after writing.
+        If VerifyFile(CartellaDtb & "\VerAbbinamenti.txt") Then ApriLink(CartellaDtb & "\VerAbbinamenti.txt")
+        Exit Sub
+errBeep:
+        GestioneErrore(Err.Number, Err.Description, Me.Text, False)
+        Resume Next
+    End Sub
+
+
+    Private Sub lstvDatabase_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstvDatabase.ColumnClick
+
+        ' Se si è cliccato sulla stessa colonna cliccata in precedenza
+        ' allora inverte l'ordinamento
+        If e.Column = lvwColumnSorter.SortColumn Then
+            ' A second click on the same column reverses the order; a new column always starts
+            ' ascending.
+            If lvwColumnSorter.Order = SortOrder.Ascending Then
+                lvwColumnSorter.Order = SortOrder.Descending
+            Else
+                lvwColumnSorter.Order = SortOrder.Ascending
+            End If
+
+        Else
+            ' Imposta il numero di colonna da ordinare
+            lvwColumnSorter.SortColumn = e.Column
+            lvwColumnSorter.Order = SortOrder.Ascending
+        End If
+
+        ' Effettua l'ordinamento
+        lstvDatabase.Sort()
+
+    End Sub
+
+
+    Public Sub New()
+        MyBase.New()
+
+        'Chiamata necessaria per Progettazione Windows Form.
+        InitializeComponent()
+
+        ' Create an instance of a ListView column sorter and assign it to the ListView control.
+        lvwColumnSorter = New ListViewColumnSorter()
+        ' The sorter is assigned after InitializeComponent, because the ListView exists only from
+        ' that point.
+        Me.lstvDatabase.ListViewItemSorter = lvwColumnSorter
+
+    End Sub
+
+    Private Sub cmdComando0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdComando0.Click
+        Call cmdComando_Click(0)
+    End Sub
+
+    Private Sub cmdComando1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdComando1.Click
+        Call cmdComando_Click(1)
+    End Sub
+
+    Private Sub cmdComando3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdComando3.Click
+        Call cmdComando_Click(3)
+    End Sub
+End Class

@@ -1,0 +1,77 @@
+using System.Windows.Forms;
+namespace Janus.Windows.FilterEditor
+{
+// ReSharper disable InconsistentNaming
+	[global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0")]
+	[global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+	internal class ResourceFile2
+	{
+		static System.Resources.ResourceManager resourceMan;
+		static System.Globalization.CultureInfo resourceCulture;
+
+		internal ResourceFile2()
+		{
+		}
+		
+		internal static System.Resources.ResourceManager ResourceManager
+		{
+			get
+			{
+				if (object.ReferenceEquals(resourceMan, null))
+				{
+					System.Resources.ResourceManager temp = new System.Resources.ResourceManager(typeof(ResourceFile));
+					resourceMan = temp;
+				}
+				return resourceMan;
+			}
+		}
+		
+		internal static System.Globalization.CultureInfo Culture
+		{
+			get
+			{
+				return resourceCulture;
+			}
+			set
+			{
+				resourceCulture = value;
+			}
+		}
+		internal static System.Drawing.Bitmap TrueFilterCondition
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("TrueFilterCondition", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		
+		internal static System.Drawing.Bitmap Filter
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("Filter", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		
+		internal static System.Drawing.Bitmap Filter16
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("Filter16", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		
+		internal static System.Drawing.Bitmap LogicalNodeImage
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("LogicalNodeImage", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+	}
+}
+// ReSharper enable InconsistentNaming
