@@ -7,5 +7,5 @@ exe=002_GestioneImportBilanci/src/bin/Debug/net48/GestioneImportBilanci.exe
 [ -f "$exe" ] || dotnet build -v q 002_GestioneImportBilanci/src/GestioneImportBilanci.vbproj >/dev/null
 bash 002_GestioneImportBilanci/data/layout.sh /usr/share/ZallaFen/Gestioneimportbilanci
 mkdir -p "$HOME/Templates"
-export LANG=it_IT.UTF-8 MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH"
+export LANG=it_IT.UTF-8 MONO_IOMAP=all PATH="$PWD/stubs/shell:$PATH"
 exec mono "$exe" "$@"
