@@ -294,8 +294,8 @@ ErrorHandler:
                 Select Case KeyAscii
                     ' Backspace and 3 (Ctrl+C) pass through. Every other non-digit is zeroed here
                     ' and then swallowed at Fine.
-                    Case vbKeyBack, 3
-                    Case Is < vbKey0, Is > vbKey9
+                    Case 8, 3
+                    Case Is < 48, Is > 57
                         KeyAscii = 0
                 End Select
             Case Else

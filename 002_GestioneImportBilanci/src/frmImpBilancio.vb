@@ -36,7 +36,7 @@ BelvozaDBErr:
             ' The company code is the text before the first "-" in the combo item, which
             ' CaricaLoad builds as "code - name". A code that itself contains "-" would be cut
             ' short.
-            rsAziende.Open("[Aziende] WHERE [CodAzienda]='" & FmtSQLPar(Trim(Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            rsAziende.Open("[Aziende] WHERE [CodAzienda]='" & FmtSQLPar(Trim(Strings.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If Not rsAziende.EOF Then
                 ' Studio
                 rsStudio = New ADODB.Recordset
@@ -192,8 +192,8 @@ BelvozaDBErr:
 
                 If Values(1) <> "" Then
                     ' Account and description are cut to 20 and 50 characters, not rejected.
-                    Values(1) = Left(Values(1), 20)   ' Conto
-                    Values(2) = Left(Values(2), 50)   ' Descrizione
+                    Values(1) = Strings.Left(Values(1), 20)   ' Conto
+                    Values(2) = Strings.Left(Values(2), 50)   ' Descrizione
                     ' Empty amounts become "0" so the CDbl calls below do not fail. CDbl uses the
                     ' current culture, so "1234,56" reads as 1234.56 only where the comma is the
                     ' decimal separator.
@@ -223,7 +223,7 @@ BelvozaDBErr:
                         ' The company's stored balance is deleted only here, on the first row with
                         ' an account, and only after the preview is confirmed. If the preview is
                         ' declined or no row has an account, the existing balance stays untouched.
-                        Base.Execute("DELETE * FROM [BilancioEsterno] WHERE [CodAzienda]='" & Replace(Trim(Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1)), "'", "''") & "'")
+                        Base.Execute("DELETE * FROM [BilancioEsterno] WHERE [CodAzienda]='" & Replace(Trim(Strings.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1)), "'", "''") & "'")
                     End If
 
                     ' Accounts are filed under the chart code shown in lblPDCEsterno0, so that
@@ -238,12 +238,12 @@ BelvozaDBErr:
                     rsConti.Update()
                     rsConti.Close()
 
-                    rsConti.Open("SELECT * FROM [BilancioEsterno] WHERE [CodAzienda]='" & Replace(Trim(Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1)), "'", "''") & "' AND [Conto] = '" & Replace(Values(1), "'", "''") & "'" _
+                    rsConti.Open("SELECT * FROM [BilancioEsterno] WHERE [CodAzienda]='" & Replace(Trim(Strings.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1)), "'", "''") & "' AND [Conto] = '" & Replace(Values(1), "'", "''") & "'" _
                                  , Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                     ' A row is keyed by company and account, so a repeated account later in the
                     ' file overwrites the earlier one.
                     If rsConti.EOF Then rsConti.AddNew()
-                    rsConti.Fields("CodAzienda").Value = Trim(Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))
+                    rsConti.Fields("CodAzienda").Value = Trim(Strings.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))
                     rsConti.Fields("Conto").Value = Values(1)               'Conto
                     rsConti.Fields("Descrizione").Value = Values(2)         'Descrizione
                     rsConti.Fields("Apertura").Value = CDbl(Values(3))      'Apertura
