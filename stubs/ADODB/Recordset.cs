@@ -155,6 +155,7 @@ namespace ADODB
         {
             Writable();
             Row row = Current();
+            if (value is Field f) value = f.Value;   // COM hands over a Field's default property, Value
             row.Values[i] = Columns[i].Coerce(value);
             row.Dirty.Add(i);
         }
