@@ -14,6 +14,9 @@ Public Module TestSupport
 
     ''' <summary>Clears the registry settings and lays out a new data folder; returns it.</summary>
     Public Function NewMachine() As String
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            OnUi(f, Sub() f.Dispose())
+        Next
         For Each app As String In {"Importbilanci", "ImportBilanci", "ZallaFenLiveUpdate"}
             Try
                 DeleteSetting(app)
@@ -25,6 +28,10 @@ Public Module TestSupport
         Dim p As Process = Process.Start(New ProcessStartInfo("bash", """" & layout & """ """ & folder & """") With {.UseShellExecute = False})
         p.WaitForExit()
         SaveSetting("Importbilanci", "Costanti", "Connessione", folder)
+        Dim shell As String = Path.Combine(RepoRoot(), "stubs", "shell")
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(shell) Then
+            Environment.SetEnvironmentVariable("PATH", shell & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
         SyncLock Answers
             Messages.Clear()
             Answers.Clear()
@@ -97,4 +104,14 @@ Public Module TestSupport
                 End Function)
         Return found
     End Function
+
+    ''' <summary>The control of that name on the form (or in one of its containers).</summary>
+    Public Function Ctl(Of T As Control)(owner As Control, name As String) As T
+        Return CType(owner.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Runs the action on the thread that owns the control, as a user's input would.</summary>
+    Public Sub OnUi(c As Control, action As Action)
+        If c.InvokeRequired Then c.Invoke(action) Else action()
+    End Sub
 End Module
