@@ -13,6 +13,11 @@ Public Class frmRinnovo
         End If
     End Sub
 
+    Private Sub optAttivazione_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAttivazione.CheckedChanged
+        lblAttivaLicenza.Enabled = optAttivazione.Checked
+        txtLicenza.Enabled = optAttivazione.Checked
+    End Sub
+
     Private Sub cmdNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNext.Click
         Dim oSkey As New SKeyImportBilanci40.LicenzaImportBilanci
         Dim oConn As New ADODB.Connection
