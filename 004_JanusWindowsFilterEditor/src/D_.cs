@@ -6,6 +6,8 @@ using System.ComponentModel;
 
 using System.Windows.Forms;
 
+using System.Security;
+
 using System.Security.Permissions;
 
 using System.Drawing;

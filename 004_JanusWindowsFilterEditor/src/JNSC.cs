@@ -150,7 +150,7 @@ namespace Janus.Windows.FilterEditor
             buttonAddCondition.ShowFocusRectangle = false;
             buttonAddCondition.Margin = new Padding(7, 5, 3, 3);
             buttonAddCondition.TextHorizontalAlignment = TextAlignment.Near;
-            buttonAddCondition.Image = ResourceHelper.GetIamge(ResourceFile2.Add);
+            buttonAddCondition.Image = JNSE.MakeTransparent(ResourceFile2.Add);
             buttonAddCondition.Text = _builtInText[BuiltInText.EmptyConditionText];
             buttonAddCondition.Click += new EventHandler(buttonAddCondition_Click);
             int width = TextRenderer.MeasureText(_builtInText[BuiltInText.EmptyConditionText], this.Font).Width + 32;
@@ -187,7 +187,7 @@ namespace Janus.Windows.FilterEditor
             buttonAddCondition.Anchor = AnchorStyles.Left | AnchorStyles.Right;
             buttonAddCondition.Margin = new Padding(3, 5, 3, 3);
             buttonAddCondition.Width = 32;
-            buttonAddCondition.Image = ResourceHelper.GetIamge(ResourceFile2.Add);
+            buttonAddCondition.Image = JNSE.MakeTransparent(ResourceFile2.Add);
             buttonAddCondition.ToolTipText = _builtInText[BuiltInText.AddConditionTooltip];
             buttonAddCondition.Click += new EventHandler(buttonAddCondition_Click);
 
@@ -197,7 +197,7 @@ namespace Janus.Windows.FilterEditor
             buttonRemoveCondition.Anchor = AnchorStyles.Left | AnchorStyles.Right;
             buttonRemoveCondition.Margin = new Padding(3, 5, 3, 3);
             buttonRemoveCondition.Width = 32;
-            buttonRemoveCondition.Image = ResourceHelper.GetIamge(ResourceFile2.Remove);
+            buttonRemoveCondition.Image = JNSE.MakeTransparent(ResourceFile2.Remove);
             buttonRemoveCondition.ToolTipText = _builtInText[BuiltInText.RemoveConditionTooltip];
             buttonRemoveCondition.Click += new EventHandler(buttonRemoveCondition_Click);
 
@@ -431,11 +431,11 @@ namespace Janus.Windows.FilterEditor
                 {
                     if (_editFilter1 != null)
                     {
-                        if (_editFilter1.Value != null)
+                        if (_editFilter1.ObjectValue != null)
                         {
-                            if (_editFilter1.Value is string)
+                            if (_editFilter1.ObjectValue is string)
                             {
-                                string text = (string)_editFilter1.Value;
+                                string text = (string)_editFilter1.ObjectValue;
                                 if (text.Length == 0)
                                 {
                                     return false;
@@ -443,7 +443,7 @@ namespace Janus.Windows.FilterEditor
                             }
                             return true;
                         }
-                        else if (_editFilter1.ValueField != null)
+                        else if (_editFilter1.Field != null)
                         {
                             return true;
                         }
@@ -546,7 +546,7 @@ namespace Janus.Windows.FilterEditor
                 {
                     if (_editFilter1 != null)
                     {
-                        _editFilter1.Changed -= editFilter_ControlChanged;
+                        _editFilter1.ValueChanged -= editFilter_ControlChanged;
                         _editFilter1.Dispose();
                     }
 
@@ -555,7 +555,7 @@ namespace Janus.Windows.FilterEditor
                     if (_editFilter1 != null)
                     {
                         _editFilter1.Dock = DockStyle.Fill;
-                        _editFilter1.Changed += new EventHandler(editFilter_ControlChanged);
+                        _editFilter1.ValueChanged += new EventHandler(editFilter_ControlChanged);
                         this.ColumnStyles[3].Width = this._owner.FilterEditor.EditControlWidth;
                         this.Controls.Add(_editFilter1, 3, 0);
                     }
@@ -578,7 +578,7 @@ namespace Janus.Windows.FilterEditor
                 {
                     if (_editFilter2 != null)
                     {
-                        _editFilter2.Changed -= editFilter2_ControlChanged;
+                        _editFilter2.ValueChanged -= editFilter2_ControlChanged;
                         _editFilter2.Dispose();
                     }
 
@@ -587,7 +587,7 @@ namespace Janus.Windows.FilterEditor
                     if (_editFilter2 != null)
                     {                        
                         _editFilter2.Dock = DockStyle.Fill;
-                        _editFilter2.Changed += new EventHandler(editFilter2_ControlChanged);
+                        _editFilter2.ValueChanged += new EventHandler(editFilter2_ControlChanged);
                         this.ColumnStyles[4].Width = this._owner.FilterEditor.EditControlWidth;
                         this.Controls.Add(_editFilter2, 4, 0);
                     }
@@ -980,7 +980,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.And) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.And,
-                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.And, false, this._builtInText)
+                                        JNSE.GetLogicalOperatorText(LogicalOperator.And, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.And;
@@ -990,7 +990,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.AndNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.AndNot,
-                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.And, true, this._builtInText)
+                                        JNSE.GetLogicalOperatorText(LogicalOperator.And, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.And;
@@ -1000,7 +1000,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.Or) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.Or,
-                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Or, false, this._builtInText)
+                                        JNSE.GetLogicalOperatorText(LogicalOperator.Or, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Or;
@@ -1010,7 +1010,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.OrNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.OrNot,
-                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Or, true, this._builtInText)
+                                        JNSE.GetLogicalOperatorText(LogicalOperator.Or, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Or;
@@ -1020,7 +1020,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.Xor) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.Xor,
-                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Xor, false, this._builtInText)
+                                        JNSE.GetLogicalOperatorText(LogicalOperator.Xor, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Xor;
@@ -1030,7 +1030,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.XorNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.XorNot,
-                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Xor, true, this._builtInText)
+                                        JNSE.GetLogicalOperatorText(LogicalOperator.Xor, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Xor;
@@ -1052,7 +1052,7 @@ namespace Janus.Windows.FilterEditor
                     fieldType = TypeCode.String;
             }
 
-            if (_owner.FilterEditor.AvailableConditionOperators == AvailableConditionOperators.None &&
+            if (_owner.FilterEditor.AvailableConditionOperators == AvailableConditionOperators.Default &&
                 fieldType != TypeCode.Object &&
                 fieldType != TypeCode.String &&
                 fieldType != TypeCode.Char)
@@ -1084,7 +1084,7 @@ namespace Janus.Windows.FilterEditor
             }
             else
             {
-                if (_owner.FilterEditor.AvailableConditionOperators == AvailableConditionOperators.None ||
+                if (_owner.FilterEditor.AvailableConditionOperators == AvailableConditionOperators.Default ||
                     _owner.FilterEditor.AvailableConditionOperators == AvailableConditionOperators.All)
                 {
                     foreach (ConditionOperator oper in Enum.GetValues(typeof(ConditionOperator)))
@@ -1204,7 +1204,7 @@ namespace Janus.Windows.FilterEditor
             UICommand command;
             foreach (ConditionOperator conditionOperator in operators)
             {
-                command = new UICommand(_conditionOperator.ToString(), ResourceHelper.GetConditionOperatorText(conditionOperator, _builtInText));
+                command = new UICommand(_conditionOperator.ToString(), JNSE.GetConditionOperatorText(conditionOperator, _builtInText));
                 command.Tag = conditionOperator;
 
                 menuComparisonOperators.Commands.Add(command);
@@ -1408,7 +1408,7 @@ namespace Janus.Windows.FilterEditor
                 p2.MouseDown += new MouseEventHandler(this.OnMouseDown);
                 p2.MouseUp += new MouseEventHandler(this.OnMouseUp);
             }
-            int width = TextRenderer.MeasureText(ResourceHelper.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText), this.Font).Width + 45;
+            int width = TextRenderer.MeasureText(JNSE.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText), this.Font).Width + 45;
 
             p2.ColumnCount = 2;
             p2.ColumnStyles.Add(new ColumnStyle(SizeType.Absolute, width));
@@ -1418,7 +1418,7 @@ namespace Janus.Windows.FilterEditor
 
             buttonLogicalOperators = new UIButton();
             buttonLogicalOperators.VisualStyleManager = _owner.VisualStyleManager;
-            buttonLogicalOperators.Text = ResourceHelper.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText);
+            buttonLogicalOperators.Text = JNSE.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText);
             buttonLogicalOperators.TextHorizontalAlignment = TextAlignment.Near;
             buttonLogicalOperators.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             buttonLogicalOperators.ButtonStyle = ButtonStyle.DropDown;
@@ -1646,7 +1646,7 @@ namespace Janus.Windows.FilterEditor
             this.ColumnStyles[1].Width = width;
 
             //Gets the Conditional operator text.
-            string conditionOperatorText = ResourceHelper.GetConditionOperatorText(_conditionOperator, _builtInText);
+            string conditionOperatorText = JNSE.GetConditionOperatorText(_conditionOperator, _builtInText);
 
             //Gets the MaxWidth from conditional operator.
             width = TextRenderer.MeasureText(conditionOperatorText, this.Font).Width + 32;
@@ -1688,7 +1688,7 @@ namespace Janus.Windows.FilterEditor
 
                         if (container != null)
                         {
-                            string text = ResourceHelper.GetLogicalOperatorText(container.FilterCondition.LogicalOperator,
+                            string text = JNSE.GetLogicalOperatorText(container.FilterCondition.LogicalOperator,
                                                           container.FilterCondition.Negation, _builtInText);
 
                             int width = TextRenderer.MeasureText(text,

@@ -72,6 +72,33 @@ namespace Janus.Windows.FilterEditor
 				return ((System.Drawing.Bitmap)(obj));
 			}
 		}
+		
+		internal static System.Drawing.Bitmap Add
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("Add", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		
+		internal static System.Drawing.Bitmap Remove
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("Remove", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		
+		internal static System.Drawing.Bitmap FilterIcon
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("FilterIcon", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
 	}
 }
 // ReSharper enable InconsistentNaming

@@ -175,9 +175,9 @@ namespace Janus.Windows.GridEX
             Value1 = value1;
         }
 
-        public GridEXColumn Column { get; }
+        public GridEXColumn Column { get; internal set; }
         public ConditionOperator ConditionOperator { get; }
-        public object Value1 { get; }
+        public object Value1 { get; internal set; }
 
         // Like: the value contains the condition's text, whatever the case.
         internal bool Matches(object value)
@@ -353,9 +353,7 @@ namespace Janus.Windows.GridEX
         private bool Passes(object[] record)
         {
             var condition = RootTable.FilterCondition;
-            if (condition == null) return true;
-            int index = RootTable.Columns.IndexOf(condition.Column);
-            return index >= 0 && index < record.Length && condition.Matches(record[index]);
+            return condition == null || condition.Evaluate(record) != false;
         }
 
         private string[] GroupPath(object[] record)
