@@ -191,7 +191,7 @@ namespace Janus.Windows.FilterEditor
 		// Raised when a row needs the values of a field (see FetchFieldValuesEventArgs).
 		public event EventHandler<FetchFieldValuesEventArgs> FetchingFieldValues;
 
-		// Raised whenever the user changes the condition, or a new one is set.
+		// Raised whenever the user changes the condition (its rows, fields, operators or values), or a new one is set.
 		public event EventHandler FilterConditionChanged;
 
 		public FilterEditor()
@@ -479,10 +479,12 @@ namespace Janus.Windows.FilterEditor
 			((ISupportLogicalOperators)this).InvalidateConditions();
 		}
 
+		// A condition was added or removed.
 		void ISupportLogicalOperators.InvalidateConditions()
 		{
 			PerformLayout();
 			Invalidate(true);
+			OnFilterConditionChanged(EventArgs.Empty);
 		}
 
 		void ISupportLogicalOperators.OnConditionChanged(IJanusCondition condition)

@@ -1089,7 +1089,7 @@ namespace Janus.Windows.FilterEditor
                 {
                     foreach (ConditionOperator oper in Enum.GetValues(typeof(ConditionOperator)))
                     {
-                        operators.Add(oper);
+                        if (!operators.Contains(oper)) operators.Add(oper);
                     }
                 }
                 else

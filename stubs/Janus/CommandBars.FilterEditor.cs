@@ -28,7 +28,17 @@ namespace Janus.Windows.UI.CommandBars
         public UICommandManager CommandManager { get; set; }
         public UICommandCollection Commands { get; } = new UICommandCollection();
 
+        private Control sourceControl;
+
         public event CommandEventHandler CommandClick;
+
+        public new Control SourceControl => sourceControl;
+
+        public new void Show(Control control, Point position)
+        {
+            sourceControl = control;
+            base.Show(control, position);
+        }
 
         // At the mouse pointer.
         public void Show(Control control) => Show(control, control.PointToClient(Cursor.Position));
