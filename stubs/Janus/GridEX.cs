@@ -257,7 +257,7 @@ namespace Janus.Windows.GridEX
         public bool GroupByBoxVisible { get; set; }
         public string SettingsKey { get; set; }
         public VisualStyle VisualStyle { get; set; }
-        public new bool UseCompatibleTextRendering { get; set; }
+        public bool UseCompatibleTextRendering { get; set; }
 
         public bool ColumnAutoResize
         {
