@@ -181,7 +181,7 @@ namespace Janus.Windows.FilterEditor
 		private UICommandManager commandManager;
 		private VisualStyleManager visualStyleManager;
 		private bool allowFilterByFieldValue;
-		private int rowHeight = 30;
+		private int rowHeight = 32;
 		private int editControlWidth = 120;
 		private AvailableConditionOperators availableConditionOperators = AvailableConditionOperators.Default;
 		private AvailableLogicalOperators availableLogicalOperators = AvailableLogicalOperators.All;
@@ -278,7 +278,7 @@ namespace Janus.Windows.FilterEditor
 			}
 		}
 
-		[DefaultValue(30)]
+		[DefaultValue(32)]
 		public int RowHeight
 		{
 			get { return rowHeight; }

@@ -167,7 +167,7 @@ namespace Janus.Windows.GridEX
             ApplyColumn(column);
             if (view.Columns.Count != RootTable.Columns.Count(c => c.Visible)) return;
             foreach (var buttonOf in RootTable.Columns.Where(c => c.Visible && c.HasButton).ToList())
-                view.Columns.Add(new DataGridViewButtonColumn { Tag = buttonOf, Text = "...", UseColumnTextForButtonValue = true, Width = 24, HeaderText = "" });
+                view.Columns.Add(new DataGridViewButtonColumn { Tag = buttonOf, Text = "...", UseColumnTextForButtonValue = true, AutoSizeMode = DataGridViewAutoSizeColumnMode.None, Width = 24, HeaderText = "" });
         }
 
         private void StoreCell(int rowIndex, int columnIndex)

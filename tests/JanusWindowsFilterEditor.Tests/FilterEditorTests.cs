@@ -220,6 +220,28 @@ namespace JanusWindowsFilterEditor.Tests
         }
 
         [Fact]
+        public void TextsDialogReplacesAndResetsTexts()
+        {
+            editor.BuiltInTextList[BuiltInText.Equal] = "Uguale";
+            using (var dialog = new BuiltInTextEditor(editor.BuiltInTextList))
+            {
+                dialog.Show();
+                Pump();
+                var view = All<DataGridView>(dialog).Single();
+                view.Rows[(int)BuiltInText.Between].Cells["Text"].Value = "Fra";
+                int resetColumn = view.Columns.OfType<DataGridViewButtonColumn>().Single().Index;
+                typeof(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                    .Invoke(view, new object[] { new DataGridViewCellEventArgs(resetColumn, (int)BuiltInText.Equal) });
+                All<UIButton>(dialog).Single(b => b.Text == "OK").PerformClick();
+                Assert.Equal(DialogResult.OK, dialog.DialogResult);
+            }
+
+            Assert.Equal("Fra", editor.BuiltInTextList[BuiltInText.Between]);
+            Assert.Equal("Equal", editor.BuiltInTextList[BuiltInText.Equal]);
+            Assert.Equal("<BuiltInTextList><Between>Fra</Between></BuiltInTextList>", editor.BuiltInTextsData);
+        }
+
+        [Fact]
         public void TextsStayWhileAShownConditionCannotFollowThem()
         {
             Start("Name");
