@@ -355,9 +355,11 @@ namespace Janus.Windows.GridEX
             }
         }
 
+        // By key, so a condition outlives the grid's columns being made anew.
         private static object ValueOf(object[] record, GridEXColumn column)
         {
-            int index = column.Table.Columns.IndexOf(column);
+            var columns = column.Table.Columns;
+            int index = columns.IndexOf(columns[column.Key]);
             return index >= 0 && index < record.Length ? record[index] : null;
         }
 
