@@ -171,8 +171,16 @@ namespace JanusWindowsFilterEditor.Tests
         }
 
         [Fact]
-        public void InPicksSeveralValuesOfTheField()
+        public void InPicksSeveralValuesFromTheHostsList()
         {
+            editor.FetchingFieldValues += (s, e) =>
+            {
+                if (e.Condition.Field.Key != "Qty") return;
+                var list = new JanusValueItemCollection();
+                foreach (var pair in new[] { Tuple.Create(3, "tre"), Tuple.Create(5, "cinque"), Tuple.Create(7, "sette") })
+                    list.Add(new JanusValueItem(pair.Item1, pair.Item2));
+                e.ValueList = list;
+            };
             IJanusCondition condition = Start("Qty");
             Choose(Button("Equal"), "In");
             var box = All<CheckedComboBox>(editor).Single();
@@ -181,7 +189,7 @@ namespace JanusWindowsFilterEditor.Tests
 
             Assert.Equal(ConditionOperator.AnyOf, condition.ConditionOperator);
             Assert.Equal(new object[] { 3, 7 }, (object[])condition.Value1);
-            Assert.Equal("3, 7", box.Text);
+            Assert.Equal("tre, sette", box.Text);
             Assert.Equal(2, Records());
         }
 
