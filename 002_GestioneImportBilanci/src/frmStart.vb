@@ -69,11 +69,6 @@ Public Class frmStart
         ApriProgramma()
     End Sub
 
-    Private Sub frmStart_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
-        Timer1.Enabled = False
-        ApriProgramma()
-    End Sub
-
     Public Sub LanciaLogDiAccesso()
         Dim PriorityUpd As String
         Dim PathLiveUpd As String

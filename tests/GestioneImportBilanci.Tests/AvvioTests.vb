@@ -1,0 +1,116 @@
+Imports System.IO
+Imports GestioneImportBilanci
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>Start-up, the main window's menus and toolbar, and leaving the program.</summary>
+Public Class AvvioTests
+    Private Function Archivio() As ADODB.Connection
+        Return Modulo("Base")
+    End Function
+
+    <Fact>
+    Public Sub PrimoAvvioApreLaFinestraPrincipaleConArchivioAperto()
+        Dim principale = Avvia()
+        Assert.Equal("4.0.0", VersioneMostrata)
+        Assert.Equal("Gestione Import Bilanci per B.Point", principale.Text)
+        Assert.Equal({"File", "Tabelle", "Utilità e controlli", "Gestione bilanci", "?"}, principale.MainMenuStrip.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text.Replace("&", "")).ToArray())
+        Assert.Contains(principale.Controls.OfType(Of ToolStrip)(), Function(b) Not TypeOf b Is MenuStrip AndAlso b.Items.Count > 0)
+        Assert.Contains(Cartella & "\Archivio.mdb", Archivio().ConnectionString)
+        Archivio().Execute("DELETE * FROM [StudiJaldarel]")
+        Assert.Single(Application.OpenForms.OfType(Of frmBilanci)())
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SecondoAvvioProsegueConLaProva()
+        Avvia().Close()
+        Dim licenza As String = GetSetting("Importbilanci", "Costanti", "NLicenza4", "")
+        Dim principale = Avvia(nuovaMacchina:=False)
+        Assert.True(principale.Visible)
+        Assert.Equal(licenza, GetSetting("Importbilanci", "Costanti", "NLicenza4", ""))
+    End Sub
+
+    <Theory>
+    <InlineData("Aziende", GetType(frmAziende))>
+    <InlineData("Studi", GetType(frmStudi))>
+    <InlineData("Anagrafica P.D.C. B.Point", GetType(frmPDCJaldarel))>
+    <InlineData("Anagrafica P.D.C. Esterno", GetType(frmPDCEsterno))>
+    <InlineData("Mastri", GetType(frmContiJaldarelM))>
+    <InlineData("Conti", GetType(frmContiJaldarelC))>
+    <InlineData("Sottoconti", GetType(frmContiJaldarel))>
+    <InlineData("Gestione P.D.C. Esterno", GetType(frmContiEsterni))>
+    <InlineData("Abbinamenti", GetType(frmAbbinamentiNew))>
+    <InlineData("Causali B.Point per export movimenti", GetType(frmCausaliJaldarel))>
+    <InlineData("Costanti", GetType(frmCostanti))>
+    <InlineData("Controllo Abbinamenti", GetType(frmVerAbbinamenti))>
+    <InlineData("Import PDC B.Point", GetType(frmImportP))>
+    <InlineData("Duplica Abbinamenti", GetType(frmDuplicaAbb))>
+    <InlineData("Import Bilanci Esterni", GetType(frmImpBilancio))>
+    <InlineData("Creazione Bilancio Per B.Point", GetType(frmRiclBilancio))>
+    <InlineData("Stampa Bilancio per abbinamenti", GetType(frmStampaBilancio))>
+    <InlineData("Informazioni su .....", GetType(frmAbout))>
+    Public Sub OgniComandoApreLaSuaFinestra(voce As String, finestra As Type)
+        Dim principale = Avvia()
+        Dim comandi = Voci(principale, voce)
+        Assert.NotEmpty(comandi)
+        For Each comando As ToolStripItem In comandi
+            comando.PerformClick()
+            Dim aperta As Form = Nothing
+            WaitFor(Function()
+                        aperta = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType() Is finestra AndAlso f.Visible)
+                        Return aperta IsNot Nothing
+                    End Function)
+            aperta.Close()
+        Next
+        Assert.DoesNotContain(Messages, Function(m) m.StartsWith("Errore"))
+        Assert.False(File.Exists(Path.Combine(Cartella, "GestioneIB.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub ChiusuraDellaFinestraPrincipaleChiudeLArchivio()
+        Avvia().Close()
+        Assert.Throws(Of InvalidOperationException)(Sub() Archivio().Execute("DELETE * FROM [StudiJaldarel]"))
+    End Sub
+
+    ' The program in a process of its own on a new machine, driven with xdotool through the
+    ' windows that Mono gives each control.
+    Private Function Xdotool(argomenti As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("xdotool", argomenti) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        If Not p.WaitForExit(30000) Then p.Kill()
+        Return p.StandardOutput.ReadToEnd().Trim()
+    End Function
+
+    Private Sub Premi(nome As String)
+        Dim finestra As String = Xdotool("search --sync --onlyvisible --name ""^" & nome & "$""").Split(ControlChars.Lf).First()
+        Xdotool("mousemove --window " & finestra & " 5 5 click 1")
+    End Sub
+
+    Private Function Programma() As Process
+        Dim avvio As New ProcessStartInfo("mono", """" & Path.Combine(RepoRoot(), "002_GestioneImportBilanci", "src", "bin", "Debug", "net48", "GestioneImportBilanci.exe") & """") With {.UseShellExecute = False}
+        NewMachine()
+        Return Process.Start(avvio)
+    End Function
+
+    <Fact>
+    Public Sub EsciDalDialogoDiAttivazioneTerminaSenzaFinestraPrincipale()
+        Using programma = Me.Programma()
+            Premi("Esci")
+            Assert.True(programma.WaitForExit(20000))
+            Assert.Equal("", Xdotool("search --name ""^Gestione Import Bilanci per B.Point$"""))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EsciDalProgrammaTermina()
+        Using programma = Me.Programma()
+            Premi("Modalità dimostrativa valida 15 giorni")
+            Premi("Avanti >>")
+            Dim principale As String = Xdotool("search --sync --onlyvisible --name ""^Gestione Import Bilanci per B.Point$""")
+            Xdotool("mousemove --window " & principale & " 30 14 click 1")
+            Threading.Thread.Sleep(500)
+            Xdotool("key Down Return")
+            Assert.True(programma.WaitForExit(20000))
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,79 @@
+Imports System.Reflection
+Imports System.Threading
+Imports GestioneImportBilanci
+Imports RegistrazioneImportBilanci
+
+''' <summary>
+''' Starts the program as its users do, behind the licence check: the splash frmStart, the
+''' activation dialog (where the trial is chosen), then the main window; and reaches the forms
+''' through the main window's menu.
+''' </summary>
+Public Module Programma
+    Public Cartella As String
+    Public VersioneMostrata As String
+
+    ''' <summary>Starts the program (on a new machine unless told otherwise), choosing the trial, and returns its main window.</summary>
+    Public Function Avvia(Optional nuovaMacchina As Boolean = True) As frmBilanci
+        If nuovaMacchina Then Cartella = NewMachine()
+        Dim scelta As New Thread(AddressOf ScegliProva) With {.IsBackground = True}
+        scelta.Start()
+        Dim splash As New frmStart
+        splash.Show()
+        scelta.Join()
+        VersioneMostrata = Ctl(Of Label)(splash, "lblVerN").Text
+        Clic(splash)
+        Return OpenForm(Of frmBilanci)()
+    End Function
+
+    ' What the user does in the activation dialog of a new machine: the trial, then "Avanti >>".
+    Private Sub ScegliProva()
+        Do
+            Thread.Sleep(50)
+            Try
+                Dim dialogo As Form = Application.OpenForms.OfType(Of frmAttivazioneLicenza)().FirstOrDefault(Function(f) f.Visible)
+                If dialogo IsNot Nothing Then
+                    OnUi(dialogo, Sub()
+                                      Ctl(Of RadioButton)(dialogo, "optTipoLicenza30").Checked = True
+                                      Ctl(Of Button)(dialogo, "cmdNext").PerformClick()
+                                  End Sub)
+                    Exit Do
+                End If
+            Catch ex As InvalidOperationException
+            End Try
+        Loop
+    End Sub
+
+    ''' <summary>A mouse click on the bare form, which raises Click and MouseClick as on screen.</summary>
+    Public Sub Clic(f As Form)
+        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        GetType(Control).GetMethod("OnClick", flags).Invoke(f, {EventArgs.Empty})
+        GetType(Control).GetMethod("OnMouseClick", flags).Invoke(f, {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
+    End Sub
+
+    ''' <summary>The program's module field of that name (Base, CartellaDtb, ...).</summary>
+    Public Function Modulo(nome As String) As Object
+        Return GetType(frmStart).Assembly.GetType("GestioneImportBilanci.basModulo").GetField(nome).GetValue(Nothing)
+    End Function
+
+    ''' <summary>The menu or toolbar items of the main window whose caption (without "&amp;") is the given one.</summary>
+    Public Function Voci(principale As Form, testo As String) As List(Of ToolStripItem)
+        Dim trovate As New List(Of ToolStripItem)
+        Dim visita As Action(Of ToolStripItemCollection) = Nothing
+        visita = Sub(items)
+                     For Each item As ToolStripItem In items
+                         If item.Text.Replace("&", "") = testo Then trovate.Add(item)
+                         If TypeOf item Is ToolStripMenuItem Then visita(CType(item, ToolStripMenuItem).DropDownItems)
+                     Next
+                 End Sub
+        For Each barra As ToolStrip In principale.Controls.OfType(Of ToolStrip)()
+            visita(barra.Items)
+        Next
+        Return trovate
+    End Function
+
+    ''' <summary>Chooses the menu command with that caption and returns the form it opens.</summary>
+    Public Function Apri(Of T As Form)(principale As Form, voce As String) As T
+        Voci(principale, voce).OfType(Of ToolStripMenuItem)().First().PerformClick()
+        Return OpenForm(Of T)()
+    End Function
+End Module
