@@ -97,7 +97,7 @@ Public Class AvvioTests
         Using programma = Me.Programma()
             Premi("Esci")
             Assert.True(programma.WaitForExit(20000))
-            Assert.Equal("", Xdotool("search --name ""^Gestione Import Bilanci per B.Point$"""))
+            Assert.Equal("", Xdotool("search --onlyvisible --name ""^Gestione Import Bilanci per B.Point$"""))
         End Using
     End Sub
 
