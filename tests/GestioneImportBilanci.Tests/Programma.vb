@@ -30,8 +30,10 @@ Public Module Programma
         Do
             Thread.Sleep(50)
             Try
-                Dim dialogo As Form = Application.OpenForms.OfType(Of frmAttivazioneLicenza)().FirstOrDefault(Function(f) f.Visible)
+                Dim dialogo As Form = Application.OpenForms.OfType(Of frmAttivazioneLicenza)().FirstOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated)
                 If dialogo IsNot Nothing Then
+                    ' Lets the dialog's own thread finish its Load (which picks the option) first.
+                    Thread.Sleep(300)
                     OnUi(dialogo, Sub()
                                       Ctl(Of RadioButton)(dialogo, "optTipoLicenza30").Checked = True
                                       Ctl(Of Button)(dialogo, "cmdNext").PerformClick()

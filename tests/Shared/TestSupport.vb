@@ -99,9 +99,11 @@ Public Module TestSupport
     Public Function OpenForm(Of T As Form)() As T
         Dim found As T = Nothing
         WaitFor(Function()
-                    found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                    found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated)
                     Return found IsNot Nothing
                 End Function)
+        ' A form shown by another thread may still be in its Load.
+        If found.InvokeRequired Then Thread.Sleep(300)
         Return found
     End Function
 
