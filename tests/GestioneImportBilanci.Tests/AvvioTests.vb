@@ -81,10 +81,19 @@ Public Class AvvioTests
         Return p.StandardOutput.ReadToEnd().Trim()
     End Function
 
-    Private Sub Premi(nome As String)
-        Dim finestra As String = Xdotool("search --sync --onlyvisible --name ""^" & nome & "$""").Split(ControlChars.Lf).First()
-        Xdotool("mousemove --window " & finestra & " 5 5 click 1")
+    Private Function Finestre(nome As String, Optional attendi As String = "") As String()
+        Return Xdotool("search " & attendi & " --onlyvisible --name ""^" & nome & "$""").Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    ' A click in the middle of the control's window.
+    Private Sub Premi(nome As String, Optional x As Integer = -1, Optional y As Integer = -1)
+        Dim finestra As String = Finestre(nome, "--sync").First()
+        Dim misure = Xdotool("getwindowgeometry --shell " & finestra).Split(ControlChars.Lf).Select(Function(r) r.Split("="c)).ToDictionary(Function(r) r(0), Function(r) CInt(r(1)))
+        If x < 0 Then x = misure("WIDTH") \ 2 : y = misure("HEIGHT") \ 2
+        Xdotool("mousemove --window " & finestra & " " & x & " " & y & " click 1")
     End Sub
+
+    Private Const Principale As String = "Gestione Import Bilanci per B.Point"
 
     Private Function Programma() As Process
         Dim avvio As New ProcessStartInfo("mono", """" & Path.Combine(RepoRoot(), "002_GestioneImportBilanci", "src", "bin", "Debug", "net48", "GestioneImportBilanci.exe") & """") With {.UseShellExecute = False}
@@ -92,25 +101,36 @@ Public Class AvvioTests
         Return Process.Start(avvio)
     End Function
 
+    Private Sub Chiudi(programma As Process)
+        If Not programma.HasExited Then programma.Kill()
+        programma.Dispose()
+    End Sub
+
     <Fact>
     Public Sub EsciDalDialogoDiAttivazioneTerminaSenzaFinestraPrincipale()
-        Using programma = Me.Programma()
+        Dim principali = Finestre(Principale)
+        Dim programma = Me.Programma()
+        Try
             Premi("Esci")
             Assert.True(programma.WaitForExit(20000))
-            Assert.Equal("", Xdotool("search --onlyvisible --name ""^Gestione Import Bilanci per B.Point$"""))
-        End Using
+            Assert.Equal(principali, Finestre(Principale))
+        Finally
+            Chiudi(programma)
+        End Try
     End Sub
 
     <Fact>
     Public Sub EsciDalProgrammaTermina()
-        Using programma = Me.Programma()
-            Premi("Modalità dimostrativa valida 15 giorni")
+        Dim programma = Me.Programma()
+        Try
+            Premi("Modalit.*dimostrativa valida 15 giorni")
             Premi("Avanti >>")
-            Dim principale As String = Xdotool("search --sync --onlyvisible --name ""^Gestione Import Bilanci per B.Point$""")
-            Xdotool("mousemove --window " & principale & " 30 14 click 1")
+            Premi(Principale, 30, 14)
             Threading.Thread.Sleep(500)
             Xdotool("key Down Return")
             Assert.True(programma.WaitForExit(20000))
-        End Using
+        Finally
+            Chiudi(programma)
+        End Try
     End Sub
 End Class
