@@ -81,13 +81,17 @@ Public Class AvvioTests
         Return p.StandardOutput.ReadToEnd().Trim()
     End Function
 
-    Private Function Finestre(nome As String, Optional attendi As String = "") As String()
-        Return Xdotool("search " & attendi & " --onlyvisible --name ""^" & nome & "$""").Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+    Private Function Finestre(nome As String) As String()
+        Return Xdotool("search --onlyvisible --name ""^" & nome & "$""").Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
-    ' A click in the middle of the control's window.
-    Private Sub Premi(nome As String, Optional x As Integer = -1, Optional y As Integer = -1)
-        Dim finestra As String = Finestre(nome, "--sync").First()
+    ' A click in the middle of the control's window (the first of that name not among those given).
+    Private Sub Premi(nome As String, Optional x As Integer = -1, Optional y As Integer = -1, Optional altre() As String = Nothing)
+        Dim finestra As String = Nothing
+        WaitFor(Function()
+                    finestra = Finestre(nome).Except(If(altre, {})).FirstOrDefault()
+                    Return finestra IsNot Nothing
+                End Function, 30)
         Dim misure = Xdotool("getwindowgeometry --shell " & finestra).Split(ControlChars.Lf).Select(Function(r) r.Split("="c)).ToDictionary(Function(r) r(0), Function(r) CInt(r(1)))
         If x < 0 Then x = misure("WIDTH") \ 2 : y = misure("HEIGHT") \ 2
         Xdotool("mousemove --window " & finestra & " " & x & " " & y & " click 1")
@@ -109,11 +113,12 @@ Public Class AvvioTests
     <Fact>
     Public Sub EsciDalDialogoDiAttivazioneTerminaSenzaFinestraPrincipale()
         Dim principali = Finestre(Principale)
+        Dim pulsanti = Finestre("Esci")
         Dim programma = Me.Programma()
         Try
-            Premi("Esci")
+            Premi("Esci", altre:=pulsanti)
             Assert.True(programma.WaitForExit(20000))
-            Assert.Equal(principali, Finestre(Principale))
+            Assert.Empty(Finestre(Principale).Except(principali))
         Finally
             Chiudi(programma)
         End Try
@@ -121,11 +126,12 @@ Public Class AvvioTests
 
     <Fact>
     Public Sub EsciDalProgrammaTermina()
+        Dim principali = Finestre(Principale)
         Dim programma = Me.Programma()
         Try
             Premi("Modalit.*dimostrativa valida 15 giorni")
             Premi("Avanti >>")
-            Premi(Principale, 30, 14)
+            Premi(Principale, 30, 14, principali)
             Threading.Thread.Sleep(500)
             Xdotool("key Down Return")
             Assert.True(programma.WaitForExit(20000))
