@@ -1,5 +1,5 @@
-// The filter editor on a grid's table: the grid shows the rows that pass the condition the user builds,
-// and the label below shows that condition as text.
+// The filter editor on a grid's table: the grid shows the rows, the editor offers their fields, and the
+// label below shows the condition the user builds as text.
 using System;
 using System.Data;
 using System.Linq;
@@ -25,11 +25,7 @@ static class Program
         var grid = new GridEX { Dock = DockStyle.Top, Height = 140, DataSource = table };
         var editor = new FilterEditor { Dock = DockStyle.Fill, Table = grid.RootTable };
         var label = new Label { Dock = DockStyle.Bottom, Height = 40, Text = Describe(null) };
-        editor.FilterConditionChanged += (s, e) =>
-        {
-            grid.RootTable.FilterCondition = (GridEXFilterCondition)editor.FilterCondition;
-            label.Text = Describe(editor.FilterCondition);
-        };
+        editor.FilterConditionChanged += (s, e) => label.Text = Describe(editor.FilterCondition);
 
         var form = new Form { Text = "Filter editor", Width = 800, Height = 450 };
         form.Controls.AddRange(new Control[] { editor, label, grid });

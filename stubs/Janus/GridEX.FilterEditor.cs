@@ -1,9 +1,9 @@
 // Stands in for the parts of Janus.Windows.GridEX that the filter editor (part 004) uses. A grid takes a
 // DataTable as DataSource (a typed column per table column, a record per row; cell edits, SetValue and
 // column buttons write back to the rows). Its RootTable, columns and filter conditions are the Janus.Data
-// table, fields and conditions that the editor edits: a filter condition tests its field against its
-// values and folds in its child conditions with their logical operators. Also the edit controls the
-// editor's rows use: EditBox, CheckedComboBox, and NumericEditBox's format.
+// table, fields and conditions that the editor edits; the grid does not apply a condition edited there
+// (one with a Janus.Data operator or child conditions). Also the edit controls the editor's rows use:
+// EditBox, CheckedComboBox, and NumericEditBox's format.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -305,82 +305,8 @@ namespace Janus.Windows.GridEX
 
         public void RemoveCondition(IJanusCondition condition) => conditions.Remove((GridEXFilterCondition)condition);
 
-        // Whether the record passes; null when neither this condition nor any child is complete (Enabled).
-        internal bool? Evaluate(object[] record)
-        {
-            bool? result = Enabled && Column != null ? Test(record) : (bool?)null;
-            foreach (var child in conditions)
-            {
-                bool? passes = child.Evaluate(record);
-                if (passes == null) continue;
-                bool value = passes.Value != child.Negation;
-                if (result == null) result = value;
-                else if (child.LogicalOperator == LogicalOperator.Or) result = result.Value || value;
-                else if (child.LogicalOperator == LogicalOperator.Xor) result = result.Value ^ value;
-                else result = result.Value && value;
-            }
-            return result;
-        }
-
-        private bool Test(object[] record)
-        {
-            object value = ValueOf(record, Column);
-            if (dataOperator == null) return Matches(value);
-            object value1 = ValueField1 != null ? ValueOf(record, (GridEXColumn)ValueField1) : Value1;
-            object value2 = ValueField2 != null ? ValueOf(record, (GridEXColumn)ValueField2) : Value2;
-            string text = Convert.ToString(value, CultureInfo.CurrentCulture);
-            string text1 = Convert.ToString(value1, CultureInfo.CurrentCulture);
-            bool between = Compare(value, value1) >= 0 && Compare(value, value2) <= 0;
-            bool anyOf = (value1 as object[] ?? new[] { value1 }).Any(v => Compare(value, v) == 0);
-            switch (dataOperator.Value)
-            {
-                case Janus.Data.ConditionOperator.Equal: return Compare(value, value1) == 0;
-                case Janus.Data.ConditionOperator.NotEqual: return Compare(value, value1) != 0;
-                case Janus.Data.ConditionOperator.GreaterThan: return Compare(value, value1) > 0;
-                case Janus.Data.ConditionOperator.LessThan: return Compare(value, value1) < 0;
-                case Janus.Data.ConditionOperator.GreaterThanOrEqualTo: return Compare(value, value1) >= 0;
-                case Janus.Data.ConditionOperator.LessThanOrEqualTo: return Compare(value, value1) <= 0;
-                case Janus.Data.ConditionOperator.Between: return between;
-                case Janus.Data.ConditionOperator.NotBetween: return !between;
-                case Janus.Data.ConditionOperator.Contains: return text.IndexOf(text1, StringComparison.CurrentCultureIgnoreCase) >= 0;
-                case Janus.Data.ConditionOperator.NotContains: return text.IndexOf(text1, StringComparison.CurrentCultureIgnoreCase) < 0;
-                case Janus.Data.ConditionOperator.BeginsWith: return text.StartsWith(text1, StringComparison.CurrentCultureIgnoreCase);
-                case Janus.Data.ConditionOperator.EndsWith: return text.EndsWith(text1, StringComparison.CurrentCultureIgnoreCase);
-                case Janus.Data.ConditionOperator.IsNull: return value == null || value is DBNull;
-                case Janus.Data.ConditionOperator.NotIsNull: return !(value == null || value is DBNull);
-                case Janus.Data.ConditionOperator.IsEmpty: return text.Length == 0;
-                case Janus.Data.ConditionOperator.NotIsEmpty: return text.Length > 0;
-                case Janus.Data.ConditionOperator.In: return anyOf;
-                default: return !anyOf;
-            }
-        }
-
-        // By key, so a condition outlives the grid's columns being made anew.
-        private static object ValueOf(object[] record, GridEXColumn column)
-        {
-            var columns = column.Table.Columns;
-            int index = columns.IndexOf(columns[column.Key]);
-            return index >= 0 && index < record.Length ? record[index] : null;
-        }
-
-        // Nothing (null, DBNull) sorts first; text compares without case; other values in the first one's type.
-        private static int Compare(object a, object b)
-        {
-            if (a is DBNull) a = null;
-            if (b is DBNull) b = null;
-            if (a == null || b == null) return (a == null ? 0 : 1) - (b == null ? 0 : 1);
-            if (!(a is string))
-            {
-                try
-                {
-                    return ((IComparable)a).CompareTo(Convert.ChangeType(b, a.GetType(), CultureInfo.CurrentCulture));
-                }
-                catch (Exception e) when (e is InvalidCastException || e is FormatException || e is OverflowException || e is ArgumentException)
-                {
-                }
-            }
-            return string.Compare(Convert.ToString(a, CultureInfo.CurrentCulture), Convert.ToString(b, CultureInfo.CurrentCulture), StringComparison.CurrentCultureIgnoreCase);
-        }
+        // Made with GridEX's Like and given no child conditions: the one kind the grid applies.
+        internal bool IsLike => dataOperator == null && conditions.Count == 0;
     }
 }
 

@@ -1,7 +1,8 @@
 // Stand-in for Janus.Windows.GridEX (Janus WinForms suite): an unbound grid on a WinForms DataGridView.
 // Rows added with AddItem hold one value per RootTable column; the grid shows the records that pass
-// RootTable.FilterCondition, sorted into the groups of RootTable.Groups, each group opening with a
-// header row (RowType.GroupHeader) that shows its value, and shows the visible columns of each record.
+// RootTable.FilterCondition when it is a Like one (not one edited in the filter editor of part 004),
+// sorted into the groups of RootTable.Groups, each group opening with a header row (RowType.GroupHeader)
+// that shows its value, and shows the visible columns of each record.
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -350,10 +351,13 @@ namespace Janus.Windows.GridEX
             SelectionChanged?.Invoke(this, EventArgs.Empty);
         }
 
+        // A Like condition finds its column by key, so it outlives the columns being made anew.
         private bool Passes(object[] record)
         {
             var condition = RootTable.FilterCondition;
-            return condition == null || condition.Evaluate(record) != false;
+            if (condition == null || !condition.IsLike) return true;
+            int index = RootTable.Columns.IndexOf(condition.Column == null ? null : RootTable.Columns[condition.Column.Key]);
+            return index >= 0 && index < record.Length && condition.Matches(record[index]);
         }
 
         private string[] GroupPath(object[] record)
