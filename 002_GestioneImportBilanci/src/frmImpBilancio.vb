@@ -224,6 +224,7 @@ BelvozaDBErr:
                         ' an account, and only after the preview is confirmed. If the preview is
                         ' declined or no row has an account, the existing balance stays untouched.
                         Base.Execute("DELETE * FROM [BilancioEsterno] WHERE [CodAzienda]='" & Replace(Trim(Strings.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1)), "'", "''") & "'")
+                        bFirstRecord = False
                     End If
 
                     ' Accounts are filed under the chart code shown in lblPDCEsterno0, so that
@@ -258,7 +259,6 @@ BelvozaDBErr:
                 ' Rows skipped for an empty account, and a skipped header, still count here, so
                 ' the final message reports rows read, not rows stored.
                 RowsCount += 1
-                bFirstRecord = False
                 rs.MoveNext()
             End While
 
