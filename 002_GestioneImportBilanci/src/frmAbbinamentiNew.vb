@@ -309,7 +309,7 @@ gestioneErrori:
                     Stampa()
                     Cursor.Current = Cursors.Default
                     Me.Enabled = True
-                    Me.Text = "Abbinamenti"
+                    Me.Text = "Abbinamento Piano dei Conti"
                 End If
             Case 3  'chiudi
                 Call Me.Close()
@@ -371,8 +371,8 @@ gestioneErrori:
         ' stAziende gets a single header row, taken from the labels and the selected company.
         rstControllo.Fields("CodStudio").Value = lblStudio0.Text
         rstControllo.Fields("DescrizioneST").Value = lblStudio1.Text
-        rstControllo.Fields("CodAzienda").Value = rstDestinazione.Fields(1)
-        rstControllo.Fields("DescrizioneAZ").Value = rstDestinazione.Fields(2)
+        rstControllo.Fields("CodAzienda").Value = rstDestinazione.Fields(1).Value
+        rstControllo.Fields("DescrizioneAZ").Value = rstDestinazione.Fields(2).Value
         rstControllo.Fields("CodPDCJaldarel").Value = lblPDCJaldarel0.Text
         rstControllo.Fields("DescrizionePDCO").Value = lblPDCJaldarel1.Text
         rstControllo.Fields("CodPDCEsterno").Value = lblPDCEsterno0.Text
@@ -629,8 +629,8 @@ gestioneerrori:
                         lstvAbbinati.Items.Add(rstContiEsterno.Fields("Conti").Value & " - " & rstContiEsterno.Fields("Descrizione").Value, 2)    'Si
                     Else
                         ' A pairing whose external account is no longer in ContiEsterno still
-                        ' appears, shown as a placeholder line.
-                        lstvAbbinati.Items.Add("***ASSENTE***", 2) 'Si
+                        ' appears, shown as its code and a placeholder.
+                        lstvAbbinati.Items.Add(rstAbbinamenti.Fields("ContiEsterno").Value & " - ***ASSENTE***", 2) 'Si
                     End If
                     rstContiEsterno.Close()
                     rstAbbinamenti.MoveNext()

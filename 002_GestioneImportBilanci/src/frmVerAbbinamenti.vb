@@ -124,6 +124,7 @@ errBeep:
                 ' Stays True only while no unmatched account has been listed, so the message
                 ' appears only when the list is empty.
                 Contr = True
+                lstvDatabase.Items.Clear()
                 Me.Cursor = Cursors.WaitCursor
 
                 Rs0.Open("[ContiEsterno] WHERE [CodPDC]='" & SqlText(Trim(lblPDCEsterno(0).Text)) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
