@@ -42,10 +42,10 @@ Public Class frmAttivazioneLicenza
                 If optTipoLicenza30.Text = "Modalità dimostrativa valida 15 giorni" Then
                     CreaLicenza30GG()
                 End If
-                Uscita = True
                 Cursor.Current = Cursors.Default
                 Me.Close()
                 Me.Dispose()
+                Uscita = True
             ElseIf optAttivazione.Checked = True Then
                 grp1.Visible = False
                 cmdPrev.Visible = True
