@@ -31,37 +31,41 @@ Public Class AvvioTests
         Assert.Equal(licenza, GetSetting("Importbilanci", "Costanti", "NLicenza4", ""))
     End Sub
 
-    <Theory>
-    <InlineData("Aziende", GetType(frmAziende))>
-    <InlineData("Studi", GetType(frmStudi))>
-    <InlineData("Anagrafica P.D.C. B.Point", GetType(frmPDCJaldarel))>
-    <InlineData("Anagrafica P.D.C. Esterno", GetType(frmPDCEsterno))>
-    <InlineData("Mastri", GetType(frmContiJaldarelM))>
-    <InlineData("Conti", GetType(frmContiJaldarelC))>
-    <InlineData("Sottoconti", GetType(frmContiJaldarel))>
-    <InlineData("Gestione P.D.C. Esterno", GetType(frmContiEsterni))>
-    <InlineData("Abbinamenti", GetType(frmAbbinamentiNew))>
-    <InlineData("Causali B.Point per export movimenti", GetType(frmCausaliJaldarel))>
-    <InlineData("Costanti", GetType(frmCostanti))>
-    <InlineData("Controllo Abbinamenti", GetType(frmVerAbbinamenti))>
-    <InlineData("Import PDC B.Point", GetType(frmImportP))>
-    <InlineData("Duplica Abbinamenti", GetType(frmDuplicaAbb))>
-    <InlineData("Import Bilanci Esterni", GetType(frmImpBilancio))>
-    <InlineData("Creazione Bilancio Per B.Point", GetType(frmRiclBilancio))>
-    <InlineData("Stampa Bilancio per abbinamenti", GetType(frmStampaBilancio))>
-    <InlineData("Informazioni su .....", GetType(frmAbout))>
-    Public Sub OgniComandoApreLaSuaFinestra(voce As String, finestra As Type)
+    <Fact>
+    Public Sub OgniComandoApreLaSuaFinestra()
+        Dim finestre As New Dictionary(Of String, Type) From {
+            {"Aziende", GetType(frmAziende)},
+            {"Studi", GetType(frmStudi)},
+            {"Anagrafica P.D.C. B.Point", GetType(frmPDCJaldarel)},
+            {"Anagrafica P.D.C. Esterno", GetType(frmPDCEsterno)},
+            {"Mastri", GetType(frmContiJaldarelM)},
+            {"Conti", GetType(frmContiJaldarelC)},
+            {"Sottoconti", GetType(frmContiJaldarel)},
+            {"Gestione P.D.C. Esterno", GetType(frmContiEsterni)},
+            {"Abbinamenti", GetType(frmAbbinamentiNew)},
+            {"Causali B.Point per export movimenti", GetType(frmCausaliJaldarel)},
+            {"Costanti", GetType(frmCostanti)},
+            {"Controllo Abbinamenti", GetType(frmVerAbbinamenti)},
+            {"Import PDC B.Point", GetType(frmImportP)},
+            {"Duplica Abbinamenti", GetType(frmDuplicaAbb)},
+            {"Import Bilanci Esterni", GetType(frmImpBilancio)},
+            {"Creazione Bilancio Per B.Point", GetType(frmRiclBilancio)},
+            {"Stampa Bilancio per abbinamenti", GetType(frmStampaBilancio)},
+            {"Informazioni su .....", GetType(frmAbout)}
+        }
         Dim principale = Avvia()
-        Dim comandi = Voci(principale, voce)
-        Assert.NotEmpty(comandi)
-        For Each comando As ToolStripItem In comandi
-            comando.PerformClick()
-            Dim aperta As Form = Nothing
-            WaitFor(Function()
-                        aperta = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType() Is finestra AndAlso f.Visible)
-                        Return aperta IsNot Nothing
-                    End Function)
-            aperta.Close()
+        For Each voce In finestre
+            Dim comandi = Voci(principale, voce.Key)
+            Assert.NotEmpty(comandi)
+            For Each comando As ToolStripItem In comandi
+                comando.PerformClick()
+                Dim aperta As Form = Nothing
+                WaitFor(Function()
+                            aperta = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType() Is voce.Value AndAlso f.Visible)
+                            Return aperta IsNot Nothing
+                        End Function)
+                aperta.Close()
+            Next
         Next
         Assert.DoesNotContain(Messages, Function(m) m.StartsWith("Errore"))
         Assert.False(File.Exists(Path.Combine(Cartella, "GestioneIB.txt")))
