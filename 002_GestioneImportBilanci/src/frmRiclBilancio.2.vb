@@ -44,7 +44,7 @@ Partial Public Class frmRiclBilancio
 
                 ' The index row is keyed by company code and udBilancio. The delete handler
                 ' removes rows by the same key.
-                Base.Execute("INSERT INTO [BilancioJaldarelIndice] ([Azienda],[NIndiceBil],[Descrizione]) VALUES ('" & FmtSQLPar(DescAzienda) & "'," & udBilancio.Value & ",'" & Replace(txtBilancio1.Text, "'", "''") & "')")
+                Base.Execute("INSERT INTO [BilancioJaldarelIndice] ([Azienda],[NIndiceBil],[Descrizione]) VALUES ('" & Replace(DescAzienda, "'", "''") & "'," & udBilancio.Value & ",'" & Replace(txtBilancio1.Text, "'", "''") & "')")
 
                 RsConto = New Recordset
                 RsConto.Open("SELECT * FROM [ContiJaldarel] WHERE [CodStudio] ='" & Replace(Me.lblStudio0.Text, "'", "''") & "' AND [CodPDC]='" & Replace(Me.lblPDCJaldarel0.Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -64,7 +64,7 @@ Partial Public Class frmRiclBilancio
                     While Not RsAbbinamenti.EOF
 
                         RsMatrice = New Recordset
-                        RsMatrice.Open("SELECT * FROM [BilancioEsterno] WHERE [CodAzienda] ='" & FmtSQLPar(DescAzienda) & "' AND [Conto] ='" & Replace(RsAbbinamenti.Fields("ContiEsterno").Value & "", "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                        RsMatrice.Open("SELECT * FROM [BilancioEsterno] WHERE [CodAzienda] ='" & Replace(DescAzienda, "'", "''") & "' AND [Conto] ='" & Replace(RsAbbinamenti.Fields("ContiEsterno").Value & "", "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
                         While Not RsMatrice.EOF
 
@@ -103,9 +103,9 @@ Partial Public Class frmRiclBilancio
                         RsBilancio.Open("SELECT * FROM BilancioJaldarel", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
                         RsBilancio.AddNew()
-                        ' The stored value goes through FmtSQLPar, as the WHERE clauses do, so
-                        ' later lookups and deletes compare like with like.
-                        RsBilancio.Fields("Azienda").Value = FmtSQLPar(DescAzienda)
+                        ' The plain code is stored, as in the index row, so the lookups and deletes,
+                        ' which escape it in their WHERE clauses, find it.
+                        RsBilancio.Fields("Azienda").Value = DescAzienda
                         RsBilancio.Fields("NIndiceBil").Value = Me.udBilancio.Value
                         RsBilancio.Fields("Conto").Value = RsConto.Fields("Conti").Value
                         RsBilancio.Fields("Descrizione").Value = RsConto.Fields("Descrizione").Value
