@@ -954,7 +954,7 @@ Partial Public Class frmRiclBilancio
 
       ' Kill raises an error for a missing file; errori reports it and Resume Next moves on to the
       ' next deletion.
-      Kill(Cartella & "CREAZIP.BAT")
+      Kill(Cartella & "creazip.bat")
       Kill(Cartella & "gzcpio32.exe")
       Kill(Cartella & "s2s.fcp")
       Kill(Cartella & "AbacoApp\movim")
