@@ -99,7 +99,7 @@ Public Module TestSupport
     Public Function OpenForm(Of T As Form)() As T
         Dim found As T = Nothing
         WaitFor(Function()
-                    found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated)
+                    found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated AndAlso Not f.IsDisposed)
                     Return found IsNot Nothing
                 End Function)
         ' A form shown by another thread may still be in its Load.
