@@ -104,7 +104,7 @@ Module basModulo
             ' an extension, or there was a problem launching the program
 
             myProcess.StartInfo.FileName = "rundll32.exe"
-            myProcess.StartInfo.Arguments = "shell32.dll,OpenAs_RunDLL " & ILink
+            myProcess.StartInfo.Arguments = "shell32.dll,OpenAs_RunDLL """ & ILink & """"
             myProcess.Start()
 
         End Try

@@ -77,8 +77,12 @@ Public Class frmBilanci
     
     ''' <summary>
     ''' Runs for every close, including the title-bar button, so Base is released on that path too.
+    ''' The owned forms (Aziende, Creazione Bilancio) close with it, as on Windows.
     ''' </summary>
     Private Sub frmBilanci_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        For Each f As Form In Me.OwnedForms
+            f.Close()
+        Next
         Try
             Base.Close()
             Base.dispose()

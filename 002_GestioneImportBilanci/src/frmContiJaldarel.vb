@@ -451,11 +451,11 @@ EventExitSub:
             txtDato(1).Text = ""
             Me.Cursor = Cursors.WaitCursor
             lstvDatabase.Items.Clear()
-            lstvDatabase.Visible = False
+            lstvDatabase.BeginUpdate()
 
 
-            ' The sorter is detached during the fill so each Add does not re-sort. The list is
-            ' also hidden until the fill ends.
+            ' The sorter is detached during the fill so each Add does not re-sort. The list's
+            ' drawing is also suspended until the fill ends.
             lstvDatabase.ListViewItemSorter = Nothing
             rec.Open("[ContiJaldarel] WHERE [CodStudio]='" & TestoSql(Trim(VB.Left(cmbDato(0).Text, InStr(1, cmbDato(0).Text, "-", CompareMethod.Binary) - 1))) & "' AND [CodPDC]='" & TestoSql(Trim(VB.Left(cmbDato(1).Text, InStr(1, cmbDato(1).Text, "-", CompareMethod.Binary) - 1))) & "' ORDER BY [Conti]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
 
@@ -504,7 +504,7 @@ EventExitSub:
             lstvDatabase.ListViewItemSorter = lvwColumnSorter
 
 
-            lstvDatabase.Visible = True
+            lstvDatabase.EndUpdate()
             Me.Cursor = Cursors.Default
         End If
         Exit Sub

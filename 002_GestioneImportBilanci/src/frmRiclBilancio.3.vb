@@ -34,16 +34,16 @@ Partial Public Class frmRiclBilancio
     On Error GoTo errori
 
     ' Both the extensionless and the .txt names are removed, because a completed run leaves the
-    ' files renamed without extension in CartellaDtb.
-    If VerifyFile(CartellaDtb & "\MOVIM") = True Then
-      Kill(CartellaDtb & "\MOVIM")
+    ' files renamed without extension, in lower case, in CartellaDtb.
+    If VerifyFile(CartellaDtb & "\movim") = True Then
+      Kill(CartellaDtb & "\movim")
     End If
     If VerifyFile(CartellaDtb & "\MOVIM.txt") = True Then
       Kill(CartellaDtb & "\MOVIM.txt")
     End If
 
-    If VerifyFile(CartellaDtb & "\AZIEURO") = True Then
-      Kill(CartellaDtb & "\AZIEURO")
+    If VerifyFile(CartellaDtb & "\azieuro") = True Then
+      Kill(CartellaDtb & "\azieuro")
     End If
     If VerifyFile(CartellaDtb & "\AZIEURO.txt") = True Then
       Kill(CartellaDtb & "\AZIEURO.txt")

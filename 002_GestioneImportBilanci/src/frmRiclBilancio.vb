@@ -97,6 +97,8 @@ Partial Public Class frmRiclBilancio
                     udBilancio.Maximum = 1
                     udBilancio.Value = 1
                 End If
+                ' ValueChanged does not fire when the number is the one already shown.
+                CercaBilancio()
                 rs.Close()
                 rs = Nothing
                 rs = New ADODB.Recordset

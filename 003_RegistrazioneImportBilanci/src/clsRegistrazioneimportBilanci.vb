@@ -118,8 +118,9 @@ Public Class clsRegistrazioneimportBilanci
         Dim DifDate As Long
 
         ' LicenzaCorretta is recomputed only when Uscita is set and StoUscendo is not, and
-        ' otherwise keeps its last value.
-        If Uscita Then
+        ' otherwise keeps its last value. The flag is read once, so the answer is the value tested.
+        FinitoAttivazione = Uscita
+        If FinitoAttivazione Then
             If Not StoUscendo Then
                 LicenzaCorretta = False
                 StringaNumeroLicenza = mLicenza.RecuperaLicenza
@@ -141,7 +142,6 @@ Public Class clsRegistrazioneimportBilanci
                 End If
             End If
         End If
-        FinitoAttivazione = Uscita
     End Function
 
     Public Function PresenzaLicenza() As Boolean

@@ -306,7 +306,7 @@ Public Class AbbinamentiTests
         Ctl(Of Button)(f, "cmdComando0").PerformClick()
         Ctl(Of Button)(f, "cmdComando0").PerformClick()
         Assert.Equal({"B200 - Banca popolare", "F300 - Fornitori", "V400 - Varie"}, lista.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " - " & i.SubItems(1).Text))
-        Ctl(Of Button)(f, "cmdComando1").PerformClick()
+        Assert.Equal({Path.Combine(Cartella, "VerAbbinamenti.txt")}, ApertiCon(Sub() Ctl(Of Button)(f, "cmdComando1").PerformClick()))
         Assert.Equal({"", "", "________________________________", "", "Conti Non Abbinati", "________________________________",
                       "Azienda: AZ1 - Rossi Spa", "Studio: ST1 - Studio Uno", "PDC B.Point: BP1 - Piano B.Point", "PDC Esterno: ES1 - Piano esterno", "",
                       "B200 - Banca popolare", "F300 - Fornitori", "V400 - Varie"}, File.ReadAllLines(Path.Combine(Cartella, "VerAbbinamenti.txt")).Select(Function(l) l.Trim()))

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Runtime.InteropServices
 Imports System.Threading
 Imports GestioneImportBilanci
 
@@ -115,19 +114,6 @@ Public Class AggiornamentiTests
         Assert.Equal(If(salvata = "", 10, 3), Ctl(Of Janus.Windows.EditControls.UITrackBar)(info, "sldPriorita").Value)
     End Sub
 
-    <DllImport("libc")>
-    Private Shared Function dup(fd As Integer) As Integer
-    End Function
-
-    <DllImport("libc")>
-    Private Shared Function dup2(fd As Integer, fd2 As Integer) As Integer
-    End Function
-
-    ' What the shell's "Open with" stand-in says it was asked to open (on the standard error).
-    Private Shared Function Aperti(uscita As String) As String()
-        Return File.ReadAllLines(uscita).Where(Function(l) l.StartsWith("rundll32: open with: ")).Select(Function(l) l.Substring(21)).ToArray()
-    End Function
-
     <Fact>
     Public Sub CollegamentiDelleInformazioniApronoSitoEPosta()
         Dim info = Apri(Of frmAbout)(Avvia(), "Informazioni su .....")
@@ -140,21 +126,7 @@ Public Class AggiornamentiTests
             Dim pulsante = Ctl(Of Button)(info, nome)
             clic.Add(Sub() pulsante.PerformClick())
         Next
-        Dim uscita As String = Path.Combine(Cartella, "shell.txt")
-        Dim salvato As Integer = dup(2)
-        Using f As New FileStream(uscita, FileMode.Create, FileAccess.Write)
-            dup2(f.SafeFileHandle.DangerousGetHandle().ToInt32(), 2)
-        End Using
-        Try
-            For Each azione As Action In clic
-                Dim prima As Integer = Aperti(uscita).Length
-                azione()
-                WaitFor(Function() Aperti(uscita).Length > prima)
-            Next
-        Finally
-            dup2(salvato, 2)
-        End Try
-        Assert.Equal({"http://www.studioalfa.example", "mailto:info@studioalfa.example", "http://www.studioalfa.example", "http://www.studioalfa.example/registrati.aspx"}, Aperti(uscita))
+        Assert.Equal({"http://www.studioalfa.example", "mailto:info@studioalfa.example", "http://www.studioalfa.example", "http://www.studioalfa.example/registrati.aspx"}, ApertiCon(clic.ToArray()))
         Assert.Empty(Messages)
     End Sub
 

@@ -72,8 +72,11 @@ Public Class AvvioTests
     End Sub
 
     <Fact>
-    Public Sub ChiusuraDellaFinestraPrincipaleChiudeLArchivio()
-        Avvia().Close()
+    Public Sub ChiusuraDellaFinestraPrincipaleChiudeLArchivioELeSueFinestre()
+        Dim principale = Avvia()
+        Dim aziende = Apri(Of frmAziende)(principale, "Aziende")
+        principale.Close()
+        Assert.DoesNotContain(aziende, Application.OpenForms.Cast(Of Form)())
         Assert.Throws(Of InvalidOperationException)(Sub() Archivio().Execute("DELETE * FROM [StudiJaldarel]"))
     End Sub
 

@@ -165,6 +165,26 @@ Public Class BilancioTests
         Assert.DoesNotContain(Messages, Function(m) m.StartsWith("Errore"))
     End Sub
 
+    <Fact>
+    Public Sub CambioDiAziendaMostraIlBilancioDelNumeroProposto()
+        Dim principale = Prepara()
+        Crea(principale, True).Close()
+        Dim cn = Archivio()
+        Aggiungi(cn, "Aziende", "ST1", "NUOVA", "Nuova Srl", "NVACF", "09876543210", "PB1", "PE1")
+        cn.Close()
+        Dim f = Apri(Of frmRiclBilancio)(principale, "Creazione Bilancio Per B.Point")
+        Dim aziende = Ctl(Of ComboBox)(f, "cmbAzienda")
+        aziende.SelectedIndex = aziende.FindString(Azienda & " - ")
+        Ctl(Of NumericUpDown)(f, "udBilancio").Value = 1
+        Assert.Equal("Bilancio 2023", Ctl(Of TextBox)(f, "txtBilancio1").Text)
+        ' The new company's next number is 1 too.
+        aziende.SelectedIndex = aziende.FindString("NUOVA - ")
+        Assert.Equal("", Ctl(Of TextBox)(f, "txtBilancio1").Text)
+        Assert.Equal("0,00|0,00|0,00|0,00", Totali(f))
+        Assert.True(Ctl(Of Button)(f, "cmdCreaBilancio").Enabled)
+        Assert.False(Ctl(Of Button)(f, "cmdEliminaBilancio").Enabled)
+    End Sub
+
     ' Widths of the fields of a movim record (schema.ini [MOVIM.txt]).
     Private ReadOnly Larghezze() As Integer = {16, 11, 30, 2, 4, 1, 1, 7, 3, 6, 12, 2, 2, 7, 1, 1, 3, 5, 1, 1, 13, 1, 30, 6, 7, 1, 1, 20}
 
@@ -209,7 +229,7 @@ Public Class BilancioTests
         Assert.True(File.Exists(pacco))
         Assert.False(File.Exists(Path.Combine(temp, "s2s.fcp")))
         Dim dove = Directory.CreateDirectory(Path.Combine(Cartella, "aperto")).FullName
-        Process.Start(New ProcessStartInfo("bash", "-c ""gzip -dc ../s2s.fcp | cpio -i --quiet""") With {.UseShellExecute = False, .WorkingDirectory = dove}).WaitForExit()
+        Process.Start(New ProcessStartInfo("bash", "-c ""gzip -dc ../s2s.fcp | cpio -iu --quiet""") With {.UseShellExecute = False, .WorkingDirectory = dove}).WaitForExit()
         Assert.Equal({"azieuro", "movim"}, Directory.GetFiles(dove).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n))
         Dim movim = File.ReadAllLines(Path.Combine(dove, "movim"))
         Assert.All(movim, Sub(r) Assert.Equal(Larghezze.Sum(), r.Length))
@@ -221,26 +241,27 @@ Public Class BilancioTests
     ' Causali codes: one per type.
     Private ReadOnly Tipi() As String = {"Dare", "Avere", "Dare Cliente", "Avere Cliente", "Dare Fornitore", "Avere Fornitore", "Dare Apertura", "Avere Apertura", "Dare Cliente Apertura", "Avere Cliente Apertura", "Dare Fornitore Apertura", "Avere Fornitore Apertura"}
 
-    ''' <summary>Records: registration, line, account, causale, amount, side.</summary>
+    ''' <summary>Records: registration, line, account, causale, amount, side (of the second export where there are two).</summary>
     <Theory>
-    <InlineData("optExport0", "S", "1|1|101001ZZIMPO|003|135000|D 1|2|999999|002|135000|A 2|1|999999|001|30000|D 2|2|201001ZZIMPO|006|30000|A " &
+    <InlineData("optExport0", Nothing, "S", "1|1|101001ZZIMPO|003|135000|D 1|2|999999|002|135000|A 2|1|999999|001|30000|D 2|2|201001ZZIMPO|006|30000|A " &
         "3|1|601001|001|25000|D 3|2|999999|002|25000|A 4|1|999999|001|130000|D 4|2|701001|002|130000|A")>
-    <InlineData("optExport1", "A", "1|1|101001ZZIMPO|009|10000|D 1|2|999999|008|10000|A 2|1|999999|007|10000|D 2|2|201001ZZIMPO|0012|10000|A " &
+    <InlineData("optExport1", "optExport0", "A", "1|1|101001ZZIMPO|009|10000|D 1|2|999999|008|10000|A 2|1|999999|007|10000|D 2|2|201001ZZIMPO|0012|10000|A " &
         "5|1|101001ZZIMPO|003|155000|D 5|2|999999|002|155000|A 6|1|201001ZZIMPO|005|10000|D 6|2|999999|002|10000|A 7|1|601001|001|25000|D 7|2|999999|002|25000|A " &
         "9|1|999999|001|20000|D 9|2|101001ZZIMPO|004|20000|A 10|1|999999|001|40000|D 10|2|201001ZZIMPO|006|40000|A 12|1|999999|001|130000|D 12|2|701001|002|130000|A")>
-    Public Sub CreaFileMovimentiImpacchettaMovimEAziende(tipo As String, tipoSalvato As String, attesi As String)
+    Public Sub CreaFileMovimentiImpacchettaMovimEAziende(tipo As String, prima As String, tipoSalvato As String, attesi As String)
         Dim principale = Prepara()
         Dim cn = Archivio()
         For i As Integer = 0 To Tipi.Length - 1
             Aggiungi(cn, "CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
         Next
         Dim f = Crea(principale, True)
+        If prima IsNot Nothing Then Esporta(f, prima)
         Dim movim = Esporta(f, tipo)
         Assert.Equal(attesi.Split(" "c), movim.Select(Function(c) String.Join("|", CInt(c(7)), CInt(c(8)), c(10), c(17), CLng(c(20)), c(21))))
         Assert.All(movim, Sub(c) Assert.Equal("RSSMRA80A01H501U|01234567890|Oro Srl|23|2223|P|N|231231|01|01|0000000|0|R|000|0|P||000000||||", String.Join("|", c.Take(7).Concat({c(9), c(11), c(12), c(13), c(14), c(15), c(16), c(18), c(19)}).Concat(c.Skip(22)))))
         Assert.Equal({"9.99.999|23|2223|1.01.001|2.01.001|ZZIMPO|" & tipoSalvato & "|31/12/2023"}, Righe(cn, "Costanti"))
         cn.Close()
-        Assert.Equal({"Elaborazione terminata con successo."}, Messages)
+        Assert.Equal({"Elaborazione terminata con successo."}, Messages.Distinct())
     End Sub
 
     <Fact>

@@ -1,4 +1,6 @@
+Imports System.IO
 Imports System.Reflection
+Imports System.Runtime.InteropServices
 Imports System.Threading
 Imports GestioneImportBilanci
 Imports RegistrazioneImportBilanci
@@ -71,6 +73,38 @@ Public Module Programma
             visita(barra.Items)
         Next
         Return trovate
+    End Function
+
+    <DllImport("libc")>
+    Private Function dup(fd As Integer) As Integer
+    End Function
+
+    <DllImport("libc")>
+    Private Function dup2(fd As Integer, fd2 As Integer) As Integer
+    End Function
+
+    ' What the shell's "Open with" stand-in says it was asked to open (on the standard error).
+    Private Function Aperti(uscita As String) As String()
+        Return File.ReadAllLines(uscita).Where(Function(l) l.StartsWith("rundll32: open with: ")).Select(Function(l) l.Substring(21)).ToArray()
+    End Function
+
+    ''' <summary>Does the actions in turn, each until the shell's "Open with" stand-in has answered; returns what it was asked to open.</summary>
+    Public Function ApertiCon(ParamArray azioni() As Action) As String()
+        Dim uscita As String = Path.Combine(Cartella, "shell.txt")
+        Dim salvato As Integer = dup(2)
+        Using f As New FileStream(uscita, FileMode.Create, FileAccess.Write)
+            dup2(f.SafeFileHandle.DangerousGetHandle().ToInt32(), 2)
+        End Using
+        Try
+            For Each azione As Action In azioni
+                Dim prima As Integer = Aperti(uscita).Length
+                azione()
+                WaitFor(Function() Aperti(uscita).Length > prima)
+            Next
+        Finally
+            dup2(salvato, 2)
+        End Try
+        Return Aperti(uscita)
     End Function
 
     ''' <summary>Chooses the menu command with that caption and returns the form it opens.</summary>
