@@ -27,46 +27,12 @@ Public Class AbbinamentiTests
         Aggiungi("Abbinamenti", "ST1|BP1|1.01.001|ES1|C100", "ST1|BP1|2.01.001|ES1|Z999")
     End Sub
 
-    ' A connection on a database of the data folder.
-    Private Function Archivio(Optional file As String = "archivio.mdb") As ADODB.Connection
-        Dim cn As New ADODB.Connection
-        cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Cartella & "\" & file & ";"
-        cn.Open()
-        Return cn
-    End Function
-
     ' Adds rows to a table of archivio.mdb, each row its fields in column order joined by "|".
     Private Sub Aggiungi(tabella As String, ParamArray righe() As String)
-        Dim cn = Archivio()
-        Dim rs As New ADODB.Recordset
-        rs.Open(tabella, cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         For Each riga In righe
-            rs.AddNew()
-            Dim campi = riga.Split("|"c)
-            For i = 0 To campi.Length - 1
-                rs.Fields(i).Value = campi(i)
-            Next
-            rs.Update()
+            Programma.Aggiungi(tabella, riga.Split("|"c))
         Next
-        rs.Close()
-        cn.Close()
     End Sub
-
-    ' The rows of a table, each its fields joined by "|", sorted.
-    Private Function Righe(tabella As String, Optional file As String = "archivio.mdb") As String()
-        Dim cn = Archivio(file)
-        Dim rs As New ADODB.Recordset
-        Dim lette As New List(Of String)
-        rs.Open(tabella, cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        Do Until rs.EOF
-            lette.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) CStr(rs.Fields(i).Value & ""))))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        cn.Close()
-        lette.Sort(StringComparer.Ordinal)
-        Return lette.ToArray()
-    End Function
 
     Private Function Testi(lista As ListView) As String()
         Return lista.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()

@@ -5,10 +5,6 @@ Imports GestioneImportBilanci
 
 ''' <summary>Start-up, the main window's menus and toolbar, and leaving the program.</summary>
 Public Class AvvioTests
-    Private Function Archivio() As ADODB.Connection
-        Return Modulo("Base")
-    End Function
-
     <Fact>
     Public Sub PrimoAvvioApreLaFinestraPrincipaleConArchivioAperto()
         Dim principale = Avvia()
@@ -16,8 +12,8 @@ Public Class AvvioTests
         Assert.Equal("Gestione Import Bilanci per B.Point", principale.Text)
         Assert.Equal({"File", "Tabelle", "Utilità e controlli", "Gestione bilanci", "?"}, principale.MainMenuStrip.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text.Replace("&", "")).ToArray())
         Assert.Contains(principale.Controls.OfType(Of ToolStrip)(), Function(b) Not TypeOf b Is MenuStrip AndAlso b.Items.Count > 0)
-        Assert.Contains(Cartella & "\Archivio.mdb", Archivio().ConnectionString)
-        Archivio().Execute("DELETE * FROM [StudiJaldarel]")
+        Assert.Contains(Cartella & "\Archivio.mdb", Modulo("Base").ConnectionString)
+        Modulo("Base").Execute("DELETE * FROM [StudiJaldarel]")
         Assert.Single(Application.OpenForms.OfType(Of frmBilanci)())
         Assert.Empty(Messages)
     End Sub
@@ -77,7 +73,7 @@ Public Class AvvioTests
         Dim aziende = Apri(Of frmAziende)(principale, "Aziende")
         principale.Close()
         Assert.DoesNotContain(aziende, Application.OpenForms.Cast(Of Form)())
-        Assert.Throws(Of InvalidOperationException)(Sub() Archivio().Execute("DELETE * FROM [StudiJaldarel]"))
+        Assert.Throws(Of InvalidOperationException)(Sub() Modulo("Base").Execute("DELETE * FROM [StudiJaldarel]"))
     End Sub
 
     ' The program in a process of its own on a new machine, driven with xdotool through the

@@ -10,61 +10,29 @@ Public Class BilancioTests
     ' Company "D'ORO" (a code with an apostrophe) of studio ST1, B.Point chart PB1, external chart PE1.
     Private Const Azienda As String = "D'ORO"
 
-    Private Function Archivio(Optional file As String = "archivio.mdb") As ADODB.Connection
-        Dim cn As New ADODB.Connection
-        cn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Cartella & "\" & file & ";")
-        Return cn
-    End Function
-
-    Private Sub Aggiungi(cn As ADODB.Connection, tabella As String, ParamArray valori() As Object)
-        Dim rs As New ADODB.Recordset
-        rs.Open(tabella, cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
-        rs.AddNew()
-        For i As Integer = 0 To valori.Length - 1
-            rs.Fields(i).Value = valori(i)
-        Next
-        rs.Update()
-        rs.Close()
-    End Sub
-
-    ''' <summary>Each row of the table as its fields joined by "|".</summary>
-    Private Function Righe(cn As ADODB.Connection, tabella As String) As List(Of String)
-        Dim rs As New ADODB.Recordset
-        Dim elenco As New List(Of String)
-        rs.Open(tabella, cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdTable)
-        Do Until rs.EOF
-            elenco.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) CStr(If(IsDBNull(rs.Fields(i).Value), "", rs.Fields(i).Value)))))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return elenco
-    End Function
-
     ''' <summary>
     ''' The program started on a new machine with a company, its charts and an imported external
     ''' balance paired onto four sottoconti (1.01.001 from two accounts; 1.02.001 unpaired).
     ''' </summary>
     Private Function Prepara() As frmBilanci
         Dim principale = Avvia()
-        Dim cn = Archivio()
-        Aggiungi(cn, "StudiJaldarel", "ST1", "Studio Uno")
-        Aggiungi(cn, "PDCJaldarel", "PB1", "Piano B.Point")
-        Aggiungi(cn, "PDCEsterno", "PE1", "Piano esterno")
-        Aggiungi(cn, "Aziende", "ST1", Azienda, "Oro Srl", "RSSMRA80A01H501U", "01234567890", "PB1", "PE1")
+        Aggiungi("StudiJaldarel", "ST1", "Studio Uno")
+        Aggiungi("PDCJaldarel", "PB1", "Piano B.Point")
+        Aggiungi("PDCEsterno", "PE1", "Piano esterno")
+        Aggiungi("Aziende", "ST1", Azienda, "Oro Srl", "RSSMRA80A01H501U", "01234567890", "PB1", "PE1")
         For Each m In {"1 Attività", "2 Passività", "6 Costi", "7 Ricavi"}
-            Aggiungi(cn, "ContiJaldarelM", "ST1", "PB1", m.Substring(0, 1), m.Substring(2))
-            Aggiungi(cn, "ContiJaldarelC", "ST1", "PB1", m.Substring(0, 1) & ".01", m.Substring(2))
+            Aggiungi("ContiJaldarelM", "ST1", "PB1", m.Substring(0, 1), m.Substring(2))
+            Aggiungi("ContiJaldarelC", "ST1", "PB1", m.Substring(0, 1) & ".01", m.Substring(2))
         Next
         For Each s In {"1.01.001 Crediti v/clienti P", "1.02.001 Banca P", "2.01.001 Debiti v/fornitori P", "6.01.001 Costi E", "7.01.001 Ricavi E"}
-            Aggiungi(cn, "ContiJaldarel", "ST1", "PB1", s.Substring(0, 8), s.Substring(9, s.Length - 11), s.Substring(s.Length - 1))
+            Aggiungi("ContiJaldarel", "ST1", "PB1", s.Substring(0, 8), s.Substring(9, s.Length - 11), s.Substring(s.Length - 1))
         Next
         For Each e In {"C01 1.01.001 100 1500 200", "C02 1.01.001 0 50 0", "D01 2.01.001 -100 100 400", "K01 6.01.001 0 250 0", "R01 7.01.001 0 0 1300"}
             Dim v = e.Split(" "c)
-            Aggiungi(cn, "ContiEsterno", "PE1", v(0), "Conto " & v(0))
-            Aggiungi(cn, "Abbinamenti", "ST1", "PB1", v(1), "PE1", v(0))
-            Aggiungi(cn, "BilancioEsterno", Azienda, v(0), "Conto " & v(0), CDbl(v(2)), CDbl(v(3)), CDbl(v(4)))
+            Aggiungi("ContiEsterno", "PE1", v(0), "Conto " & v(0))
+            Aggiungi("Abbinamenti", "ST1", "PB1", v(1), "PE1", v(0))
+            Aggiungi("BilancioEsterno", Azienda, v(0), "Conto " & v(0), CDbl(v(2)), CDbl(v(3)), CDbl(v(4)))
         Next
-        cn.Close()
         Return principale
     End Function
 
@@ -110,11 +78,9 @@ Public Class BilancioTests
         Ctl(Of Button)(f, "cmdCreaBilancio").PerformClick()
         Assert.Equal({"Campo obbligatorio"}, Messages)
         Crea(principale, progressivi, f)
-        Dim cn = Archivio()
-        Assert.Equal({Azienda & "|1|Bilancio 2023"}, Righe(cn, "BilancioJaldarelIndice"))
-        Assert.Equal({"1.01.001", "2.01.001", "6.01.001", "7.01.001"}, Righe(cn, "BilancioJaldarel").Select(Function(r) r.Split("|"c)(2)))
-        Assert.All(Righe(cn, "BilancioJaldarel"), Sub(r) Assert.StartsWith(Azienda & "|1|", r))
-        cn.Close()
+        Assert.Equal({Azienda & "|1|Bilancio 2023"}, Righe("BilancioJaldarelIndice"))
+        Assert.Equal({"1.01.001", "2.01.001", "6.01.001", "7.01.001"}, Righe("BilancioJaldarel").Select(Function(r) r.Split("|"c)(2)))
+        Assert.All(Righe("BilancioJaldarel"), Sub(r) Assert.StartsWith(Azienda & "|1|", r))
         Dim voci = Lista(f, "lstvDatabase")
         Assert.Equal(primaRiga, voci(0))
         Assert.Equal({"-300,00", "250,00", "-1.300,00"}, voci.Skip(1).Select(Function(r) r.Split("|"c)(5)))
@@ -150,18 +116,16 @@ Public Class BilancioTests
         Assert.Equal("6.01.001", conto)
         Assert.Equal("6.01.001|Costi|0,00|0,00|0,00|300,00", Lista(f, "lstvDatabase")(2))
         Assert.Equal("0,00|0,00|0,00|50,00", Totali(f))
-        Dim cn = Archivio()
-        Assert.Contains(Azienda & "|1|6.01.001|Costi|0|0|0|300", Righe(cn, "BilancioJaldarel"))
+        Assert.Contains(Azienda & "|1|6.01.001|Costi|0|0|0|300", Righe("BilancioJaldarel"))
         Ctl(Of Button)(f, "cmdRisultato").PerformClick()
         Assert.Equal("C'è una incongruenza tra sezione Patrimoniale (1.050) ed Economica (-1.000)", Messages.Last())
 
         Answer(DialogResult.Yes)
         Ctl(Of Button)(f, "cmdEliminaBilancio").PerformClick()
         Assert.Equal("Confermi l'eliminazione del bilancio?", Messages.Last())
-        Assert.Empty(Righe(cn, "BilancioJaldarel"))
-        Assert.Empty(Righe(cn, "BilancioJaldarelIndice"))
+        Assert.Empty(Righe("BilancioJaldarel"))
+        Assert.Empty(Righe("BilancioJaldarelIndice"))
         Assert.Empty(Lista(f, "lstvDatabase"))
-        cn.Close()
         Assert.DoesNotContain(Messages, Function(m) m.StartsWith("Errore"))
     End Sub
 
@@ -169,9 +133,7 @@ Public Class BilancioTests
     Public Sub CambioDiAziendaMostraIlBilancioDelNumeroProposto()
         Dim principale = Prepara()
         Crea(principale, True).Close()
-        Dim cn = Archivio()
-        Aggiungi(cn, "Aziende", "ST1", "NUOVA", "Nuova Srl", "NVACF", "09876543210", "PB1", "PE1")
-        cn.Close()
+        Aggiungi("Aziende", "ST1", "NUOVA", "Nuova Srl", "NVACF", "09876543210", "PB1", "PE1")
         Dim f = Apri(Of frmRiclBilancio)(principale, "Creazione Bilancio Per B.Point")
         Dim aziende = Ctl(Of ComboBox)(f, "cmbAzienda")
         aziende.SelectedIndex = aziende.FindString(Azienda & " - ")
@@ -250,28 +212,24 @@ Public Class BilancioTests
         "9|1|999999|001|20000|D 9|2|101001ZZIMPO|004|20000|A 10|1|999999|001|40000|D 10|2|201001ZZIMPO|006|40000|A 12|1|999999|001|130000|D 12|2|701001|002|130000|A")>
     Public Sub CreaFileMovimentiImpacchettaMovimEAziende(tipo As String, prima As String, tipoSalvato As String, attesi As String)
         Dim principale = Prepara()
-        Dim cn = Archivio()
         For i As Integer = 0 To Tipi.Length - 1
-            Aggiungi(cn, "CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
+            Aggiungi("CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
         Next
         Dim f = Crea(principale, True)
         If prima IsNot Nothing Then Esporta(f, prima)
         Dim movim = Esporta(f, tipo)
         Assert.Equal(attesi.Split(" "c), movim.Select(Function(c) String.Join("|", CInt(c(7)), CInt(c(8)), c(10), c(17), CLng(c(20)), c(21))))
         Assert.All(movim, Sub(c) Assert.Equal("RSSMRA80A01H501U|01234567890|Oro Srl|23|2223|P|N|231231|01|01|0000000|0|R|000|0|P||000000||||", String.Join("|", c.Take(7).Concat({c(9), c(11), c(12), c(13), c(14), c(15), c(16), c(18), c(19)}).Concat(c.Skip(22)))))
-        Assert.Equal({"9.99.999|23|2223|1.01.001|2.01.001|ZZIMPO|" & tipoSalvato & "|31/12/2023"}, Righe(cn, "Costanti"))
-        cn.Close()
+        Assert.Equal({"9.99.999|23|2223|1.01.001|2.01.001|ZZIMPO|" & tipoSalvato & "|31/12/2023"}, Righe("Costanti"))
         Assert.Equal({"Elaborazione terminata con successo."}, Messages.Distinct())
     End Sub
 
     <Fact>
     Public Sub CreaFileSenzaLaCausaleDelTipoSiInterrompe()
         Dim principale = Prepara()
-        Dim cn = Archivio()
         For Each t In Tipi.Where(Function(x) x <> "Avere Fornitore")
-            Aggiungi(cn, "CausaliJaldarel", "1", "Causale", t)
+            Aggiungi("CausaliJaldarel", "1", "Causale", t)
         Next
-        cn.Close()
         Dim f = Crea(principale, False)
         Poi(Function(x) TypeOf x Is frmCreaFileMovimentiBPoint,
             Sub(d)
@@ -292,12 +250,10 @@ Public Class BilancioTests
     <Fact>
     Public Sub StampaBilancioPerAbbinamenti()
         Dim principale = Prepara()
-        Dim cn = Archivio()
-        Aggiungi(cn, "BilancioJaldarelIndice", Azienda, 1, "Bilancio 2023")
+        Aggiungi("BilancioJaldarelIndice", Azienda, 1, "Bilancio 2023")
         For Each r In {"1.01.001 1350", "2.01.001 -300", "6.01.001 250", "7.01.001 -1300"}
-            Aggiungi(cn, "BilancioJaldarel", Azienda, 1, r.Substring(0, 8), "Conto", 0, 0, 0, CDbl(r.Substring(9)))
+            Aggiungi("BilancioJaldarel", Azienda, 1, r.Substring(0, 8), "Conto", 0, 0, 0, CDbl(r.Substring(9)))
         Next
-        cn.Close()
         Dim f = Apri(Of frmStampaBilancio)(principale, "Stampa Bilancio per abbinamenti")
         Dim stampa = Ctl(Of Button)(f, "cmdComando0")
         Assert.False(stampa.Enabled)
@@ -312,14 +268,12 @@ Public Class BilancioTests
         Assert.Equal({"stAziende", "stContiJaldarelM", "stContiJaldarelC", "stContiJaldarelS", "stContiEsterno", "stAbbinamenti", "stBilancio"}, schede.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text))
         schede.SelectedIndex = 6
         WaitFor(Function() schede.TabPages(6).Controls.OfType(Of DataGridView)().First().Rows.Count = 5)
-        Dim st = Archivio("StArchivio.mdb")
-        Assert.Equal({"ST1|Studio Uno|" & Azienda & "|Oro Srl|PB1|Piano B.Point|PE1|Piano esterno"}, Righe(st, "stAziende"))
-        Assert.Equal({"1|Attività", "2|Passività", "6|Costi", "7|Ricavi"}, Righe(st, "stContiJaldarelM"))
-        Assert.Contains("1|01|001|Crediti v/clienti|P", Righe(st, "stContiJaldarelS"))
-        Assert.Equal(5, Righe(st, "stContiEsterno").Count)
+        Assert.Equal({"ST1|Studio Uno|" & Azienda & "|Oro Srl|PB1|Piano B.Point|PE1|Piano esterno"}, Righe("stAziende", "StArchivio.mdb"))
+        Assert.Equal({"1|Attività", "2|Passività", "6|Costi", "7|Ricavi"}, Righe("stContiJaldarelM", "StArchivio.mdb"))
+        Assert.Contains("1|01|001|Crediti v/clienti|P", Righe("stContiJaldarelS", "StArchivio.mdb"))
+        Assert.Equal(5, Righe("stContiEsterno", "StArchivio.mdb").Count)
         Assert.Equal({"Bilancio 2023|1|01|001|1350|C01|1400", "Bilancio 2023|1|01|001|1350|C02|50", "Bilancio 2023|2|01|001|-300|D01|-400",
-                      "Bilancio 2023|6|01|001|250|K01|250", "Bilancio 2023|7|01|001|-1300|R01|-1300"}, Righe(st, "stBilancio"))
-        st.Close()
+                      "Bilancio 2023|6|01|001|250|K01|250", "Bilancio 2023|7|01|001|-1300|R01|-1300"}, Righe("stBilancio", "StArchivio.mdb"))
         Assert.Empty(Messages)
     End Sub
 End Class

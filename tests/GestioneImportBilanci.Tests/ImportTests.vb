@@ -69,31 +69,6 @@ Public Class ImportTests
         bottone.PerformClick()
     End Sub
 
-    Private Sub Aggiungi(tabella As String, ParamArray valori() As Object)
-        Dim rs As New ADODB.Recordset
-        rs.Open(tabella, Modulo("Base"), ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i As Integer = 0 To valori.Length - 1
-            rs.Fields(i).Value = valori(i)
-        Next
-        rs.Update()
-        rs.Close()
-    End Sub
-
-    ' Every row of the table, its fields joined by "|", sorted.
-    Private Function Contenuto(tabella As String) As String()
-        Dim rs As New ADODB.Recordset
-        Dim trovate As New List(Of String)
-        rs.Open("SELECT * FROM [" & tabella & "]", Modulo("Base"), ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        Do While Not rs.EOF
-            trovate.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) If(IsDBNull(rs.Fields(i).Value), "", CStr(rs.Fields(i).Value)))))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        trovate.Sort(StringComparer.Ordinal)
-        Return trovate.ToArray()
-    End Function
-
     Private Function Scrivi(nome As String, ParamArray linee() As String) As String
         Dim percorso As String = Path.Combine(Cartella, nome)
         File.WriteAllText(percorso, String.Join(vbCrLf, linee) & vbCrLf, Ansi)
@@ -144,12 +119,12 @@ Public Class ImportTests
         ImportaFile(importa, Piano)
 
         Assert.Equal({"Importazione terminata con successo."}, Messages)
-        Assert.Equal({"S01|P01|1|ATTIVITÀ"}, Contenuto("ContiJaldarelM"))
-        Assert.Equal({"S01|P01|1.05|IMMOBILIZZAZIONI"}, Contenuto("ContiJaldarelC"))
+        Assert.Equal({"S01|P01|1|ATTIVITÀ"}, Righe("ContiJaldarelM"))
+        Assert.Equal({"S01|P01|1.05|IMMOBILIZZAZIONI"}, Righe("ContiJaldarelC"))
         Assert.Equal({"S01|P01|0.01.001|CONTO D'ORDINE|O",
                       "S01|P01|1.05.010|TERRENI|P",
                       "S01|P01|1.05.020|FABBRICATI CIVILI E INDUSTRIALI DI PROPRIETÀ DELLA|P",
-                      "S01|P01|8.10.001|RICAVI DI VENDITA|E"}, Contenuto("ContiJaldarel"))
+                      "S01|P01|8.10.001|RICAVI DI VENDITA|E"}, Righe("ContiJaldarel"))
         Assert.Equal(File.ReadAllBytes(Path.Combine(Cartella, "pdc-bpoint.txt")), File.ReadAllBytes(Path.Combine(Cartella, "PDC.txt")))
         Dim barra = Ctl(Of ProgressBar)(importa, "pgbTempo")
         Assert.Equal({Piano.Length + 1, 0}, {barra.Maximum, barra.Value})
@@ -165,9 +140,9 @@ Public Class ImportTests
         ImportaFile(importa, {"     1. ATTIVO", "     1.    05. IMMOBILIZZI", "     1.    05.    010. NUOVI TERRENI", "     1.    05.    030. IMPIANTI"})
 
         Assert.Equal({"Importazione terminata con successo.", "Importazione terminata con successo."}, Messages)
-        Assert.Equal({"S01|P01|1|" & If(aggiorna, "ATTIVO", "ATTIVITÀ")}, Contenuto("ContiJaldarelM"))
-        Assert.Equal({"S01|P01|1.05|" & If(aggiorna, "IMMOBILIZZI", "IMMOBILIZZAZIONI")}, Contenuto("ContiJaldarelC"))
-        Dim sottoconti = Contenuto("ContiJaldarel")
+        Assert.Equal({"S01|P01|1|" & If(aggiorna, "ATTIVO", "ATTIVITÀ")}, Righe("ContiJaldarelM"))
+        Assert.Equal({"S01|P01|1.05|" & If(aggiorna, "IMMOBILIZZI", "IMMOBILIZZAZIONI")}, Righe("ContiJaldarelC"))
+        Dim sottoconti = Righe("ContiJaldarel")
         Assert.Equal(5, sottoconti.Length)
         Assert.Contains("S01|P01|1.05.010|" & If(aggiorna, "NUOVI TERRENI", "TERRENI") & "|P", sottoconti)
         Assert.Contains("S01|P01|1.05.030|IMPIANTI|P", sottoconti)
@@ -177,7 +152,7 @@ Public Class ImportTests
     Public Sub FileSenzaRigheRiconosciuteNonImportaNulla()
         ApriImport({"1;ATTIVITA", "1.05.010 TERRENI"})
         Assert.Equal({"Importazione non riuscita correttamente verificare che il file di import sia corretto."}, Messages)
-        Assert.Empty(Contenuto("ContiJaldarelM").Concat(Contenuto("ContiJaldarelC")).Concat(Contenuto("ContiJaldarel")))
+        Assert.Empty(Righe("ContiJaldarelM").Concat(Righe("ContiJaldarelC")).Concat(Righe("ContiJaldarel")))
     End Sub
 
     ' ---------------- Import Bilanci Esterni ----------------
@@ -218,8 +193,8 @@ Public Class ImportTests
 
         Assert.Equal({"Esempio:" & vbCr & "Conto: 1010; " & vbCr & "Descrizione: Cassa; " & vbCr & "Apertura: 1000,5; " & vbCr & "Dare: 250,25; " & vbCr & "Avere: 100; " & vbCr & vbCr & "Continuo l'importazione?",
                       "Importazione terminata. N. righe di bilancio importate: 4", "Import Terminato."}, Messages)
-        Assert.Equal({"AZ1|1010|Cassa|1000,5|250,25|100", "AZ1|2010|Fornitori|0|0|1500,75", "AZ1|4010|Ricavi|0|0|300", "AZ2|1010|Cassa Beta|0|7|0"}, Contenuto("BilancioEsterno"))
-        Assert.Equal({"E01|1010|Cassa", "E01|2010|Fornitori", "E01|4010|Ricavi"}, Contenuto("ContiEsterno"))
+        Assert.Equal({"AZ1|1010|Cassa|1000,5|250,25|100", "AZ1|2010|Fornitori|0|0|1500,75", "AZ1|4010|Ricavi|0|0|300", "AZ2|1010|Cassa Beta|0|7|0"}, Righe("BilancioEsterno"))
+        Assert.Equal({"E01|1010|Cassa", "E01|2010|Fornitori", "E01|4010|Ricavi"}, Righe("ContiEsterno"))
         Assert.True(bilancio.Visible And bilancio.Enabled)
         Assert.Equal(File.ReadAllBytes(scelto), File.ReadAllBytes(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Templates), "bilancio.csv")))
     End Sub
@@ -233,7 +208,7 @@ Public Class ImportTests
 
         Assert.StartsWith("Errore: ", Messages(0))
         Assert.Equal({"Importazione terminata. N. righe di bilancio importate: 2", "Import Terminato."}, Messages.Skip(1))
-        Assert.Equal({"AZ1|1010|Cassa||0|0", "AZ1|2010|Banca|5|0|0", "AZ2|1010|Cassa Beta|0|7|0"}, Contenuto("BilancioEsterno"))
+        Assert.Equal({"AZ1|1010|Cassa||0|0", "AZ1|2010|Banca|5|0|0", "AZ2|1010|Cassa Beta|0|7|0"}, Righe("BilancioEsterno"))
         Assert.Contains("Importa Bilancio CSV", File.ReadAllText(Path.Combine(Cartella, "GestioneIB.txt")))
     End Sub
 
@@ -249,8 +224,8 @@ Public Class ImportTests
         Assert.Equal("L'importazione non è andata a buon fine o è stata interrotta.", Messages.Last())
         Assert.Equal(If(annullaLaScelta, 1, 3), Messages.Count)
         Assert.True(bilancio.IsDisposed)
-        Assert.Equal(BilanciPrima, Contenuto("BilancioEsterno"))
-        Assert.Equal({"E01|1010|Vecchia cassa"}, Contenuto("ContiEsterno"))
+        Assert.Equal(BilanciPrima, Righe("BilancioEsterno"))
+        Assert.Equal({"E01|1010|Vecchia cassa"}, Righe("ContiEsterno"))
     End Sub
 
     <Fact>
@@ -264,6 +239,6 @@ Public Class ImportTests
         Ctl(Of Button)(bilancio, "cmdComando1").PerformClick()
 
         Assert.Equal({"Creazione file ultimata.", "Importazione terminata. N. righe di bilancio importate: 0", "Import Terminato."}, Messages)
-        Assert.Equal(BilanciPrima, Contenuto("BilancioEsterno"))
+        Assert.Equal(BilanciPrima, Righe("BilancioEsterno"))
     End Sub
 End Class

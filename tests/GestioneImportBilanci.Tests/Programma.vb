@@ -107,6 +107,43 @@ Public Module Programma
         Return Aperti(uscita)
     End Function
 
+    ''' <summary>A new connection on a database of the data folder.</summary>
+    Public Function Archivio(Optional file As String = "archivio.mdb") As ADODB.Connection
+        Dim cn As New ADODB.Connection
+        cn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Cartella & "\" & file & ";")
+        Return cn
+    End Function
+
+    ''' <summary>Adds one row to a table of archivio.mdb, its values in column order.</summary>
+    Public Sub Aggiungi(tabella As String, ParamArray valori() As Object)
+        Dim cn = Archivio()
+        Dim rs As New ADODB.Recordset
+        rs.Open(tabella, cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
+        rs.AddNew()
+        For i As Integer = 0 To valori.Length - 1
+            rs.Fields(i).Value = valori(i)
+        Next
+        rs.Update()
+        rs.Close()
+        cn.Close()
+    End Sub
+
+    ''' <summary>Every row of a table of the data folder as its fields joined by "|" (NULL as empty), sorted.</summary>
+    Public Function Righe(tabella As String, Optional file As String = "archivio.mdb") As String()
+        Dim cn = Archivio(file)
+        Dim rs As New ADODB.Recordset
+        Dim lette As New List(Of String)
+        rs.Open(tabella, cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdTable)
+        Do Until rs.EOF
+            lette.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) If(IsDBNull(rs.Fields(i).Value), "", CStr(rs.Fields(i).Value)))))
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        cn.Close()
+        lette.Sort(StringComparer.Ordinal)
+        Return lette.ToArray()
+    End Function
+
     ''' <summary>Chooses the menu command with that caption and returns the form it opens.</summary>
     Public Function Apri(Of T As Form)(principale As Form, voce As String) As T
         Voci(principale, voce).OfType(Of ToolStripMenuItem)().First().PerformClick()

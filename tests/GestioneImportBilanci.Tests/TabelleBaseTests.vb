@@ -14,46 +14,9 @@ Partial Public Class TabelleBaseTests
     Private Function Avvio(ParamArray righe()() As String) As frmBilanci
         Dim principale = Avvia()
         For Each riga In righe
-            Inserisci(riga(0), riga.Skip(1).ToArray())
+            Aggiungi(riga(0), riga.Skip(1).ToArray())
         Next
         Return principale
-    End Function
-
-    Private Function Archivio() As ADODB.Connection
-        Dim cn As New ADODB.Connection
-        cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Cartella & "\archivio.mdb;"
-        cn.Open()
-        Return cn
-    End Function
-
-    ' Adds one row to the table, its values in column order.
-    Private Sub Inserisci(tabella As String, valori() As String)
-        Dim cn = Archivio()
-        Dim rs As New ADODB.Recordset
-        rs.Open("[" & tabella & "]", cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i = 0 To valori.Length - 1
-            rs.Fields(i).Value = valori(i)
-        Next
-        rs.Update()
-        rs.Close()
-        cn.Close()
-    End Sub
-
-    ' Every row of the table as its columns joined by "|" (NULL as empty), sorted.
-    Private Function Righe(tabella As String) As String()
-        Dim cn = Archivio()
-        Dim rs As New ADODB.Recordset
-        Dim lette As New List(Of String)
-        rs.Open("[" & tabella & "]", cn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        Do Until rs.EOF
-            lette.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) If(IsDBNull(rs.Fields(i).Value), "", CStr(rs.Fields(i).Value)))))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        cn.Close()
-        lette.Sort(StringComparer.Ordinal)
-        Return lette.ToArray()
     End Function
 
     ' The control named prefix_n, _prefix_n or prefixn (the forms name their arrays all three ways).
