@@ -1,7 +1,6 @@
 Imports System.Data
 Imports System.IO
 Imports System.Reflection
-Imports System.Threading
 Imports GestioneImportBilanci
 Imports Janus.Windows.GridEX
 
@@ -73,30 +72,15 @@ Public Class AbbinamentiTests
         Return indice
     End Function
 
-    ' Does on the modal dialog of type T (the one chosen), once shown, what the user would; run before the click that opens it.
-    Private Sub Dialogo(Of T As Form)(azione As Action(Of T), Optional quale As Func(Of T, Boolean) = Nothing)
-        Dim dialogo As New Thread(Sub()
-                                      Dim trovato As T = Nothing
-                                      Do Until trovato IsNot Nothing
-                                          Thread.Sleep(50)
-                                          Try
-                                              trovato = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(d) d.Visible AndAlso (quale Is Nothing OrElse quale(d)))
-                                          Catch ex As InvalidOperationException
-                                          End Try
-                                      Loop
-                                      OnUi(trovato, Sub() azione(trovato))
-                                  End Sub) With {.IsBackground = True}
-        dialogo.Start()
-    End Sub
-
     ' Answers the next save dialog with this file name.
     Private Sub SalvaCome(nome As String)
         Dim campo = Function(d As Object, n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
-        Dialogo(Of Form)(Sub(d)
-                             Dim dialogo = d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
-                             CType(campo(dialogo, "fileNameComboBox"), ComboBox).Text = nome
-                             CType(campo(dialogo, "openSaveButton"), Button).PerformClick()
-                         End Sub, Function(d) d.GetType().Name = "DialogForm")
+        Poi(Function(d) d.GetType().Name = "DialogForm",
+            Sub(d)
+                Dim dialogo = d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
+                CType(campo(dialogo, "fileNameComboBox"), ComboBox).Text = nome
+                CType(campo(dialogo, "openSaveButton"), Button).PerformClick()
+            End Sub)
     End Sub
 
     ' What the print preview shows: per table of the report, its rows (fields joined by "|", sorted).
@@ -110,13 +94,14 @@ Public Class AbbinamentiTests
     ' Adds an account through the button's frmMCS; when it is not taken, leaves the dialog with Annulla.
     Private Sub Conto(tipo As String, codice As String, descrizione As String, Optional sezione As String = "", Optional preso As Boolean = True)
         Dim f = OpenForm(Of frmAbbinamentiNew)()
-        Dialogo(Of frmMCS)(Sub(d)
-                               Ctl(Of TextBox)(d, "_txtDato_0").Text = codice
-                               Ctl(Of TextBox)(d, "_txtDato_1").Text = descrizione
-                               Ctl(Of ComboBox)(d, "cmbSezione").Text = sezione
-                               Ctl(Of Button)(d, "cmdOk").PerformClick()
-                               If Not preso Then Ctl(Of Button)(d, "cmdAnnulla").PerformClick()
-                           End Sub)
+        Poi(Function(d) TypeOf d Is frmMCS,
+            Sub(d)
+                Ctl(Of TextBox)(d, "_txtDato_0").Text = codice
+                Ctl(Of TextBox)(d, "_txtDato_1").Text = descrizione
+                Ctl(Of ComboBox)(d, "cmbSezione").Text = sezione
+                Ctl(Of Button)(d, "cmdOk").PerformClick()
+                If Not preso Then Ctl(Of Button)(d, "cmdAnnulla").PerformClick()
+            End Sub)
         Ctl(Of Button)(f, tipo).PerformClick()
     End Sub
 

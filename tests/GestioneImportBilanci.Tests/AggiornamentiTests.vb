@@ -68,24 +68,11 @@ Public Class AggiornamentiTests
 
     ' What the user does in the InputBox that asks for the key: types it and presses OK.
     Private Shared Sub RispondiChiave(chiave As String)
-        Dim risposta As New Thread(Sub()
-                                       Do
-                                           Thread.Sleep(50)
-                                           Dim box As Form = Nothing
-                                           Try
-                                               box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType() Is GetType(Form) AndAlso f.Visible AndAlso f.Text = "Priorità aggiornamenti")
-                                           Catch ex As InvalidOperationException
-                                           End Try
-                                           If box IsNot Nothing Then
-                                               OnUi(box, Sub()
-                                                             box.Controls.OfType(Of TextBox)().Single().Text = chiave
-                                                             box.Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
-                                                         End Sub)
-                                               Exit Do
-                                           End If
-                                       Loop
-                                   End Sub) With {.IsBackground = True}
-        risposta.Start()
+        Poi(Function(f) f.GetType() Is GetType(Form) AndAlso f.Text = "Priorità aggiornamenti",
+            Sub(box)
+                box.Controls.OfType(Of TextBox)().Single().Text = chiave
+                box.Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
+            End Sub)
     End Sub
 
     <Theory>

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Threading
 Imports GestioneImportBilanci
 
 ''' <summary>
@@ -52,22 +51,6 @@ Public Class BilancioTests
     Private Function Totali(f As Form) As String
         Return String.Join("|", Enumerable.Range(0, 4).Select(Function(i) Ctl(Of Label)(f, "lblSbilancio" & i).Text))
     End Function
-
-    ''' <summary>Once a form that meets the condition shows (a modal one too), the user does the action on it.</summary>
-    Private Sub Poi(condizione As Func(Of Form, Boolean), azione As Action(Of Form))
-        Dim utente As New Thread(Sub()
-                                     Dim f As Form = Nothing
-                                     Do While f Is Nothing
-                                         Thread.Sleep(50)
-                                         Try
-                                             f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso condizione(x))
-                                         Catch ex As InvalidOperationException
-                                         End Try
-                                     Loop
-                                     OnUi(f, Sub() azione(f))
-                                 End Sub) With {.IsBackground = True}
-        utente.Start()
-    End Sub
 
     <Theory>
     <InlineData(False, "1.01.001|Crediti v/clienti|0,00|0,00|0,00|1.350,00", "0,00|0,00|0,00|0,00")>

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Reflection
 Imports System.Text
-Imports System.Threading
 Imports GestioneImportBilanci
 
 ''' <summary>
@@ -11,40 +10,20 @@ Imports GestioneImportBilanci
 Public Class ImportTests
     Private Shared ReadOnly Ansi As Encoding = Encoding.GetEncoding(1252)
 
-    ' Once a form that meets the condition shows (a modal dialog the form under test opens), the
-    ' user's action runs on its thread.
-    Private Sub AllApertura(condizione As Func(Of Form, Boolean), azione As Action(Of Form))
-        Dim attesa As New Thread(Sub()
-                                     Dim limite As Date = Now.AddSeconds(30)
-                                     Do While Now < limite
-                                         Thread.Sleep(50)
-                                         Try
-                                             Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso condizione(x))
-                                             If f IsNot Nothing Then
-                                                 f.BeginInvoke(New MethodInvoker(Sub() azione(f)))
-                                                 Exit Do
-                                             End If
-                                         Catch ex As InvalidOperationException
-                                         End Try
-                                     Loop
-                                 End Sub) With {.IsBackground = True}
-        attesa.Start()
-    End Sub
-
     ' The file dialog (Mono's own form): the user types the path in the name box and confirms, or cancels (Nothing).
     Private Sub Scegli(percorso As String)
         Dim privato As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim proprietario As FieldInfo = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic).GetField("owner", privato)
-        AllApertura(Function(f) proprietario.DeclaringType Is f.GetType() AndAlso TypeOf proprietario.GetValue(f) Is FileDialog,
-                    Sub(f)
-                        Dim dialogo As Object = proprietario.GetValue(f)
-                        If percorso Is Nothing Then
-                            CType(GetType(FileDialog).GetField("cancelButton", privato).GetValue(dialogo), Button).PerformClick()
-                        Else
-                            CType(GetType(FileDialog).GetField("fileNameComboBox", privato).GetValue(dialogo), ComboBox).Text = percorso
-                            CType(GetType(FileDialog).GetField("openSaveButton", privato).GetValue(dialogo), Button).PerformClick()
-                        End If
-                    End Sub)
+        Poi(Function(f) proprietario.DeclaringType Is f.GetType() AndAlso TypeOf proprietario.GetValue(f) Is FileDialog,
+            Sub(f)
+                Dim dialogo As Object = proprietario.GetValue(f)
+                If percorso Is Nothing Then
+                    CType(GetType(FileDialog).GetField("cancelButton", privato).GetValue(dialogo), Button).PerformClick()
+                Else
+                    CType(GetType(FileDialog).GetField("fileNameComboBox", privato).GetValue(dialogo), ComboBox).Text = percorso
+                    CType(GetType(FileDialog).GetField("openSaveButton", privato).GetValue(dialogo), Button).PerformClick()
+                End If
+            End Sub)
     End Sub
 
     ' Keys typed into a box: each goes through the form's KeyPress handling, then into the box.
@@ -59,13 +38,13 @@ Public Class ImportTests
 
     ' "Nuovo" opens the studio or chart form as a dialog: the user enters one row, saves it and leaves.
     Private Sub Nuovo(Of T As Form)(bottone As Button, codice As String, descrizione As String)
-        AllApertura(Function(f) TypeOf f Is T,
-                    Sub(f)
-                        Digita(Ctl(Of TextBox)(f, "_txtDato_0"), codice)
-                        Digita(Ctl(Of TextBox)(f, "_txtDato_1"), descrizione)
-                        Ctl(Of Button)(f, "cmdComando2").PerformClick()
-                        Ctl(Of Button)(f, "cmdComando4").PerformClick()
-                    End Sub)
+        Poi(Function(f) TypeOf f Is T,
+            Sub(f)
+                Digita(Ctl(Of TextBox)(f, "_txtDato_0"), codice)
+                Digita(Ctl(Of TextBox)(f, "_txtDato_1"), descrizione)
+                Ctl(Of Button)(f, "cmdComando2").PerformClick()
+                Ctl(Of Button)(f, "cmdComando4").PerformClick()
+            End Sub)
         bottone.PerformClick()
     End Sub
 

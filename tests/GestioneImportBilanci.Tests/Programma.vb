@@ -144,6 +144,23 @@ Public Module Programma
         Return lette.ToArray()
     End Function
 
+    ''' <summary>Once a form that meets the condition shows (a modal one too), the user does the action on it, on its thread; started before what opens it.</summary>
+    Public Function Poi(condizione As Func(Of Form, Boolean), azione As Action(Of Form)) As Thread
+        Dim utente As New Thread(Sub()
+                                     Dim f As Form = Nothing
+                                     Do While f Is Nothing
+                                         Thread.Sleep(50)
+                                         Try
+                                             f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso condizione(x))
+                                         Catch ex As InvalidOperationException
+                                         End Try
+                                     Loop
+                                     OnUi(f, Sub() azione(f))
+                                 End Sub) With {.IsBackground = True}
+        utente.Start()
+        Return utente
+    End Function
+
     ''' <summary>Chooses the menu command with that caption and returns the form it opens.</summary>
     Public Function Apri(Of T As Form)(principale As Form, voce As String) As T
         Voci(principale, voce).OfType(Of ToolStripMenuItem)().First().PerformClick()

@@ -1,4 +1,3 @@
-Imports System.Threading
 Imports GestioneImportBilanci
 
 ' Mastri, conti and sottoconti per studio and chart, the bulk section update, and the accounts of the external charts.
@@ -46,20 +45,13 @@ Partial Public Class TabelleBaseTests
         Dim f = ApriVoce(Avvio(StudiEPiani.Concat(conti).ToArray()), "Sottoconti", GetType(frmContiJaldarel))
         Scegli(Campo(Of ComboBox)(f, "cmbDato", 0), "S1")
         Scegli(Campo(Of ComboBox)(f, "cmbDato", 1), "B1")
-        Dim utente As New Thread(Sub()
-                                     Dim dialogo As frmAAS = Nothing
-                                     Do Until dialogo IsNot Nothing AndAlso dialogo.Visible
-                                         Thread.Sleep(50)
-                                         dialogo = Application.OpenForms.OfType(Of frmAAS)().FirstOrDefault()
-                                     Loop
-                                     OnUi(dialogo, Sub()
-                                                       Digita(dialogo, 0, "2")
-                                                       Digita(dialogo, 1, "3")
-                                                       Ctl(Of ComboBox)(dialogo, "cmbSezione").SelectedItem = "E"
-                                                       Premi(dialogo, "OKButton")
-                                                   End Sub)
-                                 End Sub) With {.IsBackground = True}
-        utente.Start()
+        Dim utente = Poi(Function(d) TypeOf d Is frmAAS,
+                         Sub(dialogo)
+                             Digita(dialogo, 0, "2")
+                             Digita(dialogo, 1, "3")
+                             Ctl(Of ComboBox)(dialogo, "cmbSezione").SelectedItem = "E"
+                             Premi(dialogo, "OKButton")
+                         End Sub)
         Premi(f, "cmdComando0")
         Assert.True(utente.Join(5000))
         Assert.Equal({"S1|B1|1.01.001|Conto|P", "S1|B1|2.01.001|Conto|E", "S1|B1|3.05.002|Conto|E", "S1|B1|4.01.001|Conto|P", "S2|B1|2.01.001|Conto|P"}, Righe("ContiJaldarel"))
