@@ -890,6 +890,7 @@ namespace Janus.Windows.FilterEditor
             {
                 menuLogicalOperators.CommandClick -= new CommandEventHandler(menuLogicalOperators_CommandClick);
                 menuLogicalOperators.Dispose();
+                menuLogicalOperators = null;
             }
         }
 
@@ -907,9 +908,10 @@ namespace Janus.Windows.FilterEditor
             BuildLogicalMenu();
             menuLogicalOperators.CommandClick += new CommandEventHandler(menuLogicalOperators_CommandClick);
 
-            if (buttonLogicalOperators != null)
+            if (_containersTable != null)
             {
-                buttonLogicalOperators.DropDownContextMenu = menuLogicalOperators;
+                foreach (JNSC container in _containersTable.Values)
+                    ((UIButton)((TableLayoutPanel)container.Parent).GetControlFromPosition(0, 0)).DropDownContextMenu = menuLogicalOperators;
             }
         }
         private void BuildFastActionsMenu()
@@ -1204,7 +1206,7 @@ namespace Janus.Windows.FilterEditor
             UICommand command;
             foreach (ConditionOperator conditionOperator in operators)
             {
-                command = new UICommand(_conditionOperator.ToString(), JNSE.GetConditionOperatorText(conditionOperator, _builtInText));
+                command = new UICommand(conditionOperator.ToString(), JNSE.GetConditionOperatorText(conditionOperator, _builtInText));
                 command.Tag = conditionOperator;
 
                 menuComparisonOperators.Commands.Add(command);

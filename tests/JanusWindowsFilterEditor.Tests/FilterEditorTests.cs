@@ -127,6 +127,34 @@ namespace JanusWindowsFilterEditor.Tests
         }
 
         [Fact]
+        public void LogicalOperatorsChangedBeforeTheFirstChildConditionStillApply()
+        {
+            IJanusCondition root = Start("Name");
+            editor.BuiltInTextsData = editor.BuiltInTextsData;
+            editor.AvailableLogicalOperators = AvailableLogicalOperators.And | AvailableLogicalOperators.Or;
+            Tipped(BuiltInText.AddConditionTooltip).PerformClick();
+            Pump();
+            Choose(Button("And"), "Or");
+
+            Assert.Equal(LogicalOperator.Or, root.Conditions.Cast<IJanusCondition>().Single().LogicalOperator);
+        }
+
+        [Fact]
+        public void LogicalOperatorsChangedUnderSeveralChildConditionsStillApplyToEach()
+        {
+            IJanusCondition root = Start("Name");
+            var add = Tipped(BuiltInText.AddConditionTooltip);
+            add.PerformClick();
+            add.PerformClick();
+            Pump();
+            editor.AvailableLogicalOperators = AvailableLogicalOperators.And | AvailableLogicalOperators.Or;
+            foreach (UIButton button in All<UIButton>(editor).Where(b => b.Text == "And").ToList())
+                Choose(button, "Or");
+
+            Assert.All(root.Conditions.Cast<IJanusCondition>(), c => Assert.Equal(LogicalOperator.Or, c.LogicalOperator));
+        }
+
+        [Fact]
         public void BetweenTakesTwoValues()
         {
             IJanusCondition condition = Start("Qty");
@@ -194,6 +222,8 @@ namespace JanusWindowsFilterEditor.Tests
             operatorButton.DropDownContextMenu.Close();
 
             Assert.Equal(texts.Distinct().Count(), texts.Count);
+            var keys = operatorButton.DropDownContextMenu.Commands.Select(c => c.Key).ToList();
+            Assert.Equal(keys.Distinct().Count(), keys.Count);
             Assert.Contains("In", texts);
             Assert.Contains("Not In", texts);
         }
