@@ -38,6 +38,7 @@ namespace Janus.Windows.FilterEditor
                     RaiseComponentChanging(pd);
                     RaiseComponentChanged(pd, "", ((FilterEditor)Control).BuiltInTextsData);
                 }
+                builtInTextEditor.Dispose();
             }
             catch (Exception ex)
             {

@@ -58,6 +58,9 @@ namespace Janus.Windows.FilterEditor
             if (buttonRemoveCondition != null)
                 buttonRemoveCondition.Click -= buttonRemoveCondition_Click;
 
+            if (buttonFields != null && buttonFields.DropDownContextMenu != null)
+                buttonFields.DropDownContextMenu.CommandClick -= new CommandEventHandler(menuField_CommandClick);
+
             if (menuLogicalOperators != null)
             {
                 menuLogicalOperators.CommandClick -= new CommandEventHandler(menuLogicalOperators_CommandClick);
@@ -1587,11 +1590,11 @@ namespace Janus.Windows.FilterEditor
             //Creates path.
             System.Drawing.Drawing2D.GraphicsPath path = new System.Drawing.Drawing2D.GraphicsPath();
             path.AddLine(left + radious, top, right - radious, top);
-            path.AddArc(right - radious * 2, top, radious * 2, radious * 2, -90F, 45F);
+            path.AddArc(right - radious * 2, top, radious * 2, radious * 2, -90F, 90F);
             path.AddLine(right, top + radious, right, bottom - radious);
             path.AddArc(right - radious * 2, bottom - radious * 2, radious * 2, radious * 2, 0F, 90F);
             path.AddLine(right - radious, bottom, left + radious, bottom);
-            path.AddArc(left, bottom - radious * 2, radious * 2, radious * 2, 90F, 45F);
+            path.AddArc(left, bottom - radious * 2, radious * 2, radious * 2, 90F, 90F);
             path.AddLine(left, bottom - radious, left, top + radious);
             path.AddArc(left, top, radious * 2, radious * 2, 180F, 90F);
             path.CloseFigure();
@@ -1611,6 +1614,7 @@ namespace Janus.Windows.FilterEditor
             //Dispose allocated objects.
             path.Dispose();
             pen.Dispose();
+            brush.Dispose();
         }
 
         #endregion
