@@ -30,7 +30,8 @@ Module basModulo
         ' The counter is a Short, so a string longer than 32767 characters overflows.
         Dim i As Short
 
-        For i = 1 To Len(Par)
+        i = 1
+        Do While i <= Len(Par)
             If Mid(Par, i, 1) = "'" Then
                 ' Each quote is doubled, e.g. O'Neil becomes O''Neil. The index then skips the
                 ' inserted quote so it is not doubled again. Par is ByRef, so the caller's
@@ -38,7 +39,8 @@ Module basModulo
                 Par = Left(Par, i) & "'" & Mid(Par, i + 1)
                 i = i + 1
             End If
-        Next
+            i = i + 1
+        Loop
 
         FmtSQLPar = Par
 
@@ -52,9 +54,9 @@ Module basModulo
 
         f = "0." & New String("0"c, 2)
         Val_String = Format(Val_Renamed, f)
-        ' Format rounds to two decimals and Fix then keeps two, e.g. 12.5 gives "12.50" and then
+        ' Format rounds to two decimals and Round then keeps two, e.g. 12.5 gives "12.50" and then
         ' 12.5.
-        VarToDouble = Fix(CDbl(Val_String) * 100.0#) / 100.0#
+        VarToDouble = Math.Round(CDbl(Val_String) * 100.0#) / 100.0#
 
     End Function
 
