@@ -325,17 +325,18 @@ Public Class frmStampaBilancio
                 ' An internal balance row is written only when the mapped external account has at
                 ' least one row in the external balance.
                 If Not BilEst.EOF Then
-                    BilObsra.AddNew()
-                    BilObsra.Fields("DescBilancio").Value = txtBilancio.Item(1).Text
-                    BilObsra.Fields("ContoM").Value = contoM
-                    BilObsra.Fields("ContoC").Value = contoC
-                    BilObsra.Fields("ContoS").Value = contoS
-                    BilObsra.Fields("ImportoS").Value = BilOs.Fields("ImportoS").Value
-                    ' Defaults for the external columns before they are overwritten from the
-                    ' external rows below.
-                    BilObsra.Fields("ContoE").Value = ""
-                    BilObsra.Fields("ImportoSAC").Value = 0
+                    ' One row per external balance row of the mapped account.
                     While Not BilEst.EOF
+                        BilObsra.AddNew()
+                        BilObsra.Fields("DescBilancio").Value = txtBilancio.Item(1).Text
+                        BilObsra.Fields("ContoM").Value = contoM
+                        BilObsra.Fields("ContoC").Value = contoC
+                        BilObsra.Fields("ContoS").Value = contoS
+                        BilObsra.Fields("ImportoS").Value = BilOs.Fields("ImportoS").Value
+                        ' Defaults for the external columns before they are overwritten from the
+                        ' external row below.
+                        BilObsra.Fields("ContoE").Value = ""
+                        BilObsra.Fields("ImportoSAC").Value = 0
                         BilObsra.Fields("ContoE").Value = BilEst.Fields("Conto").Value
                         ' External amount is opening plus debit minus credit; for example 100 + 50
                         ' - 30 gives 120.
@@ -343,6 +344,8 @@ Public Class frmStampaBilancio
                         BilObsra.Update()
                         BilEst.MoveNext()
                     End While
+                    ' Back to the first external row for the next internal row.
+                    BilEst.MoveFirst()
                 End If
                 BilOs.MoveNext()
             End While
@@ -382,10 +385,11 @@ errori:
                 Resume Next
 
         End Select
-        ' Any other error is reported and execution resumes at the next statement, so the run does
-        ' not stop on a failing step.
+        ' Any other error is reported and the run stops, without printing the report.
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Me.Cursor = Cursors.Default
+        lblstampa.Text = ""
+        Exit Sub
 
     End Sub
 
