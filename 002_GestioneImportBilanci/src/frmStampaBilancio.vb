@@ -21,6 +21,13 @@ Public Class frmStampaBilancio
         If Len(cmbAzienda.Text) > 0 Then
             txtBilancio.Item(0).Text = vbNullString
             txtBilancio.Item(1).Text = vbNullString
+            ' A lookup below that finds no row leaves its labels empty.
+            lblStudio.Item(0).Text = ""
+            lblStudio.Item(1).Text = ""
+            lblPDCEsterno.Item(0).Text = ""
+            lblPDCEsterno.Item(1).Text = ""
+            lblPDCJaldarel.Item(0).Text = ""
+            lblPDCJaldarel.Item(1).Text = ""
 
             ' The company code is the text before the first hyphen of the combo entry, matching
             ' the "code - name" format built in the Load handler; the code is trimmed of the
