@@ -259,4 +259,43 @@ Public Class BilancioTests
                       "Bilancio 2023|6|01|001|250|K01|250", "Bilancio 2023|7|01|001|-1300|R01|-1300"}, Righe("stBilancio", "StArchivio.mdb"))
         Assert.Empty(Messages)
     End Sub
+
+    <Fact>
+    Public Sub StampaBilancioDiUnCodiceConPiuApostrofiEConRighePiuVolte()
+        Dim principale = Prepara()
+        ' A second company, its code with two apostrophes, the last at the end; its sottoconto 1.01.001
+        ' is twice in the balance, and the paired account C01 twice in the external balance.
+        Const Codice As String = "CA'PO'"
+        Aggiungi("Aziende", "ST1", Codice, "Ca Po Srl", "CPACF", "09876543210", "PB1", "PE1")
+        Aggiungi("BilancioJaldarelIndice", Codice, 1, "Bilancio 2024")
+        Aggiungi("BilancioJaldarel", Codice, 1, "1.01.001", "Conto", 0, 0, 0, 150)
+        Aggiungi("BilancioJaldarel", Codice, 1, "1.01.001", "Conto", 0, 0, 0, 10)
+        Aggiungi("BilancioEsterno", Codice, "C01", "Conto C01", 100, 0, 0)
+        Aggiungi("BilancioEsterno", Codice, "C01", "Conto C01", 0, 50, 0)
+        Dim f = Apri(Of frmStampaBilancio)(principale, "Stampa Bilancio per abbinamenti")
+        Dim aziende = Ctl(Of ComboBox)(f, "cmbAzienda")
+        aziende.SelectedIndex = aziende.FindString(Codice & " - ")
+        Dim bilanci = Ctl(Of ListView)(f, "listvBilacio")
+        Assert.Equal({"1|Bilancio 2024"}, Lista(f, "listvBilacio"))
+        bilanci.Items(0).Selected = True
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bilanci, {EventArgs.Empty})
+        Ctl(Of Button)(f, "cmdComando0").PerformClick()
+        OpenForm(Of frmAnterpimaStampa)()
+        Assert.Equal({"ST1|Studio Uno|" & Codice & "|Ca Po Srl|PB1|Piano B.Point|PE1|Piano esterno"}, Righe("stAziende", "StArchivio.mdb"))
+        Assert.Equal({"Bilancio 2024|1|01|001|10|C01|100", "Bilancio 2024|1|01|001|10|C01|50",
+                      "Bilancio 2024|1|01|001|150|C01|100", "Bilancio 2024|1|01|001|150|C01|50"}, Righe("stBilancio", "StArchivio.mdb"))
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub StampaBilancioConNumeroNonNumericoSiInterrompe()
+        Dim principale = Prepara()
+        Dim f = Apri(Of frmStampaBilancio)(principale, "Stampa Bilancio per abbinamenti")
+        Ctl(Of TextBox)(f, "_txtBilancio_0").Text = "uno"
+        Ctl(Of Button)(f, "cmdComando0").PerformClick()
+        Assert.Single(Messages)
+        Assert.StartsWith("Errore", Messages(0))
+        Assert.Empty(Application.OpenForms.OfType(Of frmAnterpimaStampa)())
+        Assert.Equal(Cursors.Default, f.Cursor)
+    End Sub
 End Class
