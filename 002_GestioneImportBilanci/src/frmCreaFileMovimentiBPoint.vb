@@ -64,13 +64,15 @@ Public Class frmCreaFileMovimentiBPoint
 
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
+        Else
+            Rec.Close()
         End If
         Exit Sub
 Errore:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        ' After an error is reported, execution continues at the next statement, so the remaining
-        ' field writes and the close still run.
-        Resume Next
+        ' After an error is reported the dialog stays open, so it does not close with OK over
+        ' unsaved constants.
+        Exit Sub
 	End Sub
 	
 	''' <summary>

@@ -29,8 +29,7 @@ Partial Public Class frmRiclBilancio
     Costanti = New Recordset
     info = New Recordset
 
-    ' Any runtime error from here on is reported by errori, and Resume Next then carries on with
-    ' the statement after the failing one. A failing step does not stop the ones after it.
+    ' Any runtime error from here on is reported by errori, which then ends the export.
     On Error GoTo errori
 
     ' Both the extensionless and the .txt names are removed, because a completed run leaves the
@@ -870,6 +869,7 @@ Partial Public Class frmRiclBilancio
       RcMovim.Fields(5).Value = "E"
       RcMovim.Update()
       RcMovim.Close()
+      Costanti.Close()
 
       ' Closed before the rename so the driver no longer holds the .txt files.
       Connessione.Close()
@@ -901,6 +901,11 @@ Partial Public Class frmRiclBilancio
         Kill(Cartella & "gzcpio32.exe")
       End If
 
+      ' An archive left by an earlier run that stopped half-way would end the wait below at once.
+      If VerifyFile(Cartella & "s2s.fcp") = True Then
+        Kill(Cartella & "s2s.fcp")
+      End If
+
       Str = My.Application.Info.DirectoryPath & "\"
 
       ' gzcpio32.exe must sit next to the application executable; any older copy in the temp
@@ -923,13 +928,19 @@ Partial Public Class frmRiclBilancio
       Loop
       ApriLink(Cartella & "creazip.bat")
 
-      ' Polls on the UI thread until the archive exists, with no other exit from the loop. A
-      ' s2s.fcp already in the temp folder would end the wait at once; the cleanup at the end
-      ' deletes it.
+      ' Polls until the archive exists, for at most 30 seconds; a packer that fails or is missing
+      ' stops the export there.
+      Dim Limite As Date = DateAdd(DateInterval.Second, 30, Now)
       Do
         If VerifyFile(Cartella & "s2s.fcp") = True Then
           Exit Do
         End If
+        If Now > Limite Then
+          MsgBox("Il file s2s.fcp non è stato creato. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
+          Exit Sub
+        End If
+        System.Threading.Thread.Sleep(100)
+        Application.DoEvents()
       Loop
 
       Str = ""
@@ -944,16 +955,15 @@ Partial Public Class frmRiclBilancio
         If Strings.Right(Str, 1) <> "\" Then
           Str = Str & "\"
         End If
-        ' The message comes before the copy, so a copy error is reported through errori after it.
-        MsgBox("Elaborazione terminata con successo.", MsgBoxStyle.Information, Me.Text)
+        ' The message follows the copy, so a copy error is reported through errori instead.
         FileCopy(Cartella & "s2s.fcp", Str & "s2s.fcp")
+        MsgBox("Elaborazione terminata con successo.", MsgBoxStyle.Information, Me.Text)
       Else
         MsgBox("Operazione annullata.", MsgBoxStyle.Exclamation, "Controllo")
         Str = CartellaDtb
       End If
 
-      ' Kill raises an error for a missing file; errori reports it and Resume Next moves on to the
-      ' next deletion.
+      ' Kill raises an error for a missing file; errori reports it and the export ends there.
       Kill(Cartella & "creazip.bat")
       Kill(Cartella & "gzcpio32.exe")
       Kill(Cartella & "s2s.fcp")
@@ -963,15 +973,15 @@ Partial Public Class frmRiclBilancio
     Else
       ' Without a Costanti row nothing is written, and the empty MOVIM.txt and AZIEURO.txt copies
       ' stay in CartellaDtb.
+      Costanti.Close()
       MsgBox("Dati costanti inesistenti.", MsgBoxStyle.Exclamation, "Controllo Costanti")
     End If
     Exit Sub
 errori:
-    ' Resume Next continues after the failing statement, inside whichever loop or branch it was
-    ' in.
+    ' The export ends at the first error, so no archive is made from incomplete files.
     Cursor.Current = Cursors.Default
     GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-    Resume Next
+    Exit Sub
   End Sub
 
 #End Region

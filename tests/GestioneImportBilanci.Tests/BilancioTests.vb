@@ -142,13 +142,10 @@ Public Class BilancioTests
     End Function
 
     ''' <summary>
-    ''' "Crea file": the user fills the constants dialog (export type as given), confirms, and picks
-    ''' the data folder in the folder dialog; returns the records of movim and azieuro unpacked from
-    ''' the s2s.fcp copied there.
+    ''' "Crea file": the user fills the constants dialog (export type as given), confirms, and (unless
+    ''' told otherwise) picks the data folder in the folder dialog.
     ''' </summary>
-    Private Function Esporta(f As frmRiclBilancio, tipo As String) As String()()
-        Dim temp = Path.GetTempPath()
-        File.Delete(Path.Combine(temp, "s2s.fcp"))
+    Private Sub CreaFile(f As frmRiclBilancio, tipo As String, Optional sceglie As Boolean = True)
         ' The build puts gzcpio32.exe next to the program; the test runner loads the program from a shadow copy.
         Dim accanto = Path.GetDirectoryName(GetType(frmStart).Assembly.Location)
         If accanto <> AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "gzcpio32.exe"), Path.Combine(accanto, "gzcpio32.exe"), True)
@@ -161,7 +158,7 @@ Public Class BilancioTests
                 Ctl(Of Janus.Windows.CalendarCombo.CalendarCombo)(d, "dtpData").Value = New Date(2023, 12, 31)
                 Ctl(Of Button)(d, "cmdOK").PerformClick()
             End Sub)
-        Poi(Function(x) x.Controls.OfType(Of TreeView)().Any(),
+        If sceglie Then Poi(Function(x) x.Controls.OfType(Of TreeView)().Any(),
             Sub(d)
                 Dim albero = d.Controls.OfType(Of TreeView)().First()
                 Dim personale = albero.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Personal")
@@ -170,6 +167,13 @@ Public Class BilancioTests
                 d.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
             End Sub)
         Ctl(Of Button)(f, "cmdCreaFile").PerformClick()
+    End Sub
+
+    ''' <summary>CreaFile; returns the records of movim and azieuro unpacked from the s2s.fcp copied to the data folder.</summary>
+    Private Function Esporta(f As frmRiclBilancio, tipo As String) As String()()
+        Dim temp = Path.GetTempPath()
+        File.Delete(Path.Combine(temp, "s2s.fcp"))
+        CreaFile(f, tipo)
         Dim pacco = Path.Combine(Cartella, "s2s.fcp")
         Assert.True(File.Exists(pacco))
         Assert.False(File.Exists(Path.Combine(temp, "s2s.fcp")))
@@ -205,6 +209,37 @@ Public Class BilancioTests
         Assert.All(movim, Sub(c) Assert.Equal("RSSMRA80A01H501U|01234567890|Oro Srl|23|2223|P|N|231231|01|01|0000000|0|R|000|0|P||000000||||", String.Join("|", c.Take(7).Concat({c(9), c(11), c(12), c(13), c(14), c(15), c(16), c(18), c(19)}).Concat(c.Skip(22)))))
         Assert.Equal({"9.99.999|23|2223|1.01.001|2.01.001|ZZIMPO|" & tipoSalvato & "|31/12/2023"}, Righe("Costanti"))
         Assert.Equal({"Elaborazione terminata con successo."}, Messages.Distinct())
+    End Sub
+
+    <Fact>
+    Public Sub CreaFileSenzaCopiaNonAnnunciaSuccesso()
+        Dim principale = Prepara()
+        For i As Integer = 0 To Tipi.Length - 1
+            Aggiungi("CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
+        Next
+        Dim f = Crea(principale, False)
+        ' A folder named s2s.fcp in the chosen folder stops the copy of the archive (under Mono the
+        ' copy goes into such a folder, so it holds one of the same name).
+        Directory.CreateDirectory(Path.Combine(Cartella, "s2s.fcp", "s2s.fcp"))
+        CreaFile(f, "optExport0")
+        Assert.StartsWith("Errore: ", Messages.Single())
+    End Sub
+
+    <Fact>
+    Public Sub CreaFileSenzaArchivioSiInterrompe()
+        Dim principale = Prepara()
+        For i As Integer = 0 To Tipi.Length - 1
+            Aggiungi("CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
+        Next
+        Dim f = Crea(principale, False)
+        ' A folder named s2s.fcp in the temp folder keeps the packer from writing the archive.
+        Dim intralcio = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "s2s.fcp")).FullName
+        Try
+            CreaFile(f, "optExport0", False)
+        Finally
+            Directory.Delete(intralcio, True)
+        End Try
+        Assert.Equal({"Il file s2s.fcp non è stato creato. La procedura viene interrotta."}, Messages)
     End Sub
 
     <Fact>
