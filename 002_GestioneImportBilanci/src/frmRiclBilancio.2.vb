@@ -154,9 +154,11 @@ Partial Public Class frmRiclBilancio
 erroreBilancio:
         Cursor.Current = Cursors.Default
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        ' Resume Next continues with the statement after the one that failed, so a single error
-        ' does not end the loop.
-        Resume Next
+        ' The build stops at the first error; the form shows what was saved, which can be deleted.
+        CercaBilancio()
+        cmdEsci.Enabled = True
+        pgbTempo.Value = 0
+        Exit Sub
 
     End Sub
 
@@ -190,7 +192,7 @@ erroreBilancio:
 erroreCancella:
         Cursor.Current = Cursors.Default
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
 
     End Sub
 

@@ -32,12 +32,14 @@ Partial Public Class frmRiclBilancio
 					RisE = RisE + lstvDatabase.Items.Item(k).SubItems(5).Text
 				Else
 					MsgBox("Il conto " & lstvDatabase.Items.Item(k).Text & " non ha la sezione P/E  è impossibile determinare con esattezza il risultato. La procedura viene interrotta.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Controllo")
+					Bil.Close()
 					Exit Sub
 				End If
 			Else
 				' A listed account missing from the chart of accounts ends the procedure with no
 				' result.
 				MsgBox("Il conto " & lstvDatabase.Items.Item(k).Text & " non esiste nel PDC " & lblPDCJaldarel0.Text & " dello studio " & lblStudio0.Text & ", è impossibile determinare con esattezza il risultato. La procedura viene interrotta.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Controllo")
+				Bil.Close()
 				Exit Sub
 			End If
 			Bil.Close()
@@ -64,8 +66,8 @@ ErrGesRis:
 		
 		Cursor.Current = System.Windows.Forms.Cursors.Default
 		GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-		' The error is reported, then execution carries on at the line after the one that failed.
-		Resume Next
+		' The error is reported and no result is given, since the sums are incomplete.
+		Exit Sub
 		
 	End Sub
 	
@@ -250,8 +252,12 @@ ExitPoint:
 					'Leggo gli importi (campi da 4 a 7)
 					For cnt3 = 0 To 3
 						' Fields 4 to 7 must keep the order opening, debit, credit, balance,
-						' matching the four total labels.
-						SomBilA(cnt3) = RSBilanci(cnt3 + 4).Value
+						' matching the four total labels. An empty amount counts as zero, as in the list.
+						If IsDBNull(RSBilanci(cnt3 + 4).Value) = False Then
+							SomBilA(cnt3) = RSBilanci(cnt3 + 4).Value
+						Else
+							SomBilA(cnt3) = 0
+						End If
 					Next 
 					
 					' The running total is kept as label text and re-parsed on each row. Under a

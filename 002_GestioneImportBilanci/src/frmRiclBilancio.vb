@@ -56,11 +56,14 @@ Partial Public Class frmRiclBilancio
                 ' chart, 6 external chart), so reordering that table's columns changes what every
                 ' label shows.
                 rs.Open("SELECT * FROM [StudiJaldarel] WHERE [Codice] = '" & FmtSQLPar(rsAzi.Fields(0).Value & "") & "'", Base, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+                ' When no row matches, the labels are cleared, so none keeps the text of the
+                ' previously selected company.
                 If Not rs.EOF Then
-                    ' When no row matches, these labels keep the text of the previously selected
-                    ' company.
                     lblStudio0.Text = rs.Fields(0).Value
                     lblStudio1.Text = rs.Fields(1).Value
+                Else
+                    lblStudio0.Text = ""
+                    lblStudio1.Text = ""
                 End If
                 ' Each lookup closes the recordset and makes a new one before the next Open.
                 rs.Close()
@@ -70,6 +73,9 @@ Partial Public Class frmRiclBilancio
                 If Not rs.EOF Then
                     lblPDCEsterno0.Text = rs.Fields(0).Value
                     lblPDCEsterno1.Text = rs.Fields(1).Value
+                Else
+                    lblPDCEsterno0.Text = ""
+                    lblPDCEsterno1.Text = ""
                 End If
                 rs.Close()
                 rs = Nothing
@@ -78,6 +84,9 @@ Partial Public Class frmRiclBilancio
                 If Not rs.EOF Then
                     lblPDCJaldarel0.Text = rs.Fields(0).Value
                     lblPDCJaldarel1.Text = rs.Fields(1).Value
+                Else
+                    lblPDCJaldarel0.Text = ""
+                    lblPDCJaldarel1.Text = ""
                 End If
                 rs.Close()
                 rs = Nothing
@@ -108,6 +117,8 @@ Partial Public Class frmRiclBilancio
                 rsAzi.Close()
                 rsAzi = Nothing
                 rs = Nothing
+            Else
+                rsAzi.Close()
             End If
         End If
         Exit Sub

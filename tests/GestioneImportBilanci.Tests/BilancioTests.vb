@@ -130,6 +130,30 @@ Public Class BilancioTests
         Assert.False(Ctl(Of Button)(f, "cmdEliminaBilancio").Enabled)
     End Sub
 
+    <Fact>
+    Public Sub CreaBilancioSiFermaAllImportoVuoto()
+        Dim principale = Prepara()
+        ' The bank is paired with an external account whose credit amount is empty.
+        Aggiungi("Abbinamenti", "ST1", "PB1", "1.02.001", "PE1", "B01")
+        Aggiungi("BilancioEsterno", Azienda, "B01", "Conto B01", 0, 500, DBNull.Value)
+        Dim f = Crea(principale, False)
+        Assert.StartsWith("Errore: ", Messages.Single())
+        Assert.Equal({"1.01.001"}, Righe("BilancioJaldarel").Select(Function(r) r.Split("|"c)(2)))
+        Assert.True(Ctl(Of Button)(f, "cmdEliminaBilancio").Enabled)
+        Assert.True(Ctl(Of Button)(f, "cmdEsci").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub ImportoVuotoContaZeroNeiTotali()
+        Dim principale = Prepara()
+        Aggiungi("BilancioJaldarelIndice", Azienda, 1, "Bilancio 2023")
+        Aggiungi("BilancioJaldarel", Azienda, 1, "1.01.001", "Crediti v/clienti", 100, 1500, 200, 1300)
+        Aggiungi("BilancioJaldarel", Azienda, 1, "2.01.001", "Debiti v/fornitori", DBNull.Value, 100, 400, -300)
+        Dim f = Apri(Of frmRiclBilancio)(principale, "Creazione Bilancio Per B.Point")
+        Ctl(Of NumericUpDown)(f, "udBilancio").Value = 1
+        Assert.Equal("100,00|1.600,00|600,00|1.000,00", Totali(f))
+    End Sub
+
     ' Widths of the fields of a movim record (schema.ini [MOVIM.txt]).
     Private ReadOnly Larghezze() As Integer = {16, 11, 30, 2, 4, 1, 1, 7, 3, 6, 12, 2, 2, 7, 1, 1, 3, 5, 1, 1, 13, 1, 30, 6, 7, 1, 1, 20}
 
