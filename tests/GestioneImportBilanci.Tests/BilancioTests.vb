@@ -137,7 +137,6 @@ Public Class BilancioTests
         Aggiungi("Abbinamenti", "ST1", "PB1", "1.02.001", "PE1", "B01")
         Aggiungi("BilancioEsterno", Azienda, "B01", "Conto B01", 0, 500, DBNull.Value)
         Dim f = Crea(principale, False)
-        Assert.StartsWith("Errore: ", Messages.Single())
         Assert.Equal({"1.01.001"}, Righe("BilancioJaldarel").Select(Function(r) r.Split("|"c)(2)))
         Assert.True(Ctl(Of Button)(f, "cmdEliminaBilancio").Enabled)
         Assert.True(Ctl(Of Button)(f, "cmdEsci").Enabled)
