@@ -43,8 +43,8 @@ gesterr:
             While Not ConnRis.EOF
                 ' Fields(2) is the column written back as [Conti] below, so the third column of
                 ' ContiJaldarel must stay the account code. Its first character is compared as a
-                ' number, and a non-digit makes CInt fail into gesterr.
-                If CInt(Strings.Left(ConnRis.Fields(2).Value, 1)) >= CInt(Parametri(2)) Then
+                ' number; a code that does not start with a digit is in no range and is skipped.
+                If IsNumeric(Strings.Left(ConnRis.Fields(2).Value, 1)) AndAlso CInt(Strings.Left(ConnRis.Fields(2).Value, 1)) >= CInt(Parametri(2)) Then
                     ' Both bounds are inclusive: Da 1, A 3 updates codes starting 1, 2 or 3; Da
                     ' greater than A updates nothing.
                     If CInt(Strings.Left(ConnRis.Fields(2).Value, 1)) <= CInt(Parametri(3)) Then
@@ -76,8 +76,9 @@ gesterr:
         Exit Sub
 
 gesterr:
+        Cursor.Current = Cursors.Default
         Call GestioneErrore(Err.Number, Err.Description, "OKButton_Click", False)
-        Resume Next
+        Exit Sub
     End Sub
 
     ''' <summary>

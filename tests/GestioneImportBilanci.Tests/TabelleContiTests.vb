@@ -38,9 +38,10 @@ Partial Public Class TabelleBaseTests
         SenzaErrori()
     End Sub
 
+    ' A code that does not start with a digit (as an imported chart may hold) is in no range.
     <Fact>
     Public Sub SezioneAutomaticaPerIntervalloDiMastri()
-        Dim conti = From c In {"S1|1.01.001", "S1|2.01.001", "S1|3.05.002", "S1|4.01.001", "S2|2.01.001"}
+        Dim conti = From c In {"S1|1.01.001", "S1|2.01.001", "S1|3.05.002", "S1|4.01.001", "S1|A.01.001", "S2|2.01.001"}
                     Select New String() {"ContiJaldarel", c.Split("|"c)(0), "B1", c.Split("|"c)(1), "Conto", "P"}
         Dim f = ApriVoce(Avvio(StudiEPiani.Concat(conti).ToArray()), "Sottoconti", GetType(frmContiJaldarel))
         Scegli(Campo(Of ComboBox)(f, "cmbDato", 0), "S1")
@@ -54,11 +55,30 @@ Partial Public Class TabelleBaseTests
                          End Sub)
         Premi(f, "cmdComando0")
         Assert.True(utente.Join(5000))
-        Assert.Equal({"S1|B1|1.01.001|Conto|P", "S1|B1|2.01.001|Conto|E", "S1|B1|3.05.002|Conto|E", "S1|B1|4.01.001|Conto|P", "S2|B1|2.01.001|Conto|P"}, Righe("ContiJaldarel"))
-        Assert.Equal({"P", "E", "E", "P"}, Elenco(f).Select(Function(r) r.Split("|"c)(4)))
+        Assert.Equal({"S1|B1|1.01.001|Conto|P", "S1|B1|2.01.001|Conto|E", "S1|B1|3.05.002|Conto|E", "S1|B1|4.01.001|Conto|P", "S1|B1|A.01.001|Conto|P", "S2|B1|2.01.001|Conto|P"}, Righe("ContiJaldarel"))
+        Assert.Equal({"P", "E", "E", "P", "P"}, Elenco(f).Select(Function(r) r.Split("|"c)(4)))
         ClicRiga(f, "3.05.002", 2)
         Assert.Equal({"305002", "E"}, {Campo(Of TextBox)(f, "txtDato", 0).Text, Ctl(Of ComboBox)(f, "cmbSezione").Text})
         SenzaErrori()
+    End Sub
+
+    ' A sign alone in "Da" is no number: no section changes.
+    <Fact>
+    Public Sub SezioneAutomaticaConDaNonNumerico()
+        Dim f = ApriVoce(Avvio(StudiEPiani.Concat({New String() {"ContiJaldarel", "S1", "B1", "1.01.001", "Conto", "P"}}).ToArray()), "Sottoconti", GetType(frmContiJaldarel))
+        Scegli(Campo(Of ComboBox)(f, "cmbDato", 0), "S1")
+        Scegli(Campo(Of ComboBox)(f, "cmbDato", 1), "B1")
+        Dim utente = Poi(Function(d) TypeOf d Is frmAAS,
+                         Sub(dialogo)
+                             Digita(dialogo, 0, "-")
+                             Digita(dialogo, 1, "3")
+                             Ctl(Of ComboBox)(dialogo, "cmbSezione").SelectedItem = "E"
+                             Premi(dialogo, "OKButton")
+                             If Not dialogo.IsDisposed Then Premi(dialogo, "AnnullaButton")
+                         End Sub)
+        Premi(f, "cmdComando0")
+        Assert.True(utente.Join(5000))
+        Assert.Equal({"S1|B1|1.01.001|Conto|P"}, Righe("ContiJaldarel"))
     End Sub
 
     <Fact>
