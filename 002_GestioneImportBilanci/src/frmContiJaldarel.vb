@@ -446,7 +446,7 @@ EventExitSub:
         On Error GoTo ErrLbl
 
 
-        If Len(cmbDato(1).Text) > 0 Then
+        If Len(cmbDato(0).Text) > 0 And Len(cmbDato(1).Text) > 0 Then
             txtDato(0).Text = ""
             txtDato(1).Text = ""
             Me.Cursor = Cursors.WaitCursor

@@ -81,6 +81,16 @@ Partial Public Class TabelleBaseTests
         Assert.Equal({"S1|B1|1.01.001|Conto|P"}, Righe("ContiJaldarel"))
     End Sub
 
+    ' Annulla with a chart and no studio chosen: nothing to reload, and no error.
+    <Fact>
+    Public Sub SottocontiAnnullaSenzaStudio()
+        Dim f = ApriVoce(Avvio(StudiEPiani.Concat({New String() {"ContiJaldarel", "S1", "B1", "1.01.001", "Conto", "P"}}).ToArray()), "Sottoconti", GetType(frmContiJaldarel))
+        Scegli(Campo(Of ComboBox)(f, "cmbDato", 1), "B1")
+        Premi(f, "cmdComando3")
+        Assert.Empty(Elenco(f))
+        SenzaErrori()
+    End Sub
+
     <Fact>
     Public Sub ContiEsterniEliminatiConGliAbbinamenti()
         Dim f = ApriVoce(Avvio({"PDCEsterno", "E1", "Uno"}, {"PDCEsterno", "E2", "Due"}, {"ContiEsterno", "E2", "C100", "Altro piano"},
