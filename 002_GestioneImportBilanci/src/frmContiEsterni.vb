@@ -111,6 +111,7 @@ Errore:
 					Else
 						' Answering No leaves the fields and the button states unchanged.
 						If MsgBox("Confermi modifica?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
+							rsAppoggio.Close()
 							Exit Sub
 						End If
 					End If
@@ -121,6 +122,7 @@ Errore:
 					rsAppoggio.Fields.Item((1)).Value = txtDato(0).Text
 					rsAppoggio.Fields.Item((2)).Value = txtDato(1).Text
 					rsAppoggio.Update()
+					rsAppoggio.Close()
 					
 					txtDato(0).Text = ""
 					txtDato(1).Text = ""
@@ -151,7 +153,7 @@ Errore:
 		Exit Sub
 Errore: 
 		GestioneErrore(Err.Number, Err.Description, "cmdcomando_click", False)
-		Resume Next
+		Exit Sub
 	End Sub
 	
 	Private Sub txtDato_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDato.Enter

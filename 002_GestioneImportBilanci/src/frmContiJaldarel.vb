@@ -28,7 +28,7 @@ Public Class frmContiJaldarel
 ErrLbl:
         GestioneErrore(Err.Number, Err.Description, "cmbDato_SelectedIndexChanged", False)
         ' The error is logged and execution resumes at the next statement, so the handler
-        ' continues after a failure. The same holds in every handler of this form.
+        ' continues after a failure.
         Resume Next
     End Sub
 
@@ -163,6 +163,7 @@ ErrLbl:
                     If Not rec.EOF Then
                         ' 7 is the No answer, so the row is left unchanged and the method exits.
                         If MsgBox("Confermi modifica?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Controllo") = 7 Then
+                            rec.Close()
                             GoTo EndLbl
                         End If
                     Else
@@ -183,6 +184,7 @@ ErrLbl:
 
 
                     rec.Update()
+                    rec.Close()
                     txtDato(0).Text = ""
                     txtDato(1).Text = ""
                     cmbDato(0).Focus()
@@ -236,6 +238,7 @@ ErrLbl:
                             RinfrescaLista()
                             AbilitaControlli(2)
                         End If
+                        rec.Close()
                     End If
                 End If
         End Select
@@ -244,7 +247,7 @@ EndLbl:
         Exit Sub
 ErrLbl:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
     Private Sub lstvDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstvDatabase.Click
         Dim rc1 As Short

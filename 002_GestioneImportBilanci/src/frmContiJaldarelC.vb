@@ -106,6 +106,7 @@ ErrorHandler:
                     ' is added.
                     If rstemp.EOF = False Then
                         If MsgBox("Confermi modifica?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
+                            rstemp.Close()
                             Exit Sub
                         End If
                     Else
@@ -122,6 +123,7 @@ ErrorHandler:
                     rstemp.Fields(3).Value = txtDato(1).Text
 
                     rstemp.Update()
+                    rstemp.Close()
                     txtDato(0).Text = ""
                     txtDato(1).Text = ""
                     cmbDato(0).Focus()
@@ -164,6 +166,7 @@ ErrorHandler:
                             RinfrescaLista()
                             AbilitaControlli(2)
                         End If
+                        rstemp.Close()
 
                     End If
 
@@ -172,7 +175,7 @@ ErrorHandler:
         Exit Sub
 ErrorHandler:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub lstvDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstvDatabase.Click

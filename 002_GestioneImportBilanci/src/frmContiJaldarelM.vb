@@ -128,6 +128,7 @@ ErrorHandler:
                     ' state unchanged.
                     If rstLocal.EOF = False Then
                         If MsgBox("Confermi modifica?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
+                            rstLocal.Close()
                             Exit Sub
                         End If
                     Else
@@ -186,13 +187,14 @@ ErrorHandler:
 
                             Call AbilitaControlli(2)
                         End If
+                        rstLocal.Close()
                     End If
                 End If
         End Select
         Exit Sub
 ErrorHandler:
         Call GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub lstvDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstvDatabase.Click
