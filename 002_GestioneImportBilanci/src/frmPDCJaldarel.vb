@@ -52,9 +52,12 @@ ERR_frmPDCJaldarel_Load:
                     If rsTb.EOF = True Then
                         rsTb.AddNew()
                     Else
-                        ' Answering No, which is the default, jumps to label 1. This skips the
-                        ' write and only refocuses the code field.
-                        If MsgBox("Confermi modifica?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then GoTo 1
+                        ' Answering No, which is the default, closes the recordset and jumps to
+                        ' label 1. This skips the write and only refocuses the code field.
+                        If MsgBox("Confermi modifica?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
+                            rsTb.Close()
+                            GoTo 1
+                        End If
                     End If
                     ' Fields are addressed by position: 0 is Codice, 1 is the description.
                     rsTb.Fields(0).Value = txtDato(0).Text
@@ -113,7 +116,7 @@ ERR_frmPDCJaldarel_Load:
         Exit Sub
 ERR_cmdComando_Click:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub txtDato_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDato.Enter
@@ -239,7 +242,7 @@ ERR_lstvDatabase_Click:
 
         xc = 1
 
-        rsTb.Open("[PDCJaldarel] ORDER BY [Codice]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        rsTb.Open("[PDCJaldarel] ORDER BY [Codice]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
 
         lstvDatabase.View = View.Details
 
@@ -266,11 +269,10 @@ ERR_lstvDatabase_Click:
 
         Exit Sub
 ERR_RinfrescaLista:
-        ' The cursor is restored before reporting, since Resume Next continues past the failing
-        ' line.
+        ' The cursor is restored before reporting; the list is left as far as it was filled.
         Me.Cursor = Cursors.Default
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Public Sub New()
