@@ -68,9 +68,8 @@ Partial Public Class frmAziende
   Exit Sub
 ErrorHandler:
   GestioneErrore(Err.Number, Err.Description, "carcaload", False)
-  ' Resume Next continues with the statement after the one that failed, so later steps still run
-  ' after an error has been reported.
-  Resume Next
+  ' Leaving here stops the load at the first error, so a failed open cannot loop on its recordset.
+  Exit Sub
 	End Sub
 
 	''' <summary>
@@ -162,6 +161,7 @@ ErrorHandler:
             rs.Open("[Aziende] WHERE [CodAzienda]='" & Replace(txtDato(0).Text, "'", "''") & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
             If Not rs.EOF Then
                 If MsgBox("Confermi modifica?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
+                    rs.Close()
                     Exit Sub
                 End If
             Else
@@ -240,6 +240,7 @@ ErrorHandler:
                         RinfrescaLista()
                         AbilitaControlli(2)
                     End If
+                    rs.Close()
                 End If
             End If
 	End Select
@@ -247,7 +248,7 @@ ErrorHandler:
   Exit Sub
 ErrorHandler:
   GestioneErrore(Err.Number, Err.Description, "cmdcomando_click", False)
-  Resume Next
+  Exit Sub
 	End Sub
 	
 	Private Sub txtDato_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDato.Enter
