@@ -23,8 +23,8 @@ Public Class frmCausaliJaldarel
 		Dim rsCausali As New ADODB.Recordset
 		Dim cmdCausali As New ADODB.Command
 			
-		' Any failing step is reported through GestioneErrore and execution resumes at the next
-		' statement, so the steps after a failed Open or Update still run.
+		' Any failing step is reported through GestioneErrore and the procedure is left, so a failed
+		' Open or Update keeps the entered fields and the editing state.
 		On Error GoTo codcomando_click_err
 		
 		Select Case index 'ACTIONS
@@ -39,6 +39,7 @@ Public Class frmCausaliJaldarel
                     If Not rsCausali.EOF Then
                         ' Answering No leaves the fields and the editing state as they are.
                         If MsgBox("Confermi modifica?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
+                            rsCausali.Close()
                             Exit Sub
                         End If
                     Else
@@ -50,6 +51,7 @@ Public Class frmCausaliJaldarel
                     rsCausali.Fields(1).Value = Me.txtDato(1).Text
                     rsCausali.Fields(2).Value = Me.cmbTipo.Text
                     rsCausali.Update()
+                    rsCausali.Close()
                     ' The form returns to the idle state, which disables Save so the close and
                     ' cancel prompts no longer fire.
                     txtDato(0).Text = ""
@@ -106,7 +108,7 @@ Public Class frmCausaliJaldarel
 		
 codcomando_click_err: 
         GestioneErrore(Err.Number, Err.Description, "codcomando_click", False)
-		Resume Next
+		Exit Sub
 	End Sub
 	
     Private Sub txtDato_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDato.Enter
@@ -219,7 +221,7 @@ L0:
         Me.lstvDatabase.Items.Clear()
         Indice = 1
 
-        rsCausali.Open("[CausaliJaldarel] ORDER BY [Codice]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        rsCausali.Open("[CausaliJaldarel] ORDER BY [Codice]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
 
         lstvDatabase.View = System.Windows.Forms.View.Details
 
@@ -253,10 +255,10 @@ L0:
 
         Exit Sub
 L0:
-        ' The cursor is restored before reporting, because Resume Next may leave the loop early.
+        ' The cursor is restored before reporting, because the error leaves the loop early.
         Me.Cursor = Windows.Forms.Cursors.Default
         GestioneErrore(Err.Number, Err.Description, "rinfrescalista", False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub cmdComando2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdComando2.Click
