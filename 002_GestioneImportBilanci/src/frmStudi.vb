@@ -77,8 +77,12 @@ ErrH:
                     ' no row means a new one is added.
                     RsAlt.Open("[StudiJaldarel] WHERE [Codice]='" & Replace(txtDato.Item(0).Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
                     If Not RsAlt.EOF Then
-                        ' Answering No skips the write and only returns focus to the code box.
-                        If MsgBox("Confermi modifica?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then GoTo 1
+                        ' Answering No closes the recordset, skips the write and only returns focus
+                        ' to the code box.
+                        If MsgBox("Confermi modifica?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
+                            RsAlt.Close()
+                            GoTo 1
+                        End If
                     Else
                         RsAlt.AddNew()
                     End If
@@ -161,7 +165,7 @@ ErrH:
         Exit Sub
 ErrH:
         Call GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub txtDato_Enter(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles txtDato.Enter
@@ -296,7 +300,7 @@ ErrH:
         lstvDatabase.Items.Clear()
 
         Ind = 1
-        Rs.Open("[StudiJaldarel] ORDER BY [Codice]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        Rs.Open("[StudiJaldarel] ORDER BY [Codice]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
 
         lstvDatabase.View = View.Details
 
@@ -325,7 +329,7 @@ ErrH:
         Me.Cursor = Cursors.Default
 
         Call GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub lstvDatabase_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstvDatabase.ColumnClick
