@@ -68,6 +68,7 @@ L0:
                     rs.Fields(0).Value = txtDato0.Text
                     rs.Fields(1).Value = txtDato1.Text
                     rs.Update()
+                    rs.Close()
 
                     txtDato0.Text = ""
                     txtDato1.Text = ""
@@ -101,7 +102,7 @@ L0:
 
 L0:
         Call GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Function ControllaDati() As Boolean
