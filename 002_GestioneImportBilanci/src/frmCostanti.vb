@@ -38,6 +38,7 @@ Public Class frmCostanti
 					
 					Rinfresca()
 				Else
+					TbCostanti.Close()
 					MsgBox("Campo obbigatorio.", MsgBoxStyle.Information, "Controllo")
 				End If
 				
@@ -48,8 +49,8 @@ Public Class frmCostanti
 		
 ErrGest: 
 		GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-		' Execution continues after the failing line, so Save is still disabled.
-		Resume Next
+		' Leaving here keeps the typed values and leaves Save enabled.
+		Exit Sub
 	End Sub
 	
 	Private Sub frmCostanti_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
