@@ -420,8 +420,9 @@ ErrorHandler:
 
   Exit Sub
 ErrorHandler:
+  Me.Cursor = Cursors.Default
   GestioneErrore(Err.Number, Err.Description, "rinfrescalista", False)
-  Resume Next
+  Exit Sub
 	End Sub
 	
 	
