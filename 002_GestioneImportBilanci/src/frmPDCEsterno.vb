@@ -68,6 +68,7 @@ L0:
                     rs.Fields(0).Value = txtDato0.Text
                     rs.Fields(1).Value = txtDato1.Text
                     rs.Update()
+                    rs.Close()
 
                     txtDato0.Text = ""
                     txtDato1.Text = ""
@@ -101,7 +102,7 @@ L0:
 
 L0:
         Call GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Function ControllaDati() As Boolean
@@ -229,7 +230,7 @@ L0:
 L0:
         Me.Cursor = Cursors.Default
         Call GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub cmdComando2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdComando2.Click
