@@ -82,7 +82,8 @@ ErroreLoad:
 
     ''' <summary>
     ''' Returns False at the first empty choice, source before target, and moves focus to it. The
-    ''' combos are DropDownList, so Text is empty only when nothing is selected.
+    ''' combos are DropDownList, so Text is empty only when nothing is selected. It also returns
+    ''' False when the target is the source, whose links the copy would delete.
     ''' </summary>
     Private Function CONTROLLODATI() As Boolean
         CONTROLLODATI = True
@@ -121,6 +122,12 @@ ErroreLoad:
             MsgBox("Dato obbligatorio", MsgBoxStyle.Information, "Controllo:")
             CONTROLLODATI = False
             _cmbPDCE_1.Focus()
+            Exit Function
+        End If
+        If _cmbStudio_0.Text = _cmbStudio_1.Text And _cmbPDC_0.Text = _cmbPDC_1.Text And _cmbPDCE_0.Text = _cmbPDCE_1.Text Then
+            MsgBox("Origine e destinazione coincidono.", MsgBoxStyle.Information, "Controllo:")
+            CONTROLLODATI = False
+            _cmbStudio_1.Focus()
             Exit Function
         End If
     End Function

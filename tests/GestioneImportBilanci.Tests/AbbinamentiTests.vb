@@ -245,6 +245,16 @@ Public Class AbbinamentiTests
         Ctl(Of Button)(f, "cmdComando1").PerformClick()
         Assert.Equal("Non esistono abbinamenti tra il PDC esterno ES2 - Piano nuovo e il PDC B.Point BP1 - Piano B.Point per lo studio ST1 - Studio Uno", Messages.Last())
         Assert.Equal(6, Righe("Abbinamenti").Length)
+
+        ' Onto itself: nothing is copied and the links stay, Z999 too.
+        For Each scelta In {"_cmbPDCE_0 ES1", "_cmbStudio_1 ST1", "_cmbPDCE_1 ES1"}
+            Scegli(Ctl(Of ComboBox)(f, scelta.Split(" "c)(0)), scelta.Split(" "c)(1))
+        Next
+        prima = Righe("Abbinamenti")
+        Answer(DialogResult.Yes)
+        Ctl(Of Button)(f, "cmdComando1").PerformClick()
+        Assert.Equal("Origine e destinazione coincidono.", Messages.Last())
+        Assert.Equal(prima, Righe("Abbinamenti"))
         Assert.True(Ctl(Of Button)(f, "cmdComando1").Enabled)
         NessunErrore()
     End Sub
