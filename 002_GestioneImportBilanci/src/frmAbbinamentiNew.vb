@@ -242,7 +242,7 @@ gestioneErrori:
         Exit Sub
 gestioneErrori:
         Call GestioneErrore(Err.Number, Err.Description, "Form_Activate", False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub cmdAdd_Click(ByVal Index As Integer)

@@ -62,10 +62,10 @@ Public Class frmDuplicaAbb
         ' GESTIONE ERRORE
         '---------------------------------------------------------------
 ErroreCarcaLoad:
-        ' Resume Next reports the error and carries on with the next statement, so one failing
-        ' table still lets the others load.
+        ' The error is reported and loading stops, so a table that failed to open is not read in
+        ' a loop.
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub frmDuplicaAbb_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

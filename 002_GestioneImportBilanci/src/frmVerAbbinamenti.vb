@@ -30,9 +30,8 @@ Public Class frmVerAbbinamenti
         Exit Sub
 errBeep:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        ' Every error is reported and execution then continues with the next line, so later steps
-        ' still run after a failed one.
-        Resume Next
+        ' The error is reported and loading stops, so a failed query is not read in a loop.
+        Exit Sub
 
     End Sub
 
@@ -165,7 +164,8 @@ errBeep:
         Exit Sub
 errBeep:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Me.Cursor = Cursors.Default
+        Exit Sub
     End Sub
     Private Sub Stampa()
         Dim StrOut As StreamWriter

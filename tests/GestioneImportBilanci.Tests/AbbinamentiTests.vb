@@ -279,4 +279,24 @@ Public Class AbbinamentiTests
         Assert.Equal("Non esistono conti non abbinati.", Messages.Last())
         Assert.Empty(lista.Items)
     End Sub
+
+    <Fact>
+    Public Sub ConArchivioNonDisponibileOgniModuloSegnalaUnErrore()
+        Dim f = Apri(Of frmVerAbbinamenti)(principale, "Controllo Abbinamenti")
+        Scegli(Ctl(Of ComboBox)(f, "cmbAzienda"), "AZ1")
+        Dim errori = Function() Messages.Where(Function(m) m.StartsWith("Errore")).Count()
+        CType(Modulo("Base"), ADODB.Connection).Close()
+        Ctl(Of Button)(f, "cmdComando0").PerformClick()
+        Assert.Equal(1, errori())
+        Assert.Empty(Ctl(Of ListView)(f, "lstvDatabase").Items)
+        Assert.Equal(Cursors.Default, f.Cursor)
+        f.Close()
+        ' Each form that lists a table as it opens reports the failure once and opens.
+        Apri(Of frmVerAbbinamenti)(principale, "Controllo Abbinamenti")
+        Assert.Equal(2, errori())
+        Apri(Of frmDuplicaAbb)(principale, "Duplica Abbinamenti")
+        Assert.Equal(3, errori())
+        Apri(Of frmAbbinamentiNew)(principale, "Abbinamenti")
+        Assert.Equal(4, errori())
+    End Sub
 End Class
