@@ -483,7 +483,7 @@ gestioneErrori:
             For i = 0 To lstvNoAbbinati.Items.Count - 1
                 With rstControllo
                     .AddNew()
-                    .Fields("ContoE").Value = Trim(Microsoft.VisualBasic.Left(lstvNoAbbinati.Items(i).Text, InStr(1, lstvNoAbbinati.Items(i).Text, "-") - 1))
+                    .Fields("ContoE").Value = Trim(Microsoft.VisualBasic.Left(lstvNoAbbinati.Items(i).Text, InStr(1, lstvNoAbbinati.Items(i).Text, " - ") - 1))
                     ' The description is the text after the first " - ": "7001 - Cassa" gives
                     ' "Cassa".
                     .Fields("Descrizione").Value = Mid(lstvNoAbbinati.Items(i).Text, InStr(lstvNoAbbinati.Items(i).Text, " - ", CompareMethod.Text) + 3)
@@ -570,7 +570,7 @@ gestioneerrori:
                     ' "1.23.456".
                     .Fields(2).Value = Trim(Microsoft.VisualBasic.Left(lblContoInTrattamento.Text, InStr(1, lblContoInTrattamento.Text, "-") - 1))
                     .Fields(3).Value = Trim(lblPDCEsterno0.Text)
-                    .Fields(4).Value = Trim(Microsoft.VisualBasic.Left(lstvAbbinati.Items(I).Text, InStr(1, lstvAbbinati.Items(I).Text, "-") - 1))
+                    .Fields(4).Value = Trim(Microsoft.VisualBasic.Left(lstvAbbinati.Items(I).Text, InStr(1, lstvAbbinati.Items(I).Text, " - ") - 1))
                     .Update()
                 End With
             Next

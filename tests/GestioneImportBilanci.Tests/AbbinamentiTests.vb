@@ -143,12 +143,13 @@ Public Class AbbinamentiTests
 
     <Fact>
     Public Sub AbbinamentoAUnContoEsternoAssenteResta()
+        Aggiungi("ContiEsterno", "ES1|F-310|Fornitori esteri")
         Dim f = Abbinamenti()
         Sottoconto(f, "2.01.001 - Fornitori")
         Assert.Equal({"Z999 - ***ASSENTE***"}, Testi(Ctl(Of ListView)(f, "lstvAbbinati")))
-        Scegli(Ctl(Of ListView)(f, "lstvNoAbbinati"), "F300 - Fornitori")
+        Scegli(Ctl(Of ListView)(f, "lstvNoAbbinati"), "F300 - Fornitori", "F-310 - Fornitori esteri")
         Ctl(Of Button)(f, "cmdAdd1").PerformClick()
-        Assert.Equal({"ST1|BP1|1.01.001|ES1|C100", "ST1|BP1|2.01.001|ES1|F300", "ST1|BP1|2.01.001|ES1|Z999"}, Righe("Abbinamenti"))
+        Assert.Equal({"ST1|BP1|1.01.001|ES1|C100", "ST1|BP1|2.01.001|ES1|F-310", "ST1|BP1|2.01.001|ES1|F300", "ST1|BP1|2.01.001|ES1|Z999"}, Righe("Abbinamenti"))
         NessunErrore()
     End Sub
 
@@ -191,6 +192,7 @@ Public Class AbbinamentiTests
 
     <Fact>
     Public Sub StampaMostraGliAbbinamentiEdEsporta()
+        Aggiungi("ContiEsterno", "ES1|F-310|Fornitori esteri")
         Dim f = Abbinamenti()
         Ctl(Of Button)(f, "cmdComando1").PerformClick()
         Dim anteprima = OpenForm(Of frmAnterpimaStampa)()
@@ -204,7 +206,7 @@ Public Class AbbinamentiTests
         Assert.Equal({"1|01|001|Cassa|P", "2|01|001|Fornitori|P"}, tabelle("stContiJaldarelS"))
         Assert.Equal({"C100|Cassa sede"}, tabelle("stContiEsterno"))
         Assert.Equal({"1|01|001|C100", "2|01|001|Z999"}, tabelle("stAbbinamenti"))
-        Assert.Equal({"B200|Banca popolare", "F300|Fornitori", "V400|Varie"}, tabelle("stContiEsternoNonAbb"))
+        Assert.Equal({"B200|Banca popolare", "F-310|Fornitori esteri", "F300|Fornitori", "V400|Varie"}, tabelle("stContiEsternoNonAbb"))
 
         Dim esportato = Path.Combine(Cartella, "abbinamenti.txt")
         SalvaCome(esportato)
