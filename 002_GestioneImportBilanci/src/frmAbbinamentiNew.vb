@@ -119,6 +119,12 @@ gestioneErrori:
             ' back from before the first "-".
             rstDestinazione.Open("Aziende WHERE [CodAzienda]='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstDestinazione.EOF Then
+                lblStudio0.Text = ""
+                lblStudio1.Text = ""
+                lblPDCEsterno0.Text = ""
+                lblPDCEsterno1.Text = ""
+                lblPDCJaldarel0.Text = ""
+                lblPDCJaldarel1.Text = ""
                 'prelevo lo studio 
                 rstStudiJaldarel = New ADODB.Recordset
                 ' Aziende is read by ordinal: 0 finds the studio, 5 the B.Point chart and 6 the
@@ -154,7 +160,7 @@ gestioneErrori:
 
                 ' This runs after the labels are set, because RiempiLista and the pairing query
                 ' below read the studio and chart codes from them. If a lookup finds nothing, the
-                ' label keeps the previous company's value.
+                ' label stays empty.
                 CreaColenneLista()
                 RiempiLista()
 
@@ -187,6 +193,7 @@ gestioneErrori:
                 pgbTempo.Value = pgbTempo.Maximum
                 pgbTempo.Refresh()
             End If
+            rstDestinazione.Close()
             Me.Enabled = True
             pgbTempo.Value = pgbTempo.Minimum
             Refresh()
@@ -492,6 +499,8 @@ gestioneErrori:
             Next
             rstControllo.Close()
         End If
+        rstDestinazione.Close()
+        ADOCompact.Close()
         pgbTempo.Visible = False
         If bFlag Then
             Call AttivaStampa(CartellaDtb & "\rptAbbinamenti.rpt", True, "Stampa abbinamenti", 1, False, "")

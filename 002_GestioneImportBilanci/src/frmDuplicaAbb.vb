@@ -183,6 +183,7 @@ ErroreComando:
         If RsDa.EOF Then
             MsgBox("Non esistono abbinamenti tra il PDC esterno " & cmbPDCE(0).Text & " e il PDC B.Point " & cmbPDC(0).Text & " per lo studio " & cmbStudio(0).Text, MsgBoxStyle.Information, "Controllo abbinamenti")
             Me.Cursor = Cursors.Default
+            RsDa.Close()
             Exit Sub
         End If
 
@@ -211,6 +212,8 @@ ErroreComando:
                 Base.Execute("DELETE * FROM [Abbinamenti] WHERE [CodStudioJaldarel]='" & basModulo.FmtSQLPar(StudioDA) & "'AND [CodPDCJaldarel] ='" & basModulo.FmtSQLPar(PDCBP) & "' AND [CodPDCEsterno] ='" & basModulo.FmtSQLPar(PDCEST) & "'")
             Else
                 Me.Cursor = Cursors.Default
+                RsA.Close()
+                RsDa.Close()
                 Exit Sub
             End If
         End If

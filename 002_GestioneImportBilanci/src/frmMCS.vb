@@ -145,6 +145,8 @@ EventExitSub:
                     ' DefaultButton2 makes No the default, so pressing Enter does not overwrite an
                     ' existing entry.
                     If MsgBox("Mastro già esistente, sovrasrivere?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Controllo") = vbNo Then
+                        RecCheck.Close()
+                        RecPdc.Close()
                         Exit Sub
                     End If
                     ' Overwriting means deleting the existing row for this firm, chart and code,
@@ -171,6 +173,8 @@ EventExitSub:
                 RecCheck.Open("[ContiJaldarelC] WHERE [CodStudio]='" & SqlStr(StudioN) & "' AND [CodPDC]='" & SqlStr(PDCN) & "' AND [Conti]='" & SqlStr(Microsoft.VisualBasic.Left(txtDato(0).Text, 1) & "." & Mid(txtDato(0).Text, 2, 2)) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If RecCheck.EOF = False Then
                     If MsgBox("Conto già esistente, sovrasrivere?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Controllo") = vbNo Then
+                        RecCheck.Close()
+                        RecPdc.Close()
                         Exit Sub
                     End If
                     Base.Execute("DELETE * FROM [ContiJaldarelC] WHERE [CodStudio]='" & SqlStr(StudioN) & "' AND [CodPDC]='" & SqlStr(PDCN) & "' AND [Conti]='" & SqlStr(Microsoft.VisualBasic.Left(txtDato(0).Text, 1) & "." & Mid(txtDato(0).Text, 2, 2)) & "'")
@@ -192,6 +196,8 @@ EventExitSub:
                 RecCheck.Open("[ContiJaldarel] WHERE [CodStudio]='" & SqlStr(StudioN) & "' AND [CodPDC]='" & SqlStr(PDCN) & "' AND [Conti]='" & SqlStr(Microsoft.VisualBasic.Left(txtDato(0).Text, 1) & "." & Mid(txtDato(0).Text, 2, 2) & "." & Mid(txtDato(0).Text, 4, 3)) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If RecCheck.EOF = False Then
                     If MsgBox("Sottoconto già esistente, sovrasrivere?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Controllo") = vbNo Then
+                        RecCheck.Close()
+                        RecPdc.Close()
                         Exit Sub
                     End If
                     Base.Execute("DELETE * FROM [ContiJaldarel] WHERE [CodStudio]='" & SqlStr(StudioN) & "' AND [CodPDC]='" & SqlStr(PDCN) & "' AND [Conti]='" & SqlStr(Microsoft.VisualBasic.Left(txtDato(0).Text, 1) & "." & Mid(txtDato(0).Text, 2, 2) & "." & Mid(txtDato(0).Text, 4, 3)) & "'")
@@ -215,8 +221,9 @@ EventExitSub:
 
         Exit Sub
 errcmdOk_Click:
+        ' The dialog stays open, so the caller is not told that a row was written.
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub cmdAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAnnulla.Click

@@ -59,6 +59,12 @@ errBeep:
 
         On Error GoTo errBeep
         lstvDatabase.Items.Clear()
+        lblStudio(0).Text = ""
+        lblStudio(1).Text = ""
+        lblPDCEsterno(0).Text = ""
+        lblPDCEsterno(1).Text = ""
+        lblPDCJaldarel(0).Text = ""
+        lblPDCJaldarel(1).Text = ""
 
         If Len(cmbAzienda.Text) > 0 Then
             ' The company code is the text before the first hyphen, matching the "code - name"
@@ -95,6 +101,7 @@ errBeep:
                 End If
                 Rs3.Close()
             End If
+            Rs0.Close()
         End If
 
         Rs0 = Nothing
