@@ -202,14 +202,14 @@ ErroreComando:
         Dim PDCBP As String = Trim(Microsoft.VisualBasic.Left(cmbPDC(1).Text, InStr(1, cmbPDC(1).Text, "-") - 1))
         Dim PDCEST As String = Trim(Microsoft.VisualBasic.Left(cmbPDCE(1).Text, InStr(1, cmbPDCE(1).Text, "-") - 1))
 
-        Call RsA.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & basModulo.FmtSQLPar(StudioDA) & "'AND [CodPDCJaldarel] ='" & basModulo.FmtSQLPar(PDCBP) & "' AND [CodPDCEsterno] ='" & basModulo.FmtSQLPar(PDCEST) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        Call RsA.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & Replace(StudioDA, "'", "''") & "'AND [CodPDCJaldarel] ='" & Replace(PDCBP, "'", "''") & "' AND [CodPDCEsterno] ='" & Replace(PDCEST, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
         If Not RsA.EOF Then
             ' DefaultButton2 makes No the default, so pressing Enter keeps the existing links.
             If MsgBox("Esistono già degli abbinamenti tra il PDC esterno " & PDCEST & " e il PDC B.Point " & PDCBP & " per lo studio " & StudioDA & ", la duplicazione cancellerà questi abbinamenti. Si vuole continare cancellando gli abbinamenti esistenti?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, "Controllo abbinamenti") = MsgBoxResult.Yes Then
                 ' Existing target links are deleted before any row is copied, so an error during
                 ' the loop leaves the target with only part of the source set.
-                Base.Execute("DELETE * FROM [Abbinamenti] WHERE [CodStudioJaldarel]='" & basModulo.FmtSQLPar(StudioDA) & "'AND [CodPDCJaldarel] ='" & basModulo.FmtSQLPar(PDCBP) & "' AND [CodPDCEsterno] ='" & basModulo.FmtSQLPar(PDCEST) & "'")
+                Base.Execute("DELETE * FROM [Abbinamenti] WHERE [CodStudioJaldarel]='" & Replace(StudioDA, "'", "''") & "'AND [CodPDCJaldarel] ='" & Replace(PDCBP, "'", "''") & "' AND [CodPDCEsterno] ='" & Replace(PDCEST, "'", "''") & "'")
             Else
                 Me.Cursor = Cursors.Default
                 RsA.Close()
@@ -227,7 +227,7 @@ ErroreComando:
 
             ' A source link is copied only when its account (field 4) exists in the target
             ' external chart. Other rows are skipped without notice.
-            Call RsA.Open("[ContiEsterno] WHERE [CodPDC] ='" & basModulo.FmtSQLPar(PDCEST) & "' AND [Conti]='" & basModulo.FmtSQLPar(RsDa.Fields(4).Value & "") & "'", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            Call RsA.Open("[ContiEsterno] WHERE [CodPDC] ='" & Replace(PDCEST, "'", "''") & "' AND [Conti]='" & basModulo.FmtSQLPar(RsDa.Fields(4).Value & "") & "'", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If Not RsA.EOF Then
                 Call RsMov.Open("[Abbinamenti]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 RsMov.AddNew()

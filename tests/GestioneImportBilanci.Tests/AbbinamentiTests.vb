@@ -229,6 +229,7 @@ Public Class AbbinamentiTests
     <Fact>
     Public Sub DuplicaCopiaGliAbbinamentiSeIlPianoDiArrivoHaIConti()
         Aggiungi("Abbinamenti", "ST1|BP1|1.01.002|ES1|B200", "ST1|BP1|2.01.001|ES1|F300", "ST2|BP1|1.01.009|ES2|B200")
+        Aggiungi("StudiJaldarel", "S'3|Studio Tre")
         Dim f = Apri(Of frmDuplicaAbb)(principale, "Duplica Abbinamenti")
         For Each scelta In {"_cmbStudio_0 ST1", "_cmbPDC_0 BP1", "_cmbPDCE_0 ES1", "_cmbStudio_1 ST2", "_cmbPDC_1 BP1", "_cmbPDCE_1 ES2"}
             Scegli(Ctl(Of ComboBox)(f, scelta.Split(" "c)(0)), scelta.Split(" "c)(1))
@@ -257,6 +258,11 @@ Public Class AbbinamentiTests
         Ctl(Of Button)(f, "cmdComando1").PerformClick()
         Assert.Equal("Origine e destinazione coincidono.", Messages.Last())
         Assert.Equal(prima, Righe("Abbinamenti"))
+
+        ' A target code with an apostrophe is stored as it is.
+        Scegli(Ctl(Of ComboBox)(f, "_cmbStudio_1"), "S'3")
+        Ctl(Of Button)(f, "cmdComando1").PerformClick()
+        Assert.Equal({"S'3|BP1|1.01.001|ES1|C100", "S'3|BP1|1.01.002|ES1|B200", "S'3|BP1|2.01.001|ES1|F300"}, Righe("Abbinamenti").Where(Function(r) r.StartsWith("S'")))
         Assert.True(Ctl(Of Button)(f, "cmdComando1").Enabled)
         NessunErrore()
     End Sub
