@@ -62,10 +62,10 @@ Public Class frmDuplicaAbb
         ' GESTIONE ERRORE
         '---------------------------------------------------------------
 ErroreCarcaLoad:
-        ' Resume Next reports the error and carries on with the next statement, so one failing
-        ' table still lets the others load.
+        ' The error is reported and loading stops, so a table that failed to open is not read in
+        ' a loop.
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub frmDuplicaAbb_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -82,7 +82,8 @@ ErroreLoad:
 
     ''' <summary>
     ''' Returns False at the first empty choice, source before target, and moves focus to it. The
-    ''' combos are DropDownList, so Text is empty only when nothing is selected.
+    ''' combos are DropDownList, so Text is empty only when nothing is selected. It also returns
+    ''' False when the target is the source, whose links the copy would delete.
     ''' </summary>
     Private Function CONTROLLODATI() As Boolean
         CONTROLLODATI = True
@@ -121,6 +122,12 @@ ErroreLoad:
             MsgBox("Dato obbligatorio", MsgBoxStyle.Information, "Controllo:")
             CONTROLLODATI = False
             _cmbPDCE_1.Focus()
+            Exit Function
+        End If
+        If _cmbStudio_0.Text = _cmbStudio_1.Text And _cmbPDC_0.Text = _cmbPDC_1.Text And _cmbPDCE_0.Text = _cmbPDCE_1.Text Then
+            MsgBox("Origine e destinazione coincidono.", MsgBoxStyle.Information, "Controllo:")
+            CONTROLLODATI = False
+            _cmbStudio_1.Focus()
             Exit Function
         End If
     End Function
@@ -176,6 +183,7 @@ ErroreComando:
         If RsDa.EOF Then
             MsgBox("Non esistono abbinamenti tra il PDC esterno " & cmbPDCE(0).Text & " e il PDC B.Point " & cmbPDC(0).Text & " per lo studio " & cmbStudio(0).Text, MsgBoxStyle.Information, "Controllo abbinamenti")
             Me.Cursor = Cursors.Default
+            RsDa.Close()
             Exit Sub
         End If
 
@@ -194,16 +202,18 @@ ErroreComando:
         Dim PDCBP As String = Trim(Microsoft.VisualBasic.Left(cmbPDC(1).Text, InStr(1, cmbPDC(1).Text, "-") - 1))
         Dim PDCEST As String = Trim(Microsoft.VisualBasic.Left(cmbPDCE(1).Text, InStr(1, cmbPDCE(1).Text, "-") - 1))
 
-        Call RsA.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & basModulo.FmtSQLPar(StudioDA) & "'AND [CodPDCJaldarel] ='" & basModulo.FmtSQLPar(PDCBP) & "' AND [CodPDCEsterno] ='" & basModulo.FmtSQLPar(PDCEST) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        Call RsA.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & Replace(StudioDA, "'", "''") & "'AND [CodPDCJaldarel] ='" & Replace(PDCBP, "'", "''") & "' AND [CodPDCEsterno] ='" & Replace(PDCEST, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
         If Not RsA.EOF Then
             ' DefaultButton2 makes No the default, so pressing Enter keeps the existing links.
             If MsgBox("Esistono già degli abbinamenti tra il PDC esterno " & PDCEST & " e il PDC B.Point " & PDCBP & " per lo studio " & StudioDA & ", la duplicazione cancellerà questi abbinamenti. Si vuole continare cancellando gli abbinamenti esistenti?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, "Controllo abbinamenti") = MsgBoxResult.Yes Then
                 ' Existing target links are deleted before any row is copied, so an error during
                 ' the loop leaves the target with only part of the source set.
-                Base.Execute("DELETE * FROM [Abbinamenti] WHERE [CodStudioJaldarel]='" & basModulo.FmtSQLPar(StudioDA) & "'AND [CodPDCJaldarel] ='" & basModulo.FmtSQLPar(PDCBP) & "' AND [CodPDCEsterno] ='" & basModulo.FmtSQLPar(PDCEST) & "'")
+                Base.Execute("DELETE * FROM [Abbinamenti] WHERE [CodStudioJaldarel]='" & Replace(StudioDA, "'", "''") & "'AND [CodPDCJaldarel] ='" & Replace(PDCBP, "'", "''") & "' AND [CodPDCEsterno] ='" & Replace(PDCEST, "'", "''") & "'")
             Else
                 Me.Cursor = Cursors.Default
+                RsA.Close()
+                RsDa.Close()
                 Exit Sub
             End If
         End If
@@ -217,7 +227,7 @@ ErroreComando:
 
             ' A source link is copied only when its account (field 4) exists in the target
             ' external chart. Other rows are skipped without notice.
-            Call RsA.Open("[ContiEsterno] WHERE [CodPDC] ='" & basModulo.FmtSQLPar(PDCEST) & "' AND [Conti]='" & basModulo.FmtSQLPar(RsDa.Fields(4).Value & "") & "'", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            Call RsA.Open("[ContiEsterno] WHERE [CodPDC] ='" & Replace(PDCEST, "'", "''") & "' AND [Conti]='" & basModulo.FmtSQLPar(RsDa.Fields(4).Value & "") & "'", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If Not RsA.EOF Then
                 Call RsMov.Open("[Abbinamenti]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 RsMov.AddNew()

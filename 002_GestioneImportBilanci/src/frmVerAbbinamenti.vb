@@ -30,9 +30,8 @@ Public Class frmVerAbbinamenti
         Exit Sub
 errBeep:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        ' Every error is reported and execution then continues with the next line, so later steps
-        ' still run after a failed one.
-        Resume Next
+        ' The error is reported and loading stops, so a failed query is not read in a loop.
+        Exit Sub
 
     End Sub
 
@@ -60,6 +59,12 @@ errBeep:
 
         On Error GoTo errBeep
         lstvDatabase.Items.Clear()
+        lblStudio(0).Text = ""
+        lblStudio(1).Text = ""
+        lblPDCEsterno(0).Text = ""
+        lblPDCEsterno(1).Text = ""
+        lblPDCJaldarel(0).Text = ""
+        lblPDCJaldarel(1).Text = ""
 
         If Len(cmbAzienda.Text) > 0 Then
             ' The company code is the text before the first hyphen, matching the "code - name"
@@ -96,6 +101,7 @@ errBeep:
                 End If
                 Rs3.Close()
             End If
+            Rs0.Close()
         End If
 
         Rs0 = Nothing
@@ -165,7 +171,8 @@ errBeep:
         Exit Sub
 errBeep:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        Me.Cursor = Cursors.Default
+        Exit Sub
     End Sub
     Private Sub Stampa()
         Dim StrOut As StreamWriter

@@ -143,12 +143,13 @@ Public Class AbbinamentiTests
 
     <Fact>
     Public Sub AbbinamentoAUnContoEsternoAssenteResta()
+        Aggiungi("ContiEsterno", "ES1|F-310|Fornitori esteri")
         Dim f = Abbinamenti()
         Sottoconto(f, "2.01.001 - Fornitori")
         Assert.Equal({"Z999 - ***ASSENTE***"}, Testi(Ctl(Of ListView)(f, "lstvAbbinati")))
-        Scegli(Ctl(Of ListView)(f, "lstvNoAbbinati"), "F300 - Fornitori")
+        Scegli(Ctl(Of ListView)(f, "lstvNoAbbinati"), "F300 - Fornitori", "F-310 - Fornitori esteri")
         Ctl(Of Button)(f, "cmdAdd1").PerformClick()
-        Assert.Equal({"ST1|BP1|1.01.001|ES1|C100", "ST1|BP1|2.01.001|ES1|F300", "ST1|BP1|2.01.001|ES1|Z999"}, Righe("Abbinamenti"))
+        Assert.Equal({"ST1|BP1|1.01.001|ES1|C100", "ST1|BP1|2.01.001|ES1|F-310", "ST1|BP1|2.01.001|ES1|F300", "ST1|BP1|2.01.001|ES1|Z999"}, Righe("Abbinamenti"))
         NessunErrore()
     End Sub
 
@@ -191,6 +192,7 @@ Public Class AbbinamentiTests
 
     <Fact>
     Public Sub StampaMostraGliAbbinamentiEdEsporta()
+        Aggiungi("ContiEsterno", "ES1|F-310|Fornitori esteri")
         Dim f = Abbinamenti()
         Ctl(Of Button)(f, "cmdComando1").PerformClick()
         Dim anteprima = OpenForm(Of frmAnterpimaStampa)()
@@ -204,7 +206,7 @@ Public Class AbbinamentiTests
         Assert.Equal({"1|01|001|Cassa|P", "2|01|001|Fornitori|P"}, tabelle("stContiJaldarelS"))
         Assert.Equal({"C100|Cassa sede"}, tabelle("stContiEsterno"))
         Assert.Equal({"1|01|001|C100", "2|01|001|Z999"}, tabelle("stAbbinamenti"))
-        Assert.Equal({"B200|Banca popolare", "F300|Fornitori", "V400|Varie"}, tabelle("stContiEsternoNonAbb"))
+        Assert.Equal({"B200|Banca popolare", "F-310|Fornitori esteri", "F300|Fornitori", "V400|Varie"}, tabelle("stContiEsternoNonAbb"))
 
         Dim esportato = Path.Combine(Cartella, "abbinamenti.txt")
         SalvaCome(esportato)
@@ -227,6 +229,7 @@ Public Class AbbinamentiTests
     <Fact>
     Public Sub DuplicaCopiaGliAbbinamentiSeIlPianoDiArrivoHaIConti()
         Aggiungi("Abbinamenti", "ST1|BP1|1.01.002|ES1|B200", "ST1|BP1|2.01.001|ES1|F300", "ST2|BP1|1.01.009|ES2|B200")
+        Aggiungi("StudiJaldarel", "S'3|Studio Tre")
         Dim f = Apri(Of frmDuplicaAbb)(principale, "Duplica Abbinamenti")
         For Each scelta In {"_cmbStudio_0 ST1", "_cmbPDC_0 BP1", "_cmbPDCE_0 ES1", "_cmbStudio_1 ST2", "_cmbPDC_1 BP1", "_cmbPDCE_1 ES2"}
             Scegli(Ctl(Of ComboBox)(f, scelta.Split(" "c)(0)), scelta.Split(" "c)(1))
@@ -245,6 +248,21 @@ Public Class AbbinamentiTests
         Ctl(Of Button)(f, "cmdComando1").PerformClick()
         Assert.Equal("Non esistono abbinamenti tra il PDC esterno ES2 - Piano nuovo e il PDC B.Point BP1 - Piano B.Point per lo studio ST1 - Studio Uno", Messages.Last())
         Assert.Equal(6, Righe("Abbinamenti").Length)
+
+        ' Onto itself: nothing is copied and the links stay, Z999 too.
+        For Each scelta In {"_cmbPDCE_0 ES1", "_cmbStudio_1 ST1", "_cmbPDCE_1 ES1"}
+            Scegli(Ctl(Of ComboBox)(f, scelta.Split(" "c)(0)), scelta.Split(" "c)(1))
+        Next
+        prima = Righe("Abbinamenti")
+        Answer(DialogResult.Yes)
+        Ctl(Of Button)(f, "cmdComando1").PerformClick()
+        Assert.Equal("Origine e destinazione coincidono.", Messages.Last())
+        Assert.Equal(prima, Righe("Abbinamenti"))
+
+        ' A target code with an apostrophe is stored as it is.
+        Scegli(Ctl(Of ComboBox)(f, "_cmbStudio_1"), "S'3")
+        Ctl(Of Button)(f, "cmdComando1").PerformClick()
+        Assert.Equal({"S'3|BP1|1.01.001|ES1|C100", "S'3|BP1|1.01.002|ES1|B200", "S'3|BP1|2.01.001|ES1|F300"}, Righe("Abbinamenti").Where(Function(r) r.StartsWith("S'")))
         Assert.True(Ctl(Of Button)(f, "cmdComando1").Enabled)
         NessunErrore()
     End Sub
@@ -268,5 +286,25 @@ Public Class AbbinamentiTests
         Ctl(Of Button)(f, "cmdComando0").PerformClick()
         Assert.Equal("Non esistono conti non abbinati.", Messages.Last())
         Assert.Empty(lista.Items)
+    End Sub
+
+    <Fact>
+    Public Sub ConArchivioNonDisponibileOgniModuloSegnalaUnErrore()
+        Dim f = Apri(Of frmVerAbbinamenti)(principale, "Controllo Abbinamenti")
+        Scegli(Ctl(Of ComboBox)(f, "cmbAzienda"), "AZ1")
+        Dim errori = Function() Messages.Where(Function(m) m.StartsWith("Errore")).Count()
+        CType(Modulo("Base"), ADODB.Connection).Close()
+        Ctl(Of Button)(f, "cmdComando0").PerformClick()
+        Assert.Equal(1, errori())
+        Assert.Empty(Ctl(Of ListView)(f, "lstvDatabase").Items)
+        Assert.Equal(Cursors.Default, f.Cursor)
+        f.Close()
+        ' Each form that lists a table as it opens reports the failure once and opens.
+        Apri(Of frmVerAbbinamenti)(principale, "Controllo Abbinamenti")
+        Assert.Equal(2, errori())
+        Apri(Of frmDuplicaAbb)(principale, "Duplica Abbinamenti")
+        Assert.Equal(3, errori())
+        Apri(Of frmAbbinamentiNew)(principale, "Abbinamenti")
+        Assert.Equal(4, errori())
     End Sub
 End Class
