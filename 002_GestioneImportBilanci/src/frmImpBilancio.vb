@@ -41,8 +41,9 @@ BelvozaDBErr:
                 ' Studio
                 rsStudio = New ADODB.Recordset
                 ' Fields(0), Fields(6) and Fields(5) are read by position, so they depend on the
-                ' column order of Aziende. When no row matches, the labels keep their previous
-                ' text.
+                ' column order of Aziende. When no row matches, the studio and Jaldarel chart
+                ' labels keep their previous text, while the external chart labels, whose code the
+                ' import files accounts under, are cleared.
                 rsStudio.Open("[StudiJaldarel] WHERE [Codice] = '" & rsAziende.Fields(0).Value & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 If Not rsStudio.EOF Then
                     lblStudio0.Text = rsStudio.Fields(0).Value
@@ -55,6 +56,9 @@ BelvozaDBErr:
                 If Not rsPDCEs.EOF Then
                     lblPDCEsterno0.Text = rsPDCEs.Fields(0).Value
                     lblPDCEsterno1.Text = rsPDCEs.Fields(1).Value
+                Else
+                    lblPDCEsterno0.Text = ""
+                    lblPDCEsterno1.Text = ""
                 End If
                 rsPDCEs.Close()
                 ' PDC Jaldarel
@@ -66,6 +70,7 @@ BelvozaDBErr:
                 End If
                 rsPdCJaldarel.Close()
             End If
+            rsAziende.Close()
         End If
         rsAziende = Nothing
         rsStudio = Nothing
@@ -85,11 +90,11 @@ BelvozaDBErr:
             Case 1 ' Importa
                 If Len(cmbAzienda.Text) > 0 Then
                     ' The small bump and DoEvents let the bar repaint before the form is disabled.
-                    pgbTempo.Value += 10
+                    pgbTempo.Value = Math.Min(pgbTempo.Value + 10, pgbTempo.Maximum)
                     System.Windows.Forms.Application.DoEvents()
                     Me.Enabled = False
-                    ' bOK stays False when the file dialog is cancelled or a rule stops the
-                    ' import, and then the form closes below.
+                    ' bOK stays False when the file dialog is cancelled or a rule or an error
+                    ' stops the import, and then the form closes below.
                     bOK = False
                     ImportaBilancioCSV()
                     If bOK Then
@@ -273,7 +278,9 @@ BelvozaDBErr:
         Exit Sub
 BelvozaDBErr:
         GestioneErrore(Err.Number, Err.Description, "Importa Bilancio CSV", False)
-        Resume Next
+        ' The import stops at the first error and reports failure, though earlier rows set bOK.
+        bOK = False
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 
     Private Sub cmdGeneraFileEsempio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGeneraFileEsempio.Click

@@ -136,8 +136,9 @@ Public Class ImportTests
 
     ' ---------------- Import Bilanci Esterni ----------------
 
-    ' Two companies of studio S01 on chart P01, AZ1 on external chart E01; AZ1 has an old balance,
-    ' AZ2 one of its own, E01 an account with an old description. The Templates folder exists, as on Windows.
+    ' Two companies of studio S01 on chart P01, AZ1 on external chart E01, AZ2 on E02, and AZ3 with
+    ' no external chart; AZ1 has an old balance, AZ2 one of its own, E01 an account with an old
+    ' description. The Templates folder exists, as on Windows.
     Private Function ApriBilancio() As frmImpBilancio
         Dim principale = Avvia()
         Dim modelli As String = Environment.GetFolderPath(Environment.SpecialFolder.Templates)
@@ -149,6 +150,7 @@ Public Class ImportTests
         Aggiungi("PDCEsterno", "E02", "Altro piano")
         Aggiungi("Aziende", "S01", "AZ1", "Alfa srl", "", "", "P01", "E01")
         Aggiungi("Aziende", "S01", "AZ2", "Beta srl", "", "", "P01", "E02")
+        Aggiungi("Aziende", "S01", "AZ3", "Gamma srl", "", "", "P01", "")
         Aggiungi("BilancioEsterno", "AZ1", "9999", "Vecchio conto", 1.0, 2.0, 3.0)
         Aggiungi("BilancioEsterno", "AZ2", "1010", "Cassa Beta", 0.0, 7.0, 0.0)
         Aggiungi("ContiEsterno", "E01", "1010", "Vecchia cassa")
@@ -179,16 +181,42 @@ Public Class ImportTests
     End Sub
 
     <Fact>
-    Public Sub ImportoNonNumericoSegnalaLErroreEProsegue()
+    Public Sub ImportoNonNumericoSegnalaLErroreEInterrompe()
         Dim bilancio = ApriBilancio()
         Ctl(Of CheckBox)(bilancio, "chkEsempioContatto").Checked = False
         Scegli(Scrivi("bilancio.csv", Intestazione, "1010;Cassa;dieci;0;0", "2010;Banca;5;0;0"))
         Ctl(Of Button)(bilancio, "cmdComando1").PerformClick()
 
         Assert.StartsWith("Errore: ", Messages(0))
-        Assert.Equal({"Importazione terminata. N. righe di bilancio importate: 2", "Import Terminato."}, Messages.Skip(1))
-        Assert.Equal({"AZ1|1010|Cassa||0|0", "AZ1|2010|Banca|5|0|0", "AZ2|1010|Cassa Beta|0|7|0"}, Righe("BilancioEsterno"))
+        Assert.Equal({"L'importazione non è andata a buon fine o è stata interrotta."}, Messages.Skip(1))
+        Assert.Equal({"AZ2|1010|Cassa Beta|0|7|0"}, Righe("BilancioEsterno"))
         Assert.Contains("Importa Bilancio CSV", File.ReadAllText(Path.Combine(Cartella, "GestioneIB.txt")))
+    End Sub
+
+    ' The text driver cannot open its folder: the import stops at the first error instead of going
+    ' on with the unopened file and reporting success.
+    <Fact>
+    Public Sub DriverSenzaCartellaSegnalaLErroreUnaVolta()
+        Dim bilancio = ApriBilancio()
+        Directory.Delete(Environment.GetFolderPath(Environment.SpecialFolder.Templates), True)
+        Scegli(Scrivi("bilancio.csv", Intestazione, "1010;Cassa;1;2;3"))
+        Ctl(Of Button)(bilancio, "cmdComando1").PerformClick()
+
+        Assert.Equal(2, Messages.Count)
+        Assert.Equal("L'importazione non è andata a buon fine o è stata interrotta.", Messages.Last())
+        Assert.Equal(BilanciPrima, Righe("BilancioEsterno"))
+    End Sub
+
+    <Fact>
+    Public Sub AziendaSenzaPianoEsternoNonUsaQuelloDellaPrecedente()
+        Dim bilancio = ApriBilancio()
+        Ctl(Of ComboBox)(bilancio, "cmbAzienda").SelectedIndex = 2
+        Ctl(Of CheckBox)(bilancio, "chkEsempioContatto").Checked = False
+        Scegli(Scrivi("bilancio.csv", Intestazione, "1010;Cassa;1;2;3"))
+        Ctl(Of Button)(bilancio, "cmdComando1").PerformClick()
+
+        Assert.Equal("", Ctl(Of Label)(bilancio, "lblPDCEsterno0").Text)
+        Assert.Contains("E01|1010|Vecchia cassa", Righe("ContiEsterno"))
     End Sub
 
     <Theory>
