@@ -68,7 +68,7 @@ ErrGest:
                  Attiva()
             Case 1
                 On Error Resume Next
-                cmdOpenFileTXTOpen.ShowDialog()
+                If cmdOpenFileTXTOpen.ShowDialog() = Windows.Forms.DialogResult.Cancel Then cmdOpenFileTXTOpen.FileName = ""
                 On Error GoTo 0
                 file = cmdOpenFileTXTOpen.FileName
                 If Len(file) > 0 Then
@@ -159,7 +159,7 @@ ErrGest:
         If Not (IsDBNull(rsTmp.Fields(0).Value)) Then
             If InStr(1, rsTmp.Fields(0).Value, vbLf) > 0 And InStr(1, rsTmp.Fields(0).Value, vbCr) > 0 Then
                 If Not (IsDBNull(rsTmp.Fields(0).Value)) Then
-                    codice = Microsoft.VisualBasic.Left(rsTmp.Fields(0).Value, InStr(1, rsTmp.Fields(0).Value, vbLf) - 1)
+                    codice = Microsoft.VisualBasic.Left(rsTmp.Fields(0).Value, InStr(1, rsTmp.Fields(0).Value, vbCr) - 1)
                     pp = False
                 End If
             Else
@@ -354,11 +354,11 @@ ErrGest:
 		rsTmp1 = Nothing
 		Conto = Nothing
 		Exit Sub
-' Resume Next carries on with the statement after the one that failed, so a bad line does not stop
-' the import.
+' An error stops the import, which then reports failure, so no line is stored without its keys.
 ErrGest: 
         basErrore.GestioneErrore(Err.Number, Err.Description, Me.Text, False)
-        Resume Next
+        ok = False
+        Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
 
     ''' <summary>

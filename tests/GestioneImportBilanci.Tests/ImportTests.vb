@@ -128,6 +128,27 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub FileAnnullatoDopoUnImportNonReimportaIlPrecedente()
+        Dim importa = ApriImport(Piano)
+        Scegli(Nothing)
+        Ctl(Of Button)(importa, "cmdComando1").PerformClick()
+        Assert.Equal({"Importazione terminata con successo.", "Non è stato indicato il File"}, Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SenzaStudioNonImportaRigheSenzaChiave()
+        Dim principale = Avvia()
+        Aggiungi("StudiJaldarel", "S01", "Studio Uno")
+        Aggiungi("PDCJaldarel", "P01", "Piano base")
+        Dim importa = Apri(Of frmImportP)(principale, "Import PDC B.Point")
+        Ctl(Of ComboBox)(importa, "cmbPDC").SelectedIndex = 0
+        ImportaFile(importa, Piano)
+
+        Assert.Equal("Importazione non riuscita correttamente verificare che il file di import sia corretto.", Messages.Last())
+        Assert.Empty(Righe("ContiJaldarelM").Concat(Righe("ContiJaldarelC")).Concat(Righe("ContiJaldarel")))
+    End Sub
+
+    <Fact>
     Public Sub FileSenzaRigheRiconosciuteNonImportaNulla()
         ApriImport({"1;ATTIVITA", "1.05.010 TERRENI"})
         Assert.Equal({"Importazione non riuscita correttamente verificare che il file di import sia corretto."}, Messages)
