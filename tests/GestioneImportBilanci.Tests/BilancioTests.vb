@@ -213,6 +213,13 @@ Public Class BilancioTests
     ' Causali codes: one per type.
     Private ReadOnly Tipi() As String = {"Dare", "Avere", "Dare Cliente", "Avere Cliente", "Dare Fornitore", "Avere Fornitore", "Dare Apertura", "Avere Apertura", "Dare Cliente Apertura", "Avere Cliente Apertura", "Dare Fornitore Apertura", "Avere Fornitore Apertura"}
 
+    ' One causale of each type, coded 1 to 12.
+    Private Sub Causali()
+        For i As Integer = 0 To Tipi.Length - 1
+            Aggiungi("CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
+        Next
+    End Sub
+
     ''' <summary>Records: registration, line, account, causale, amount, side (of the second export where there are two).</summary>
     <Theory>
     <InlineData("optExport0", Nothing, "S", "1|1|101001ZZIMPO|003|135000|D 1|2|999999|002|135000|A 2|1|999999|001|30000|D 2|2|201001ZZIMPO|006|30000|A " &
@@ -222,9 +229,7 @@ Public Class BilancioTests
         "9|1|999999|001|20000|D 9|2|101001ZZIMPO|004|20000|A 10|1|999999|001|40000|D 10|2|201001ZZIMPO|006|40000|A 12|1|999999|001|130000|D 12|2|701001|002|130000|A")>
     Public Sub CreaFileMovimentiImpacchettaMovimEAziende(tipo As String, prima As String, tipoSalvato As String, attesi As String)
         Dim principale = Prepara()
-        For i As Integer = 0 To Tipi.Length - 1
-            Aggiungi("CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
-        Next
+        Causali()
         Dim f = Crea(principale, True)
         If prima IsNot Nothing Then Esporta(f, prima)
         Dim movim = Esporta(f, tipo)
@@ -237,9 +242,7 @@ Public Class BilancioTests
     <Fact>
     Public Sub CreaFileSenzaCopiaNonAnnunciaSuccesso()
         Dim principale = Prepara()
-        For i As Integer = 0 To Tipi.Length - 1
-            Aggiungi("CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
-        Next
+        Causali()
         Dim f = Crea(principale, False)
         ' A folder named s2s.fcp in the chosen folder stops the copy of the archive (under Mono the
         ' copy goes into such a folder, so it holds one of the same name).
@@ -251,9 +254,7 @@ Public Class BilancioTests
     <Fact>
     Public Sub CreaFileSenzaArchivioSiInterrompe()
         Dim principale = Prepara()
-        For i As Integer = 0 To Tipi.Length - 1
-            Aggiungi("CausaliJaldarel", CStr(i + 1), "Causale " & Tipi(i), Tipi(i))
-        Next
+        Causali()
         Dim f = Crea(principale, False)
         ' A folder named s2s.fcp in the temp folder keeps the packer from writing the archive.
         Dim intralcio = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "s2s.fcp")).FullName
