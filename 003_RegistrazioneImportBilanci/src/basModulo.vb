@@ -10,7 +10,6 @@ Module basModulo
 
     Public Sub ApriLink(ByVal ILink As String)
         Dim myprocess As New Process()
-        Dim sSysDir As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
 
         Try
             myprocess.StartInfo.FileName = ILink

@@ -160,10 +160,6 @@ Public Class frmAttivazioneLicenza
     Public Sub ApriLink(ByVal ILink As String)
 
         Dim myProcess As New System.Diagnostics.Process
-        Dim strApriCon As String
-
-
-        strApriCon = System.Environment.GetFolderPath(Environment.SpecialFolder.System)
 
         'non riesce ad aprire la pagina web
         Try

@@ -62,9 +62,10 @@ Public Class frmRinnovo
                 Dim Stato As Integer
                 Stato = 999
 
-                ' On Error Resume Next stays in effect until 489. A failure in any of these three
-                ' calls leaves Stato at 999 and ends in Case Else. Errors while saving the licence
-                ' or writing to the database in Case 0 are also skipped.
+                ' On Error Resume Next stays in effect up to the On Error GoTo 0 after the Select. A
+                ' failure in any of these three calls leaves Stato at 999 and ends in Case Else.
+                ' Errors while saving the licence or writing to the database in Case 0 are also
+                ' skipped.
                 On Error Resume Next
                 CodiceMacchina = oSkey.CodiceMacchinaRilevato
                 On Error Resume Next
