@@ -463,7 +463,7 @@ namespace Janus.Windows.FilterEditor
 
 			{
 
-				if (JNSE.CompareValues(objectValue, value, null, true) != 0)
+				if (ResourceHelper.CompareValues(objectValue, value, null, true) != 0)
 
 				{
 
@@ -589,7 +589,7 @@ namespace Janus.Windows.FilterEditor
 
 			showFieldsCheckBox.Width = 18;
 
-			showFieldsCheckBox.Image = JNSE.MakeTransparent(ResourceFile2.FilterIcon);
+			showFieldsCheckBox.Image = ResourceHelper.MakeTransparent(ResourceFile2.FilterIcon);
 
 			showFieldsCheckBox.ToolTipText = filterEditor.BuiltInTextList[BuiltInText.ShowFieldsButtonTooltip];
 
@@ -1090,7 +1090,7 @@ namespace Janus.Windows.FilterEditor
 
 								NumericEditBox numeric = new NumericEditBox();
 
-								numeric.ValueType = JNSE.GetNumericValueType(valueTypeCode);
+								numeric.ValueType = ResourceHelper.GetNumericValueType(valueTypeCode);
 
 								numeric.NullBehavior = Janus.Windows.GridEX.NumericEditNullBehavior.AllowDBNullAndNullString;
 
@@ -1331,7 +1331,7 @@ namespace Janus.Windows.FilterEditor
 
 {
 
-	internal class JNSE
+	internal class ResourceHelper
 
 	{
 

@@ -153,7 +153,7 @@ namespace Janus.Windows.FilterEditor
             buttonAddCondition.ShowFocusRectangle = false;
             buttonAddCondition.Margin = new Padding(7, 5, 3, 3);
             buttonAddCondition.TextHorizontalAlignment = TextAlignment.Near;
-            buttonAddCondition.Image = JNSE.MakeTransparent(ResourceFile2.Add);
+            buttonAddCondition.Image = ResourceHelper.MakeTransparent(ResourceFile2.Add);
             buttonAddCondition.Text = _builtInText[BuiltInText.EmptyConditionText];
             buttonAddCondition.Click += new EventHandler(buttonAddCondition_Click);
             int width = TextRenderer.MeasureText(_builtInText[BuiltInText.EmptyConditionText], this.Font).Width + 32;
@@ -190,7 +190,7 @@ namespace Janus.Windows.FilterEditor
             buttonAddCondition.Anchor = AnchorStyles.Left | AnchorStyles.Right;
             buttonAddCondition.Margin = new Padding(3, 5, 3, 3);
             buttonAddCondition.Width = 32;
-            buttonAddCondition.Image = JNSE.MakeTransparent(ResourceFile2.Add);
+            buttonAddCondition.Image = ResourceHelper.MakeTransparent(ResourceFile2.Add);
             buttonAddCondition.ToolTipText = _builtInText[BuiltInText.AddConditionTooltip];
             buttonAddCondition.Click += new EventHandler(buttonAddCondition_Click);
 
@@ -200,7 +200,7 @@ namespace Janus.Windows.FilterEditor
             buttonRemoveCondition.Anchor = AnchorStyles.Left | AnchorStyles.Right;
             buttonRemoveCondition.Margin = new Padding(3, 5, 3, 3);
             buttonRemoveCondition.Width = 32;
-            buttonRemoveCondition.Image = JNSE.MakeTransparent(ResourceFile2.Remove);
+            buttonRemoveCondition.Image = ResourceHelper.MakeTransparent(ResourceFile2.Remove);
             buttonRemoveCondition.ToolTipText = _builtInText[BuiltInText.RemoveConditionTooltip];
             buttonRemoveCondition.Click += new EventHandler(buttonRemoveCondition_Click);
 
@@ -985,7 +985,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.And) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.And,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.And, false, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.And, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.And;
@@ -995,7 +995,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.AndNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.AndNot,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.And, true, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.And, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.And;
@@ -1005,7 +1005,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.Or) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.Or,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.Or, false, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Or, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Or;
@@ -1015,7 +1015,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.OrNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.OrNot,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.Or, true, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Or, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Or;
@@ -1025,7 +1025,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.Xor) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.Xor,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.Xor, false, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Xor, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Xor;
@@ -1035,7 +1035,7 @@ namespace Janus.Windows.FilterEditor
             if ((aLO & AvailableLogicalOperators.XorNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.XorNot,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.Xor, true, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Xor, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Xor;
@@ -1209,7 +1209,7 @@ namespace Janus.Windows.FilterEditor
             UICommand command;
             foreach (ConditionOperator conditionOperator in operators)
             {
-                command = new UICommand(conditionOperator.ToString(), JNSE.GetConditionOperatorText(conditionOperator, _builtInText));
+                command = new UICommand(conditionOperator.ToString(), ResourceHelper.GetConditionOperatorText(conditionOperator, _builtInText));
                 command.Tag = conditionOperator;
 
                 menuComparisonOperators.Commands.Add(command);
@@ -1413,7 +1413,7 @@ namespace Janus.Windows.FilterEditor
                 p2.MouseDown += new MouseEventHandler(this.OnMouseDown);
                 p2.MouseUp += new MouseEventHandler(this.OnMouseUp);
             }
-            int width = TextRenderer.MeasureText(JNSE.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText), this.Font).Width + 45;
+            int width = TextRenderer.MeasureText(ResourceHelper.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText), this.Font).Width + 45;
 
             p2.ColumnCount = 2;
             p2.ColumnStyles.Add(new ColumnStyle(SizeType.Absolute, width));
@@ -1423,7 +1423,7 @@ namespace Janus.Windows.FilterEditor
 
             buttonLogicalOperators = new UIButton();
             buttonLogicalOperators.VisualStyleManager = _owner.VisualStyleManager;
-            buttonLogicalOperators.Text = JNSE.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText);
+            buttonLogicalOperators.Text = ResourceHelper.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText);
             buttonLogicalOperators.TextHorizontalAlignment = TextAlignment.Near;
             buttonLogicalOperators.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             buttonLogicalOperators.ButtonStyle = ButtonStyle.DropDown;
@@ -1652,7 +1652,7 @@ namespace Janus.Windows.FilterEditor
             this.ColumnStyles[1].Width = width;
 
             //Gets the Conditional operator text.
-            string conditionOperatorText = JNSE.GetConditionOperatorText(_conditionOperator, _builtInText);
+            string conditionOperatorText = ResourceHelper.GetConditionOperatorText(_conditionOperator, _builtInText);
 
             //Gets the MaxWidth from conditional operator.
             width = TextRenderer.MeasureText(conditionOperatorText, this.Font).Width + 32;
@@ -1694,7 +1694,7 @@ namespace Janus.Windows.FilterEditor
 
                         if (container != null)
                         {
-                            string text = JNSE.GetLogicalOperatorText(container.FilterCondition.LogicalOperator,
+                            string text = ResourceHelper.GetLogicalOperatorText(container.FilterCondition.LogicalOperator,
                                                           container.FilterCondition.Negation, _builtInText);
 
                             int width = TextRenderer.MeasureText(text,
