@@ -40,8 +40,8 @@ namespace Janus.Windows.FilterEditor
         private IJanusCondition _condition;
         private ConditionOperator _conditionOperator;
         private bool _allowFilterByFieldValue;
-        private JNSD _editFilter1;
-        private JNSD _editFilter2;
+        private ConditionValueEditor _editFilter1;
+        private ConditionValueEditor _editFilter2;
 
         #endregion
 
@@ -537,7 +537,7 @@ namespace Janus.Windows.FilterEditor
             }
         }
 
-        public JNSD EditFilterValue1
+        public ConditionValueEditor EditFilterValue1
         {
             get
             {
@@ -569,7 +569,7 @@ namespace Janus.Windows.FilterEditor
                 }
             }
         }
-        public JNSD EditFilterValue2
+        public ConditionValueEditor EditFilterValue2
         {
             get
             {
@@ -1247,7 +1247,7 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.EndsWith:
                     //All these operators use one edit control.
                     if (this.EditFilterValue1 == null)
-                        this.EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                        this.EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
 
                     //Ok! Clears The second one!
                     this.EditFilterValue2 = null; return;
@@ -1256,9 +1256,9 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.NotBetween:
                     //All these operators use two edit controls.
                     if (this.EditFilterValue1 == null)
-                        this.EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                        this.EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
                     if (this.EditFilterValue2 == null)
-                        this.EditFilterValue2 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value2);
+                        this.EditFilterValue2 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value2);
 
                     return;
 
@@ -1266,7 +1266,7 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.NoneOf:
                     //All these operators use one edit control.
                     if (this.EditFilterValue1 == null)
-                        this.EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                        this.EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
 
                     //Ok! Clears The second one!
                     this.EditFilterValue2 = null; return;
@@ -1310,7 +1310,7 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.BeginsWith:
                 case ConditionOperator.EndsWith:
                     //All these operators use one edit control.
-                    EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                    EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
 
                     //Ok! Clears The second one!
                     this.EditFilterValue2 = null;
@@ -1319,14 +1319,14 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.Between:
                 case ConditionOperator.NotBetween:
                     //All these operators use two edit controls.
-                    EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
-                    EditFilterValue2 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value2);
+                    EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                    EditFilterValue2 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value2);
                     break;
 
                 case ConditionOperator.AnyOf:
                 case ConditionOperator.NoneOf:
                     //All these operators use one edit control.
-                    EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                    EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
 
                     //Ok! Clears The second one!
                     this.EditFilterValue2 = null;

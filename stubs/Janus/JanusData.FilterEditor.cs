@@ -67,7 +67,7 @@ namespace Janus.Data
 	{
 	}
 
-	// The member names are the ones the editor binds to (D_.cs DisplayMember / ValueMember), as written there.
+	// The member names are the ones the editor binds to (ConditionValueEditor.cs DisplayMember / ValueMember), as written there.
 	public class JanusValueItem
 	{
 		public JanusValueItem(object value, string text)

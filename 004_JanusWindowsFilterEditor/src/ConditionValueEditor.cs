@@ -37,7 +37,7 @@ namespace Janus.Windows.FilterEditor
 
 	[ToolboxItem(false)]
 
-	internal class JNSD : UserControl
+	internal class ConditionValueEditor : UserControl
 
 	{
 
@@ -71,7 +71,7 @@ namespace Janus.Windows.FilterEditor
 
 		public event EventHandler ValueChanged ;
 
-		public JNSD (FilterEditor filterEditor, IJanusCondition condition, TypeCode typeCode, EditFilterValue editFilterValue)
+		public ConditionValueEditor (FilterEditor filterEditor, IJanusCondition condition, TypeCode typeCode, EditFilterValue editFilterValue)
 
 		{
 
