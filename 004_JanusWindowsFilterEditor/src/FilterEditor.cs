@@ -97,7 +97,7 @@ namespace Janus.Windows.FilterEditor
 			get;
 		}
 
-		void OnChildConditionRemoved(JNSC fContainer);
+		void OnChildConditionRemoved(ConditionContainer container);
 
 		void OnChildConditionAdded(Janus.Data.IJanusCondition condition);
 
@@ -176,7 +176,7 @@ namespace Janus.Windows.FilterEditor
 		private readonly Container components = new Container();
 		private IJanusTable table;
 		private IJanusCondition filterCondition;
-		private JNSC rootRow;
+		private ConditionContainer rootRow;
 		private UIContextMenu fieldsMenu;
 		private UICommandManager commandManager;
 		private VisualStyleManager visualStyleManager;
@@ -425,7 +425,7 @@ namespace Janus.Windows.FilterEditor
 				fieldsMenu.Dispose();
 				fieldsMenu = null;
 			}
-			rootRow = new JNSC(this, filterCondition, ClientSize.Width - 6);
+			rootRow = new ConditionContainer(this, filterCondition, ClientSize.Width - 6);
 			rootRow.Location = new Point(3, 3);
 			Controls.Add(rootRow);
 			ResumeLayout();
@@ -469,7 +469,7 @@ namespace Janus.Windows.FilterEditor
 		}
 
 		// The first row's remove button: no condition is left.
-		void ISupportLogicalOperators.OnChildConditionRemoved(JNSC fContainer)
+		void ISupportLogicalOperators.OnChildConditionRemoved(ConditionContainer container)
 		{
 			FilterCondition = null;
 		}

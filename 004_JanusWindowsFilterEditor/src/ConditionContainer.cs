@@ -14,7 +14,7 @@ using Janus.Windows.EditControls;
 namespace Janus.Windows.FilterEditor
 {
     [ToolboxItem(false)]
-    class JNSC : TableLayoutPanel, ISupportLogicalOperators
+    class ConditionContainer : TableLayoutPanel, ISupportLogicalOperators
     {
         private IContainer components;
 
@@ -101,7 +101,7 @@ namespace Janus.Windows.FilterEditor
         /// <summary>
         /// Generic constructor
         /// </summary>
-        internal JNSC(ISupportLogicalOperators owner,
+        internal ConditionContainer(ISupportLogicalOperators owner,
                       IJanusCondition condition, int width)
         {
             this.InitializeComponent();
@@ -275,13 +275,13 @@ namespace Janus.Windows.FilterEditor
         /// <summary>
         /// Invoked when the container row is removed
         /// </summary>
-        /// <param name="fContainer"></param>
-        void ISupportLogicalOperators.OnChildConditionRemoved(JNSC fContainer)
+        /// <param name="container"></param>
+        void ISupportLogicalOperators.OnChildConditionRemoved(ConditionContainer container)
         {
-            if ((_containersTable != null) && (_containersTable.ContainsValue(fContainer)))
+            if ((_containersTable != null) && (_containersTable.ContainsValue(container)))
             {
-                _containersTable.Remove(fContainer.FilterCondition);
-                int rowIndex = this.GetRow(fContainer.Parent);
+                _containersTable.Remove(container.FilterCondition);
+                int rowIndex = this.GetRow(container.Parent);
 
                 if (rowIndex != -1)
                 {
@@ -308,7 +308,7 @@ namespace Janus.Windows.FilterEditor
                     }
 
                     //Garbage collectoring...
-                    fContainer.Dispose();
+                    container.Dispose();
 
                     this.ResumeLayout(false);
                 }
@@ -605,7 +605,7 @@ namespace Janus.Windows.FilterEditor
 
         internal void owner_onMinimumSizeChanged(object sender, EventArgs e)
         {
-            JNSC container = sender as JNSC;
+            ConditionContainer container = sender as ConditionContainer;
 
             if (container != null && container.IsHandleCreated)
             {
@@ -711,7 +711,7 @@ namespace Janus.Windows.FilterEditor
 
             if (_containersTable != null)
             {
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
                     int width = 0;
 
@@ -837,7 +837,7 @@ namespace Janus.Windows.FilterEditor
         {
             if (_containersTable != null)
             {
-                foreach (JNSC c in _containersTable.Values)
+                foreach (ConditionContainer c in _containersTable.Values)
                 {
                     c.UpdateStateOfContainedElements();
                 }
@@ -871,7 +871,7 @@ namespace Janus.Windows.FilterEditor
 
             if (_containersTable != null)
             {
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
                     container.UpdateFonts();
                 }
@@ -884,7 +884,7 @@ namespace Janus.Windows.FilterEditor
             {
                 BuildLogicalOperatorsMenu();
 
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
                     container.RebuildLogicalOperatorsMenus();
                 }
@@ -913,7 +913,7 @@ namespace Janus.Windows.FilterEditor
 
             if (_containersTable != null)
             {
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                     ((UIButton)((TableLayoutPanel)container.Parent).GetControlFromPosition(0, 0)).DropDownContextMenu = menuLogicalOperators;
             }
         }
@@ -1353,7 +1353,7 @@ namespace Janus.Windows.FilterEditor
 
                 if (_containersTable != null)
                 {
-                    foreach (JNSC container in _containersTable.Values)
+                    foreach (ConditionContainer container in _containersTable.Values)
                     {
                         preferredHeight = preferredHeight + container.MinimumRowsHeight + 3;
                     }
@@ -1432,7 +1432,7 @@ namespace Janus.Windows.FilterEditor
             buttonLogicalOperators.DropDownContextMenu = GetLogicalOperatorsMenu();
             buttonLogicalOperators.Tag = condition;
             buttonLogicalOperators.ShowFocusRectangle = false;
-            JNSC container = new JNSC(this, condition, 0);
+            ConditionContainer container = new ConditionContainer(this, condition, 0);
 
             _containersTable.Add(condition, container);
 
@@ -1457,7 +1457,7 @@ namespace Janus.Windows.FilterEditor
         {
             if (_containersTable != null && this.ContainsFocus)
             {
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
                     if (container.ContainsFocus)
                     {
@@ -1501,7 +1501,7 @@ namespace Janus.Windows.FilterEditor
         {
             base.OnParentChanged(e);
 
-            if (this.Parent != null && !(this.Parent is JNSC))
+            if (this.Parent != null && !(this.Parent is ConditionContainer))
                 this.ResizeRows();
         }
 
@@ -1690,7 +1690,7 @@ namespace Janus.Windows.FilterEditor
 
                     if (panel != null)
                     {
-                        JNSC container = panel.GetControlFromPosition(1, 0) as JNSC;
+                        ConditionContainer container = panel.GetControlFromPosition(1, 0) as ConditionContainer;
 
                         if (container != null)
                         {
