@@ -153,7 +153,7 @@ namespace Janus.Windows.FilterEditor
             buttonAddCondition.ShowFocusRectangle = false;
             buttonAddCondition.Margin = new Padding(7, 5, 3, 3);
             buttonAddCondition.TextHorizontalAlignment = TextAlignment.Near;
-            buttonAddCondition.Image = ResourceHelper.MakeTransparent(ResourceFile2.Add);
+            buttonAddCondition.Image = ResourceHelper.MakeTransparent(FilterEditorImages.Add);
             buttonAddCondition.Text = _builtInText[BuiltInText.EmptyConditionText];
             buttonAddCondition.Click += new EventHandler(buttonAddCondition_Click);
             int width = TextRenderer.MeasureText(_builtInText[BuiltInText.EmptyConditionText], this.Font).Width + 32;
@@ -190,7 +190,7 @@ namespace Janus.Windows.FilterEditor
             buttonAddCondition.Anchor = AnchorStyles.Left | AnchorStyles.Right;
             buttonAddCondition.Margin = new Padding(3, 5, 3, 3);
             buttonAddCondition.Width = 32;
-            buttonAddCondition.Image = ResourceHelper.MakeTransparent(ResourceFile2.Add);
+            buttonAddCondition.Image = ResourceHelper.MakeTransparent(FilterEditorImages.Add);
             buttonAddCondition.ToolTipText = _builtInText[BuiltInText.AddConditionTooltip];
             buttonAddCondition.Click += new EventHandler(buttonAddCondition_Click);
 
@@ -200,7 +200,7 @@ namespace Janus.Windows.FilterEditor
             buttonRemoveCondition.Anchor = AnchorStyles.Left | AnchorStyles.Right;
             buttonRemoveCondition.Margin = new Padding(3, 5, 3, 3);
             buttonRemoveCondition.Width = 32;
-            buttonRemoveCondition.Image = ResourceHelper.MakeTransparent(ResourceFile2.Remove);
+            buttonRemoveCondition.Image = ResourceHelper.MakeTransparent(FilterEditorImages.Remove);
             buttonRemoveCondition.ToolTipText = _builtInText[BuiltInText.RemoveConditionTooltip];
             buttonRemoveCondition.Click += new EventHandler(buttonRemoveCondition_Click);
 

@@ -589,7 +589,7 @@ namespace Janus.Windows.FilterEditor
 
 			showFieldsCheckBox.Width = 18;
 
-			showFieldsCheckBox.Image = ResourceHelper.MakeTransparent(ResourceFile2.FilterIcon);
+			showFieldsCheckBox.Image = ResourceHelper.MakeTransparent(FilterEditorImages.FilterIcon);
 
 			showFieldsCheckBox.ToolTipText = filterEditor.BuiltInTextList[BuiltInText.ShowFieldsButtonTooltip];
 

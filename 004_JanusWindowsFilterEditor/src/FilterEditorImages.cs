@@ -2,14 +2,15 @@ using System.Windows.Forms;
 namespace Janus.Windows.FilterEditor
 {
 // ReSharper disable InconsistentNaming
+	// The images of ResourceFile.resx, the same resources that ResourceFile reads.
 	[global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0")]
 	[global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
-	internal class ResourceFile2
+	internal class FilterEditorImages
 	{
 		static System.Resources.ResourceManager resourceMan;
 		static System.Globalization.CultureInfo resourceCulture;
 
-		internal ResourceFile2()
+		internal FilterEditorImages()
 		{
 		}
 		
