@@ -57,8 +57,8 @@ namespace Janus.Windows.FilterEditor
 	public class BuiltInTextEditor : System.Windows.Forms.Form
 	{
 		private System.ComponentModel.IContainer components = null; 
-		private UIButton okButton;
 		private UIButton cancelButton;
+		private UIButton okButton;
 		private Janus.Windows.GridEX.GridEX grid;
 		private UIGroupBox panelContainer;
 		private BuiltInTextList textList;
@@ -77,8 +77,8 @@ namespace Janus.Windows.FilterEditor
 		{ 
 			GridEXLayout grid_DesignTimeLayout = new GridEXLayout(); 
 			System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(BuiltInTextEditor)); 
-			this.okButton = new UIButton(); 
 			this.cancelButton = new UIButton(); 
+			this.okButton = new UIButton(); 
 			this.grid = new Janus.Windows.GridEX.GridEX(); 
 			this.panelContainer = new UIGroupBox(); 
 			((System.ComponentModel.ISupportInitialize)(this.grid)).BeginInit(); 
@@ -86,28 +86,28 @@ namespace Janus.Windows.FilterEditor
 			this.panelContainer.SuspendLayout(); 
 			this.SuspendLayout(); 
 			//
+			// cancelButton
+			//
+			this.cancelButton.Anchor = (System.Windows.Forms.AnchorStyles)(System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right); 
+			this.cancelButton.DialogResult = System.Windows.Forms.DialogResult.Cancel; 
+			this.cancelButton.Location = new System.Drawing.Point(632, 376); 
+			this.cancelButton.Name = "cancelButton"; 
+			this.cancelButton.Size = new System.Drawing.Size(86, 23); 
+			this.cancelButton.TabIndex = 2; 
+			this.cancelButton.Text = "Cancel"; 
+			this.cancelButton.VisualStyle = Janus.Windows.UI.VisualStyle.Office2003; 
+			//
 			// okButton
 			//
 			this.okButton.Anchor = (System.Windows.Forms.AnchorStyles)(System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right); 
-			this.okButton.DialogResult = System.Windows.Forms.DialogResult.Cancel; 
-			this.okButton.Location = new System.Drawing.Point(632, 376); 
-			this.okButton.Name = "cancelButton"; 
+			this.okButton.DialogResult = System.Windows.Forms.DialogResult.OK; 
+			this.okButton.Location = new System.Drawing.Point(540, 376); 
+			this.okButton.Name = "okButton"; 
 			this.okButton.Size = new System.Drawing.Size(86, 23); 
-			this.okButton.TabIndex = 2; 
-			this.okButton.Text = "Cancel"; 
+			this.okButton.TabIndex = 1; 
+			this.okButton.Text = "OK"; 
 			this.okButton.VisualStyle = Janus.Windows.UI.VisualStyle.Office2003; 
-			//
-			// btnOk
-			//
-			this.cancelButton.Anchor = (System.Windows.Forms.AnchorStyles)(System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right); 
-			this.cancelButton.DialogResult = System.Windows.Forms.DialogResult.OK; 
-			this.cancelButton.Location = new System.Drawing.Point(540, 376); 
-			this.cancelButton.Name = "okButton"; 
-			this.cancelButton.Size = new System.Drawing.Size(86, 23); 
-			this.cancelButton.TabIndex = 1; 
-			this.cancelButton.Text = "OK"; 
-			this.cancelButton.VisualStyle = Janus.Windows.UI.VisualStyle.Office2003; 
-			this.cancelButton.Click += new System.EventHandler(this.btnOk_Click); 
+			this.okButton.Click += new System.EventHandler(this.btnOk_Click); 
 			//
 			// grid
 			//
@@ -131,8 +131,8 @@ namespace Janus.Windows.FilterEditor
 			//
 			this.panelContainer.BackgroundStyle = Janus.Windows.EditControls.BackgroundStyle.ControlContainer; 
 			this.panelContainer.Controls.Add(this.grid); 
-			this.panelContainer.Controls.Add(this.cancelButton);
-			this.panelContainer.Controls.Add(this.okButton); 
+			this.panelContainer.Controls.Add(this.okButton);
+			this.panelContainer.Controls.Add(this.cancelButton); 
 			this.panelContainer.Dock = System.Windows.Forms.DockStyle.Fill; 
 			this.panelContainer.FrameStyle = Janus.Windows.EditControls.FrameStyle.None; 
 			this.panelContainer.Location = new System.Drawing.Point(0, 0); 
