@@ -32,7 +32,7 @@ namespace Janus.Windows.FilterEditor
 
         BuiltInTextList _builtInText;
 
-        internal bool disposed;
+        internal bool builtInTextChanged;
         UIContextMenu menuLogicalOperators;
         private UIContextMenu menuComparisonOperators;
         private UIContextMenu menuNewCriteria;
@@ -377,7 +377,7 @@ namespace Janus.Windows.FilterEditor
 
             return menuLogicalOperators;
         }
-        private UIContextMenu GetPopupGridEXMenu()
+        private UIContextMenu GetConditionOperatorsMenu()
         {
             if (menuComparisonOperators == null)
                 BuildConditionOperatorsMenu();
@@ -1485,16 +1485,16 @@ namespace Janus.Windows.FilterEditor
 
         protected override void OnPaint(PaintEventArgs e)
         {
-            if (disposed)
+            if (builtInTextChanged)
             {
                 this._owner.FilterEditor.RefreshBuiltInText();
-                this.disposed = false;
+                this.builtInTextChanged = false;
             }
 
             Graphics graphics = e.Graphics;
 
             DrawContainer(graphics);
-            this.DrawhConnections(graphics);
+            this.DrawConnections(graphics);
         }
 
         protected override void OnParentChanged(EventArgs e)
@@ -1528,7 +1528,7 @@ namespace Janus.Windows.FilterEditor
         /// Draw connections between the condition operators.
         /// </summary>
         /// <param name="graphics">Paint event's graphics</param>
-        private void DrawhConnections(Graphics graphics)
+        private void DrawConnections(Graphics graphics)
         {
             if (_condition != null && _condition.Conditions.Count > 0)
             {

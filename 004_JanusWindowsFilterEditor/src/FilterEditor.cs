@@ -410,7 +410,7 @@ namespace Janus.Windows.FilterEditor
 		{
 			if (LayoutUpdates)
 			{
-				rootRow.disposed = true;
+				rootRow.builtInTextChanged = true;
 				rootRow.Invalidate();
 			}
 		}
