@@ -287,8 +287,8 @@ namespace Janus.Windows.FilterEditor
                 {
                     this.SuspendLayout();
 
-                    TableLayoutPanel p = (TableLayoutPanel)this.GetControlFromPosition(0, rowIndex);
-                    p.Dispose();
+                    TableLayoutPanel panel = (TableLayoutPanel)this.GetControlFromPosition(0, rowIndex);
+                    panel.Dispose();
 
                     int rowCount = this.RowCount;
 
@@ -301,10 +301,10 @@ namespace Janus.Windows.FilterEditor
                     //Update all the controls that are placed in rows greater than the actual removed condition
                     for (int i = rowIndex + 1; i < rowCount; i++)
                     {
-                        Control c = this.GetControlFromPosition(0, i);
+                        Control control = this.GetControlFromPosition(0, i);
 
                         //The row is updated according to its < logical > position within the condition structures.
-                        this.SetRow(c, i - 1);
+                        this.SetRow(control, i - 1);
                     }
 
                     //Garbage collectoring...
@@ -616,8 +616,8 @@ namespace Janus.Windows.FilterEditor
                     int width, height;
 
                     {
-                        Point point1 = this.PointToClient(pt);
-                        width = point1.X + 6;
+                        Point point = this.PointToClient(pt);
+                        width = point.X + 6;
                         height = this.PointToClient(pt).Y + 6;
 
                         if (width > this.MinimumSize.Width)
@@ -837,9 +837,9 @@ namespace Janus.Windows.FilterEditor
         {
             if (_containersTable != null)
             {
-                foreach (ConditionContainer c in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
-                    c.UpdateStateOfContainedElements();
+                    container.UpdateStateOfContainedElements();
                 }
             }
             //Update interface.
@@ -976,13 +976,13 @@ namespace Janus.Windows.FilterEditor
         }
         private void BuildLogicalMenu()
         {
-            AvailableLogicalOperators aLO = _owner.FilterEditor.AvailableLogicalOperators;
+            AvailableLogicalOperators availableOperators = _owner.FilterEditor.AvailableLogicalOperators;
 
             UICommand command;
 
             //Add controls foreach Logical conditions
 
-            if ((aLO & AvailableLogicalOperators.And) != 0)
+            if ((availableOperators & AvailableLogicalOperators.And) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.And,
                                         ResourceHelper.GetLogicalOperatorText(LogicalOperator.And, false, this._builtInText)
@@ -992,7 +992,7 @@ namespace Janus.Windows.FilterEditor
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.AndNot) != 0)
+            if ((availableOperators & AvailableLogicalOperators.AndNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.AndNot,
                                         ResourceHelper.GetLogicalOperatorText(LogicalOperator.And, true, this._builtInText)
@@ -1002,7 +1002,7 @@ namespace Janus.Windows.FilterEditor
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.Or) != 0)
+            if ((availableOperators & AvailableLogicalOperators.Or) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.Or,
                                         ResourceHelper.GetLogicalOperatorText(LogicalOperator.Or, false, this._builtInText)
@@ -1012,7 +1012,7 @@ namespace Janus.Windows.FilterEditor
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.OrNot) != 0)
+            if ((availableOperators & AvailableLogicalOperators.OrNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.OrNot,
                                         ResourceHelper.GetLogicalOperatorText(LogicalOperator.Or, true, this._builtInText)
@@ -1022,7 +1022,7 @@ namespace Janus.Windows.FilterEditor
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.Xor) != 0)
+            if ((availableOperators & AvailableLogicalOperators.Xor) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.Xor,
                                         ResourceHelper.GetLogicalOperatorText(LogicalOperator.Xor, false, this._builtInText)
@@ -1032,7 +1032,7 @@ namespace Janus.Windows.FilterEditor
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.XorNot) != 0)
+            if ((availableOperators & AvailableLogicalOperators.XorNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.XorNot,
                                         ResourceHelper.GetLogicalOperatorText(LogicalOperator.Xor, true, this._builtInText)
@@ -1403,22 +1403,22 @@ namespace Janus.Windows.FilterEditor
 
             RowStyles.Add(new RowStyle(SizeType.Absolute, this.RowHeight));
 
-            TransparentTableLayoutPanel p2 = new TransparentTableLayoutPanel();
+            TransparentTableLayoutPanel panel = new TransparentTableLayoutPanel();
 
-            if (p2 != null)
+            if (panel != null)
             {
-                p2.Margin = new Padding(0);
-                p2.Dock = DockStyle.Fill;
+                panel.Margin = new Padding(0);
+                panel.Dock = DockStyle.Fill;
 
-                p2.MouseDown += new MouseEventHandler(this.OnMouseDown);
-                p2.MouseUp += new MouseEventHandler(this.OnMouseUp);
+                panel.MouseDown += new MouseEventHandler(this.OnMouseDown);
+                panel.MouseUp += new MouseEventHandler(this.OnMouseUp);
             }
             int width = TextRenderer.MeasureText(ResourceHelper.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText), this.Font).Width + 45;
 
-            p2.ColumnCount = 2;
-            p2.ColumnStyles.Add(new ColumnStyle(SizeType.Absolute, width));
-            p2.ColumnStyles.Add(new ColumnStyle(SizeType.Percent, 100f));
-            this.SetColumnSpan(p2, this.ColumnCount);
+            panel.ColumnCount = 2;
+            panel.ColumnStyles.Add(new ColumnStyle(SizeType.Absolute, width));
+            panel.ColumnStyles.Add(new ColumnStyle(SizeType.Percent, 100f));
+            this.SetColumnSpan(panel, this.ColumnCount);
 
 
             buttonLogicalOperators = new UIButton();
@@ -1440,12 +1440,12 @@ namespace Janus.Windows.FilterEditor
             container.Dock = DockStyle.Top;
             container.onMinimumSizeChanged += new EventHandler(this.owner_onMinimumSizeChanged);
 
-            p2.Controls.Add(buttonLogicalOperators, 0, 0);
-            p2.Controls.Add(container, 1, 0);
+            panel.Controls.Add(buttonLogicalOperators, 0, 0);
+            panel.Controls.Add(container, 1, 0);
 
             this.UpdateStateOfContainedElements();
 
-            this.Controls.Add(p2, 0, RowCount - 1);
+            this.Controls.Add(panel, 0, RowCount - 1);
             this.RowStyles[RowCount - 1].Height = container.Height + 3;
         }
 
@@ -1580,7 +1580,7 @@ namespace Janus.Windows.FilterEditor
         /// <param name="graphics">Paint event's graphics</param>
         private void DrawContainer(Graphics graphics)
         {
-            int radious = 5;
+            int radius = 5;
 
             int left = this.ClientRectangle.Left;
             int right = this.ClientRectangle.Right - 1;
@@ -1589,14 +1589,14 @@ namespace Janus.Windows.FilterEditor
 
             //Creates path.
             System.Drawing.Drawing2D.GraphicsPath path = new System.Drawing.Drawing2D.GraphicsPath();
-            path.AddLine(left + radious, top, right - radious, top);
-            path.AddArc(right - radious * 2, top, radious * 2, radious * 2, -90F, 90F);
-            path.AddLine(right, top + radious, right, bottom - radious);
-            path.AddArc(right - radious * 2, bottom - radious * 2, radious * 2, radious * 2, 0F, 90F);
-            path.AddLine(right - radious, bottom, left + radious, bottom);
-            path.AddArc(left, bottom - radious * 2, radious * 2, radious * 2, 90F, 90F);
-            path.AddLine(left, bottom - radious, left, top + radious);
-            path.AddArc(left, top, radious * 2, radious * 2, 180F, 90F);
+            path.AddLine(left + radius, top, right - radius, top);
+            path.AddArc(right - radius * 2, top, radius * 2, radius * 2, -90F, 90F);
+            path.AddLine(right, top + radius, right, bottom - radius);
+            path.AddArc(right - radius * 2, bottom - radius * 2, radius * 2, radius * 2, 0F, 90F);
+            path.AddLine(right - radius, bottom, left + radius, bottom);
+            path.AddArc(left, bottom - radius * 2, radius * 2, radius * 2, 90F, 90F);
+            path.AddLine(left, bottom - radius, left, top + radius);
+            path.AddArc(left, top, radius * 2, radius * 2, 180F, 90F);
             path.CloseFigure();
 
             //Borders and Fill Colors.
