@@ -231,7 +231,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		private void FieldsMenu_CommandClick (object s, CommandEventArgs e)
+		private void FieldsMenu_CommandClick (object sender, CommandEventArgs e)
 
 		{
 
@@ -244,7 +244,7 @@ namespace Janus.Windows.FilterEditor
 		}
 
 
-		private void Editor_KeyEvent (object s, KeyEventArgs e)
+		private void Editor_KeyEvent (object sender, KeyEventArgs e)
 
 		{
 
@@ -254,9 +254,9 @@ namespace Janus.Windows.FilterEditor
 
 				UpdateValue(false);
 
-				UIPermission up = new UIPermission(UIPermissionWindow.AllWindows);
+				UIPermission permission = new UIPermission(UIPermissionWindow.AllWindows);
 
-				up.Assert();
+				permission.Assert();
 
 				try
 
@@ -290,7 +290,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		private void Editor_ValueChanged (object s, EventArgs e)
+		private void Editor_ValueChanged (object sender, EventArgs e)
 
 		{
 
@@ -298,7 +298,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		private void Control_LostFocus (object s, EventArgs e)
+		private void Control_LostFocus (object sender, EventArgs e)
 
 		{
 
@@ -501,7 +501,7 @@ namespace Janus.Windows.FilterEditor
 
 			{
 
-				if ((object) field != (object) value)
+				if (field != value)
 
 				{
 
@@ -601,11 +601,11 @@ namespace Janus.Windows.FilterEditor
 
 				IJanusTable table = Condition.Field.Table;
 
-				foreach (IJanusField f in table.Fields)
+				foreach (IJanusField tableField in table.Fields)
 
 				{
 
-					if (f != Condition.Field && f.DataTypeCode == Condition.Field.DataTypeCode)
+					if (tableField != Condition.Field && tableField.DataTypeCode == Condition.Field.DataTypeCode)
 
 					{
 
@@ -657,11 +657,11 @@ namespace Janus.Windows.FilterEditor
 
 						name = tableField.Key;
 
-					UICommand com = new UICommand(tableField.DataMember, name);
+					UICommand command = new UICommand(tableField.DataMember, name);
 
-					com.Tag = tableField;
+					command.Tag = tableField;
 
-					fieldsMenu.Commands.Add(com);
+					fieldsMenu.Commands.Add(command);
 
 				}
 
@@ -671,25 +671,25 @@ namespace Janus.Windows.FilterEditor
 
 			{
 
-				String ddn = field.DisplayName;
+				String displayName = field.DisplayName;
 
-				if (ddn.Length == 0)
+				if (displayName.Length == 0)
 
-					ddn = field.Key;
+					displayName = field.Key;
 
 				if (!fieldsMenu.Commands.Contains(field.DataMember))
 
 				{
 
-					UICommand com = new UICommand(field.DataMember, ddn);
+					UICommand command = new UICommand(field.DataMember, displayName);
 
-					com.Tag = field;
+					command.Tag = field;
 
-					fieldsMenu.Commands.Add(com);
+					fieldsMenu.Commands.Add(command);
 
 				}
 
-				fieldButton.Text = ddn;
+				fieldButton.Text = displayName;
 
 			}
 
@@ -977,13 +977,13 @@ namespace Janus.Windows.FilterEditor
 
 			{
 
-				Janus.Data.FilterEditType fet = condition.Field.FilterEditType;
+				Janus.Data.FilterEditType filterEditType = condition.Field.FilterEditType;
 
-				if (fet == Janus.Data.FilterEditType.Default)
+				if (filterEditType == Janus.Data.FilterEditType.Default)
 
-					fet = condition.Field.DefaultFilterEditType;
+					filterEditType = condition.Field.DefaultFilterEditType;
 
-				switch (fet)
+				switch (filterEditType)
 
 				{
 
@@ -1024,7 +1024,7 @@ namespace Janus.Windows.FilterEditor
 
 						combobox.BindingContext = new BindingContext();
 
-						if (fet == Janus.Data.FilterEditType.DropDownList)
+						if (filterEditType == Janus.Data.FilterEditType.DropDownList)
 
 						{
 
@@ -1234,13 +1234,13 @@ namespace Janus.Windows.FilterEditor
 
 		{
 
-			Janus.Data.FilterEditType fet = condition.Field.FilterEditType;
+			Janus.Data.FilterEditType filterEditType = condition.Field.FilterEditType;
 
-			if (fet == Janus.Data.FilterEditType.Default)
+			if (filterEditType == Janus.Data.FilterEditType.Default)
 
-				fet = condition.Field.DefaultFilterEditType;
+				filterEditType = condition.Field.DefaultFilterEditType;
 
-			if (fet == Janus.Data.FilterEditType.Combo || fet == Janus.Data.FilterEditType.DropDownList || condition.ConditionOperator == ConditionOperator.NotIn || condition.ConditionOperator == ConditionOperator.In)
+			if (filterEditType == Janus.Data.FilterEditType.Combo || filterEditType == Janus.Data.FilterEditType.DropDownList || condition.ConditionOperator == ConditionOperator.NotIn || condition.ConditionOperator == ConditionOperator.In)
 
 			{
 
@@ -1262,7 +1262,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		private void ShowFieldsCheckBox_CheckedChanged (object s, EventArgs e)
+		private void ShowFieldsCheckBox_CheckedChanged (object sender, EventArgs e)
 
 		{
 
