@@ -20,7 +20,7 @@ namespace Janus.Windows.FilterEditor
 
 	{
 
-		internal static string GetLogicalOperatorText (LogicalOperator op, bool not, BuiltInTextList blt)
+		internal static string GetLogicalOperatorText (LogicalOperator op, bool not, BuiltInTextList builtInTextList)
 
 		{
 
@@ -34,7 +34,7 @@ namespace Janus.Windows.FilterEditor
 
 					{
 
-						return blt[BuiltInText.OrNotOperator];
+						return builtInTextList[BuiltInText.OrNotOperator];
 
 					}
 
@@ -42,7 +42,7 @@ namespace Janus.Windows.FilterEditor
 
 					{
 
-						return blt[BuiltInText.OrOperator];
+						return builtInTextList[BuiltInText.OrOperator];
 
 					}
 
@@ -53,7 +53,7 @@ namespace Janus.Windows.FilterEditor
 
 					{
 
-						return blt[BuiltInText.XorNotOperator];
+						return builtInTextList[BuiltInText.XorNotOperator];
 
 					}
 
@@ -61,7 +61,7 @@ namespace Janus.Windows.FilterEditor
 
 					{
 
-						return blt[BuiltInText.XorOperator];
+						return builtInTextList[BuiltInText.XorOperator];
 
 					}
 
@@ -72,7 +72,7 @@ namespace Janus.Windows.FilterEditor
 
 					{
 
-						return blt[BuiltInText.AndNotOperator];
+						return builtInTextList[BuiltInText.AndNotOperator];
 
 					}
 
@@ -80,7 +80,7 @@ namespace Janus.Windows.FilterEditor
 
 					{
 
-						return blt[BuiltInText.AndOperator];
+						return builtInTextList[BuiltInText.AndOperator];
 
 					}
 
@@ -89,7 +89,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		internal static string GetConditionOperatorText (ConditionOperator op, BuiltInTextList blt)
+		internal static string GetConditionOperatorText (ConditionOperator op, BuiltInTextList builtInTextList)
 
 		{
 
@@ -99,75 +99,75 @@ namespace Janus.Windows.FilterEditor
 
 				case ConditionOperator.BeginsWith :
 
-					return blt[BuiltInText.BeginsWith];
+					return builtInTextList[BuiltInText.BeginsWith];
 
 				case ConditionOperator.Between :
 
-					return blt[BuiltInText.Between];
+					return builtInTextList[BuiltInText.Between];
 
 				case ConditionOperator.Contains :
 
-					return blt[BuiltInText.Contains];
+					return builtInTextList[BuiltInText.Contains];
 
 				case ConditionOperator.EndsWith :
 
-					return blt[BuiltInText.EndsWith];
+					return builtInTextList[BuiltInText.EndsWith];
 
 				case ConditionOperator.Equal :
 
-					return blt[BuiltInText.Equal];
+					return builtInTextList[BuiltInText.Equal];
 
 				case ConditionOperator.GreaterThan :
 
-					return blt[BuiltInText.GreaterThan];
+					return builtInTextList[BuiltInText.GreaterThan];
 
 				case ConditionOperator.GreaterThanOrEqualTo :
 
-					return blt[BuiltInText.GreaterThanOrEqualTo];
+					return builtInTextList[BuiltInText.GreaterThanOrEqualTo];
 
 				case ConditionOperator.In :
 
-					return blt[BuiltInText.In];
+					return builtInTextList[BuiltInText.In];
 
 				case ConditionOperator.IsEmpty :
 
-					return blt[BuiltInText.IsEmpty];
+					return builtInTextList[BuiltInText.IsEmpty];
 
 				case ConditionOperator.IsNull :
 
-					return blt[BuiltInText.IsNull];
+					return builtInTextList[BuiltInText.IsNull];
 
 				case ConditionOperator.LessThan :
 
-					return blt[BuiltInText.LessThan];
+					return builtInTextList[BuiltInText.LessThan];
 
 				case ConditionOperator.LessThanOrEqualTo :
 
-					return blt[BuiltInText.LessThanOrEqualTo];
+					return builtInTextList[BuiltInText.LessThanOrEqualTo];
 
 				case ConditionOperator.NotBetween :
 
-					return blt[BuiltInText.NotBetween];
+					return builtInTextList[BuiltInText.NotBetween];
 
 				case ConditionOperator.NotContains :
 
-					return blt[BuiltInText.NotContains];
+					return builtInTextList[BuiltInText.NotContains];
 
 				case ConditionOperator.NotEqual :
 
-					return blt[BuiltInText.NotEqual];
+					return builtInTextList[BuiltInText.NotEqual];
 
 				case ConditionOperator.NotIn :
 
-					return blt[BuiltInText.NotIn];
+					return builtInTextList[BuiltInText.NotIn];
 
 				case ConditionOperator.NotIsEmpty :
 
-					return blt[BuiltInText.NotIsEmpty];
+					return builtInTextList[BuiltInText.NotIsEmpty];
 
 				case ConditionOperator.NotIsNull :
 
-					return blt[BuiltInText.NotIsNull];
+					return builtInTextList[BuiltInText.NotIsNull];
 
 				default :
 
@@ -321,11 +321,11 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		internal static Janus.Windows.GridEX.NumericEditValueType GetNumericValueType (TypeCode tc)
+		internal static Janus.Windows.GridEX.NumericEditValueType GetNumericValueType (TypeCode typeCode)
 
 		{
 
-			switch (tc)
+			switch (typeCode)
 
 			{
 
