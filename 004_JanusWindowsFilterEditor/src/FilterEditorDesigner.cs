@@ -29,14 +29,14 @@ namespace Janus.Windows.FilterEditor
             try
             {
                 FilterEditor filterEditor = (FilterEditor)Control;
-                BuiltInTextEditor builtInTextEditor = new BuiltInTextEditor(((FilterEditor)Control).BuiltInTextList);
+                BuiltInTextEditor builtInTextEditor = new BuiltInTextEditor(filterEditor.BuiltInTextList);
                 builtInTextEditor.ShowDialog();
                 if (builtInTextEditor.DialogResult == DialogResult.OK)
                 {
                     PropertyDescriptor pd;
                     pd = TypeDescriptor.GetProperties(Control)["BuiltInTextsData"];
                     RaiseComponentChanging(pd);
-                    RaiseComponentChanged(pd, "", ((FilterEditor)Control).BuiltInTextsData);
+                    RaiseComponentChanged(pd, "", filterEditor.BuiltInTextsData);
                 }
                 builtInTextEditor.Dispose();
             }
