@@ -140,8 +140,7 @@ namespace Janus.Windows.FilterEditor
 		internal string GetCustomText (BuiltInText builtInTextID)
 		{
 			int index = (int)builtInTextID;
-			string res =  customTextList[index];
-			return res;
+			return customTextList[index];
 		}
 
 		public void Reset(BuiltInText textID)
@@ -214,9 +213,9 @@ namespace Janus.Windows.FilterEditor
 		
 		private string SerializeObject() 
 		{
-			PropertyValue UIRootCommand = new PropertyValue("BuiltInTextList", this);
+			PropertyValue rootProperty = new PropertyValue("BuiltInTextList", this);
 			
-			JanusLayoutWriter writer = new JanusLayoutWriter(UIRootCommand, false);
+			JanusLayoutWriter writer = new JanusLayoutWriter(rootProperty, false);
 			
 			return writer.ToString();
 		}
