@@ -14,7 +14,7 @@ using Janus.Windows.EditControls;
 namespace Janus.Windows.FilterEditor
 {
     [ToolboxItem(false)]
-    class JNSC : TableLayoutPanel, ISupportLogicalOperators
+    class ConditionContainer : TableLayoutPanel, ISupportLogicalOperators
     {
         private IContainer components;
 
@@ -32,7 +32,7 @@ namespace Janus.Windows.FilterEditor
 
         BuiltInTextList _builtInText;
 
-        internal bool disposed;
+        internal bool builtInTextChanged;
         UIContextMenu menuLogicalOperators;
         private UIContextMenu menuComparisonOperators;
         private UIContextMenu menuNewCriteria;
@@ -40,8 +40,8 @@ namespace Janus.Windows.FilterEditor
         private IJanusCondition _condition;
         private ConditionOperator _conditionOperator;
         private bool _allowFilterByFieldValue;
-        private JNSD _editFilter1;
-        private JNSD _editFilter2;
+        private ConditionValueEditor _editFilter1;
+        private ConditionValueEditor _editFilter2;
 
         #endregion
 
@@ -101,7 +101,7 @@ namespace Janus.Windows.FilterEditor
         /// <summary>
         /// Generic constructor
         /// </summary>
-        internal JNSC(ISupportLogicalOperators owner,
+        internal ConditionContainer(ISupportLogicalOperators owner,
                       IJanusCondition condition, int width)
         {
             this.InitializeComponent();
@@ -153,7 +153,7 @@ namespace Janus.Windows.FilterEditor
             buttonAddCondition.ShowFocusRectangle = false;
             buttonAddCondition.Margin = new Padding(7, 5, 3, 3);
             buttonAddCondition.TextHorizontalAlignment = TextAlignment.Near;
-            buttonAddCondition.Image = JNSE.MakeTransparent(ResourceFile2.Add);
+            buttonAddCondition.Image = ResourceHelper.MakeTransparent(FilterEditorImages.Add);
             buttonAddCondition.Text = _builtInText[BuiltInText.EmptyConditionText];
             buttonAddCondition.Click += new EventHandler(buttonAddCondition_Click);
             int width = TextRenderer.MeasureText(_builtInText[BuiltInText.EmptyConditionText], this.Font).Width + 32;
@@ -190,7 +190,7 @@ namespace Janus.Windows.FilterEditor
             buttonAddCondition.Anchor = AnchorStyles.Left | AnchorStyles.Right;
             buttonAddCondition.Margin = new Padding(3, 5, 3, 3);
             buttonAddCondition.Width = 32;
-            buttonAddCondition.Image = JNSE.MakeTransparent(ResourceFile2.Add);
+            buttonAddCondition.Image = ResourceHelper.MakeTransparent(FilterEditorImages.Add);
             buttonAddCondition.ToolTipText = _builtInText[BuiltInText.AddConditionTooltip];
             buttonAddCondition.Click += new EventHandler(buttonAddCondition_Click);
 
@@ -200,7 +200,7 @@ namespace Janus.Windows.FilterEditor
             buttonRemoveCondition.Anchor = AnchorStyles.Left | AnchorStyles.Right;
             buttonRemoveCondition.Margin = new Padding(3, 5, 3, 3);
             buttonRemoveCondition.Width = 32;
-            buttonRemoveCondition.Image = JNSE.MakeTransparent(ResourceFile2.Remove);
+            buttonRemoveCondition.Image = ResourceHelper.MakeTransparent(FilterEditorImages.Remove);
             buttonRemoveCondition.ToolTipText = _builtInText[BuiltInText.RemoveConditionTooltip];
             buttonRemoveCondition.Click += new EventHandler(buttonRemoveCondition_Click);
 
@@ -275,20 +275,20 @@ namespace Janus.Windows.FilterEditor
         /// <summary>
         /// Invoked when the container row is removed
         /// </summary>
-        /// <param name="fContainer"></param>
-        void ISupportLogicalOperators.OnChildConditionRemoved(JNSC fContainer)
+        /// <param name="container"></param>
+        void ISupportLogicalOperators.OnChildConditionRemoved(ConditionContainer container)
         {
-            if ((_containersTable != null) && (_containersTable.ContainsValue(fContainer)))
+            if ((_containersTable != null) && (_containersTable.ContainsValue(container)))
             {
-                _containersTable.Remove(fContainer.FilterCondition);
-                int rowIndex = this.GetRow(fContainer.Parent);
+                _containersTable.Remove(container.FilterCondition);
+                int rowIndex = this.GetRow(container.Parent);
 
                 if (rowIndex != -1)
                 {
                     this.SuspendLayout();
 
-                    TableLayoutPanel p = (TableLayoutPanel)this.GetControlFromPosition(0, rowIndex);
-                    p.Dispose();
+                    TableLayoutPanel panel = (TableLayoutPanel)this.GetControlFromPosition(0, rowIndex);
+                    panel.Dispose();
 
                     int rowCount = this.RowCount;
 
@@ -301,14 +301,14 @@ namespace Janus.Windows.FilterEditor
                     //Update all the controls that are placed in rows greater than the actual removed condition
                     for (int i = rowIndex + 1; i < rowCount; i++)
                     {
-                        Control c = this.GetControlFromPosition(0, i);
+                        Control control = this.GetControlFromPosition(0, i);
 
                         //The row is updated according to its < logical > position within the condition structures.
-                        this.SetRow(c, i - 1);
+                        this.SetRow(control, i - 1);
                     }
 
                     //Garbage collectoring...
-                    fContainer.Dispose();
+                    container.Dispose();
 
                     this.ResumeLayout(false);
                 }
@@ -377,7 +377,7 @@ namespace Janus.Windows.FilterEditor
 
             return menuLogicalOperators;
         }
-        private UIContextMenu GetPopupGridEXMenu()
+        private UIContextMenu GetConditionOperatorsMenu()
         {
             if (menuComparisonOperators == null)
                 BuildConditionOperatorsMenu();
@@ -537,7 +537,7 @@ namespace Janus.Windows.FilterEditor
             }
         }
 
-        public JNSD EditFilterValue1
+        public ConditionValueEditor EditFilterValue1
         {
             get
             {
@@ -569,7 +569,7 @@ namespace Janus.Windows.FilterEditor
                 }
             }
         }
-        public JNSD EditFilterValue2
+        public ConditionValueEditor EditFilterValue2
         {
             get
             {
@@ -605,7 +605,7 @@ namespace Janus.Windows.FilterEditor
 
         internal void owner_onMinimumSizeChanged(object sender, EventArgs e)
         {
-            JNSC container = sender as JNSC;
+            ConditionContainer container = sender as ConditionContainer;
 
             if (container != null && container.IsHandleCreated)
             {
@@ -616,8 +616,8 @@ namespace Janus.Windows.FilterEditor
                     int width, height;
 
                     {
-                        Point point1 = this.PointToClient(pt);
-                        width = point1.X + 6;
+                        Point point = this.PointToClient(pt);
+                        width = point.X + 6;
                         height = this.PointToClient(pt).Y + 6;
 
                         if (width > this.MinimumSize.Width)
@@ -711,7 +711,7 @@ namespace Janus.Windows.FilterEditor
 
             if (_containersTable != null)
             {
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
                     int width = 0;
 
@@ -837,9 +837,9 @@ namespace Janus.Windows.FilterEditor
         {
             if (_containersTable != null)
             {
-                foreach (JNSC c in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
-                    c.UpdateStateOfContainedElements();
+                    container.UpdateStateOfContainedElements();
                 }
             }
             //Update interface.
@@ -871,7 +871,7 @@ namespace Janus.Windows.FilterEditor
 
             if (_containersTable != null)
             {
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
                     container.UpdateFonts();
                 }
@@ -884,7 +884,7 @@ namespace Janus.Windows.FilterEditor
             {
                 BuildLogicalOperatorsMenu();
 
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
                     container.RebuildLogicalOperatorsMenus();
                 }
@@ -913,7 +913,7 @@ namespace Janus.Windows.FilterEditor
 
             if (_containersTable != null)
             {
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                     ((UIButton)((TableLayoutPanel)container.Parent).GetControlFromPosition(0, 0)).DropDownContextMenu = menuLogicalOperators;
             }
         }
@@ -976,66 +976,66 @@ namespace Janus.Windows.FilterEditor
         }
         private void BuildLogicalMenu()
         {
-            AvailableLogicalOperators aLO = _owner.FilterEditor.AvailableLogicalOperators;
+            AvailableLogicalOperators availableOperators = _owner.FilterEditor.AvailableLogicalOperators;
 
             UICommand command;
 
             //Add controls foreach Logical conditions
 
-            if ((aLO & AvailableLogicalOperators.And) != 0)
+            if ((availableOperators & AvailableLogicalOperators.And) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.And,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.And, false, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.And, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.And;
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.AndNot) != 0)
+            if ((availableOperators & AvailableLogicalOperators.AndNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.AndNot,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.And, true, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.And, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.And;
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.Or) != 0)
+            if ((availableOperators & AvailableLogicalOperators.Or) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.Or,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.Or, false, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Or, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Or;
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.OrNot) != 0)
+            if ((availableOperators & AvailableLogicalOperators.OrNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.OrNot,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.Or, true, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Or, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Or;
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.Xor) != 0)
+            if ((availableOperators & AvailableLogicalOperators.Xor) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.Xor,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.Xor, false, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Xor, false, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Xor;
                 menuLogicalOperators.Commands.Add(command);
             }
 
-            if ((aLO & AvailableLogicalOperators.XorNot) != 0)
+            if ((availableOperators & AvailableLogicalOperators.XorNot) != 0)
             {
                 command = new UICommand(CommandKeyEnumerator.XorNot,
-                                        JNSE.GetLogicalOperatorText(LogicalOperator.Xor, true, this._builtInText)
+                                        ResourceHelper.GetLogicalOperatorText(LogicalOperator.Xor, true, this._builtInText)
                     );
 
                 command.Tag = LogicalOperator.Xor;
@@ -1209,7 +1209,7 @@ namespace Janus.Windows.FilterEditor
             UICommand command;
             foreach (ConditionOperator conditionOperator in operators)
             {
-                command = new UICommand(conditionOperator.ToString(), JNSE.GetConditionOperatorText(conditionOperator, _builtInText));
+                command = new UICommand(conditionOperator.ToString(), ResourceHelper.GetConditionOperatorText(conditionOperator, _builtInText));
                 command.Tag = conditionOperator;
 
                 menuComparisonOperators.Commands.Add(command);
@@ -1247,7 +1247,7 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.EndsWith:
                     //All these operators use one edit control.
                     if (this.EditFilterValue1 == null)
-                        this.EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                        this.EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
 
                     //Ok! Clears The second one!
                     this.EditFilterValue2 = null; return;
@@ -1256,9 +1256,9 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.NotBetween:
                     //All these operators use two edit controls.
                     if (this.EditFilterValue1 == null)
-                        this.EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                        this.EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
                     if (this.EditFilterValue2 == null)
-                        this.EditFilterValue2 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value2);
+                        this.EditFilterValue2 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value2);
 
                     return;
 
@@ -1266,7 +1266,7 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.NoneOf:
                     //All these operators use one edit control.
                     if (this.EditFilterValue1 == null)
-                        this.EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                        this.EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
 
                     //Ok! Clears The second one!
                     this.EditFilterValue2 = null; return;
@@ -1310,7 +1310,7 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.BeginsWith:
                 case ConditionOperator.EndsWith:
                     //All these operators use one edit control.
-                    EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                    EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
 
                     //Ok! Clears The second one!
                     this.EditFilterValue2 = null;
@@ -1319,14 +1319,14 @@ namespace Janus.Windows.FilterEditor
                 case ConditionOperator.Between:
                 case ConditionOperator.NotBetween:
                     //All these operators use two edit controls.
-                    EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
-                    EditFilterValue2 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value2);
+                    EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                    EditFilterValue2 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value2);
                     break;
 
                 case ConditionOperator.AnyOf:
                 case ConditionOperator.NoneOf:
                     //All these operators use one edit control.
-                    EditFilterValue1 = new JNSD(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
+                    EditFilterValue1 = new ConditionValueEditor(_owner.FilterEditor, _condition, fieldType, EditFilterValue.Value1);
 
                     //Ok! Clears The second one!
                     this.EditFilterValue2 = null;
@@ -1353,7 +1353,7 @@ namespace Janus.Windows.FilterEditor
 
                 if (_containersTable != null)
                 {
-                    foreach (JNSC container in _containersTable.Values)
+                    foreach (ConditionContainer container in _containersTable.Values)
                     {
                         preferredHeight = preferredHeight + container.MinimumRowsHeight + 3;
                     }
@@ -1403,27 +1403,27 @@ namespace Janus.Windows.FilterEditor
 
             RowStyles.Add(new RowStyle(SizeType.Absolute, this.RowHeight));
 
-            TransparentTableLayoutPanel p2 = new TransparentTableLayoutPanel();
+            TransparentTableLayoutPanel panel = new TransparentTableLayoutPanel();
 
-            if (p2 != null)
+            if (panel != null)
             {
-                p2.Margin = new Padding(0);
-                p2.Dock = DockStyle.Fill;
+                panel.Margin = new Padding(0);
+                panel.Dock = DockStyle.Fill;
 
-                p2.MouseDown += new MouseEventHandler(this.OnMouseDown);
-                p2.MouseUp += new MouseEventHandler(this.OnMouseUp);
+                panel.MouseDown += new MouseEventHandler(this.OnMouseDown);
+                panel.MouseUp += new MouseEventHandler(this.OnMouseUp);
             }
-            int width = TextRenderer.MeasureText(JNSE.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText), this.Font).Width + 45;
+            int width = TextRenderer.MeasureText(ResourceHelper.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText), this.Font).Width + 45;
 
-            p2.ColumnCount = 2;
-            p2.ColumnStyles.Add(new ColumnStyle(SizeType.Absolute, width));
-            p2.ColumnStyles.Add(new ColumnStyle(SizeType.Percent, 100f));
-            this.SetColumnSpan(p2, this.ColumnCount);
+            panel.ColumnCount = 2;
+            panel.ColumnStyles.Add(new ColumnStyle(SizeType.Absolute, width));
+            panel.ColumnStyles.Add(new ColumnStyle(SizeType.Percent, 100f));
+            this.SetColumnSpan(panel, this.ColumnCount);
 
 
             buttonLogicalOperators = new UIButton();
             buttonLogicalOperators.VisualStyleManager = _owner.VisualStyleManager;
-            buttonLogicalOperators.Text = JNSE.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText);
+            buttonLogicalOperators.Text = ResourceHelper.GetLogicalOperatorText(condition.LogicalOperator, condition.Negation, _builtInText);
             buttonLogicalOperators.TextHorizontalAlignment = TextAlignment.Near;
             buttonLogicalOperators.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             buttonLogicalOperators.ButtonStyle = ButtonStyle.DropDown;
@@ -1432,7 +1432,7 @@ namespace Janus.Windows.FilterEditor
             buttonLogicalOperators.DropDownContextMenu = GetLogicalOperatorsMenu();
             buttonLogicalOperators.Tag = condition;
             buttonLogicalOperators.ShowFocusRectangle = false;
-            JNSC container = new JNSC(this, condition, 0);
+            ConditionContainer container = new ConditionContainer(this, condition, 0);
 
             _containersTable.Add(condition, container);
 
@@ -1440,12 +1440,12 @@ namespace Janus.Windows.FilterEditor
             container.Dock = DockStyle.Top;
             container.onMinimumSizeChanged += new EventHandler(this.owner_onMinimumSizeChanged);
 
-            p2.Controls.Add(buttonLogicalOperators, 0, 0);
-            p2.Controls.Add(container, 1, 0);
+            panel.Controls.Add(buttonLogicalOperators, 0, 0);
+            panel.Controls.Add(container, 1, 0);
 
             this.UpdateStateOfContainedElements();
 
-            this.Controls.Add(p2, 0, RowCount - 1);
+            this.Controls.Add(panel, 0, RowCount - 1);
             this.RowStyles[RowCount - 1].Height = container.Height + 3;
         }
 
@@ -1457,7 +1457,7 @@ namespace Janus.Windows.FilterEditor
         {
             if (_containersTable != null && this.ContainsFocus)
             {
-                foreach (JNSC container in _containersTable.Values)
+                foreach (ConditionContainer container in _containersTable.Values)
                 {
                     if (container.ContainsFocus)
                     {
@@ -1485,23 +1485,23 @@ namespace Janus.Windows.FilterEditor
 
         protected override void OnPaint(PaintEventArgs e)
         {
-            if (disposed)
+            if (builtInTextChanged)
             {
                 this._owner.FilterEditor.RefreshBuiltInText();
-                this.disposed = false;
+                this.builtInTextChanged = false;
             }
 
             Graphics graphics = e.Graphics;
 
             DrawContainer(graphics);
-            this.DrawhConnections(graphics);
+            this.DrawConnections(graphics);
         }
 
         protected override void OnParentChanged(EventArgs e)
         {
             base.OnParentChanged(e);
 
-            if (this.Parent != null && !(this.Parent is JNSC))
+            if (this.Parent != null && !(this.Parent is ConditionContainer))
                 this.ResizeRows();
         }
 
@@ -1528,7 +1528,7 @@ namespace Janus.Windows.FilterEditor
         /// Draw connections between the condition operators.
         /// </summary>
         /// <param name="graphics">Paint event's graphics</param>
-        private void DrawhConnections(Graphics graphics)
+        private void DrawConnections(Graphics graphics)
         {
             if (_condition != null && _condition.Conditions.Count > 0)
             {
@@ -1580,7 +1580,7 @@ namespace Janus.Windows.FilterEditor
         /// <param name="graphics">Paint event's graphics</param>
         private void DrawContainer(Graphics graphics)
         {
-            int radious = 5;
+            int radius = 5;
 
             int left = this.ClientRectangle.Left;
             int right = this.ClientRectangle.Right - 1;
@@ -1589,14 +1589,14 @@ namespace Janus.Windows.FilterEditor
 
             //Creates path.
             System.Drawing.Drawing2D.GraphicsPath path = new System.Drawing.Drawing2D.GraphicsPath();
-            path.AddLine(left + radious, top, right - radious, top);
-            path.AddArc(right - radious * 2, top, radious * 2, radious * 2, -90F, 90F);
-            path.AddLine(right, top + radious, right, bottom - radious);
-            path.AddArc(right - radious * 2, bottom - radious * 2, radious * 2, radious * 2, 0F, 90F);
-            path.AddLine(right - radious, bottom, left + radious, bottom);
-            path.AddArc(left, bottom - radious * 2, radious * 2, radious * 2, 90F, 90F);
-            path.AddLine(left, bottom - radious, left, top + radious);
-            path.AddArc(left, top, radious * 2, radious * 2, 180F, 90F);
+            path.AddLine(left + radius, top, right - radius, top);
+            path.AddArc(right - radius * 2, top, radius * 2, radius * 2, -90F, 90F);
+            path.AddLine(right, top + radius, right, bottom - radius);
+            path.AddArc(right - radius * 2, bottom - radius * 2, radius * 2, radius * 2, 0F, 90F);
+            path.AddLine(right - radius, bottom, left + radius, bottom);
+            path.AddArc(left, bottom - radius * 2, radius * 2, radius * 2, 90F, 90F);
+            path.AddLine(left, bottom - radius, left, top + radius);
+            path.AddArc(left, top, radius * 2, radius * 2, 180F, 90F);
             path.CloseFigure();
 
             //Borders and Fill Colors.
@@ -1652,7 +1652,7 @@ namespace Janus.Windows.FilterEditor
             this.ColumnStyles[1].Width = width;
 
             //Gets the Conditional operator text.
-            string conditionOperatorText = JNSE.GetConditionOperatorText(_conditionOperator, _builtInText);
+            string conditionOperatorText = ResourceHelper.GetConditionOperatorText(_conditionOperator, _builtInText);
 
             //Gets the MaxWidth from conditional operator.
             width = TextRenderer.MeasureText(conditionOperatorText, this.Font).Width + 32;
@@ -1690,11 +1690,11 @@ namespace Janus.Windows.FilterEditor
 
                     if (panel != null)
                     {
-                        JNSC container = panel.GetControlFromPosition(1, 0) as JNSC;
+                        ConditionContainer container = panel.GetControlFromPosition(1, 0) as ConditionContainer;
 
                         if (container != null)
                         {
-                            string text = JNSE.GetLogicalOperatorText(container.FilterCondition.LogicalOperator,
+                            string text = ResourceHelper.GetLogicalOperatorText(container.FilterCondition.LogicalOperator,
                                                           container.FilterCondition.Negation, _builtInText);
 
                             int width = TextRenderer.MeasureText(text,

@@ -37,7 +37,7 @@ namespace Janus.Windows.FilterEditor
 
 	[ToolboxItem(false)]
 
-	internal class JNSD : UserControl
+	internal class ConditionValueEditor : UserControl
 
 	{
 
@@ -71,7 +71,7 @@ namespace Janus.Windows.FilterEditor
 
 		public event EventHandler ValueChanged ;
 
-		public JNSD (FilterEditor filterEditor, IJanusCondition condition, TypeCode typeCode, EditFilterValue editFilterValue)
+		public ConditionValueEditor (FilterEditor filterEditor, IJanusCondition condition, TypeCode typeCode, EditFilterValue editFilterValue)
 
 		{
 
@@ -231,7 +231,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		private void FieldsMenu_CommandClick (object s, CommandEventArgs e)
+		private void FieldsMenu_CommandClick (object sender, CommandEventArgs e)
 
 		{
 
@@ -244,7 +244,7 @@ namespace Janus.Windows.FilterEditor
 		}
 
 
-		private void Editor_KeyEvent (object s, KeyEventArgs e)
+		private void Editor_KeyEvent (object sender, KeyEventArgs e)
 
 		{
 
@@ -254,9 +254,9 @@ namespace Janus.Windows.FilterEditor
 
 				UpdateValue(false);
 
-				UIPermission up = new UIPermission(UIPermissionWindow.AllWindows);
+				UIPermission permission = new UIPermission(UIPermissionWindow.AllWindows);
 
-				up.Assert();
+				permission.Assert();
 
 				try
 
@@ -290,7 +290,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		private void Editor_ValueChanged (object s, EventArgs e)
+		private void Editor_ValueChanged (object sender, EventArgs e)
 
 		{
 
@@ -298,7 +298,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		private void Control_LostFocus (object s, EventArgs e)
+		private void Control_LostFocus (object sender, EventArgs e)
 
 		{
 
@@ -463,7 +463,7 @@ namespace Janus.Windows.FilterEditor
 
 			{
 
-				if (JNSE.CompareValues(objectValue, value, null, true) != 0)
+				if (ResourceHelper.CompareValues(objectValue, value, null, true) != 0)
 
 				{
 
@@ -501,7 +501,7 @@ namespace Janus.Windows.FilterEditor
 
 			{
 
-				if ((object) field != (object) value)
+				if (field != value)
 
 				{
 
@@ -589,7 +589,7 @@ namespace Janus.Windows.FilterEditor
 
 			showFieldsCheckBox.Width = 18;
 
-			showFieldsCheckBox.Image = JNSE.MakeTransparent(ResourceFile2.FilterIcon);
+			showFieldsCheckBox.Image = ResourceHelper.MakeTransparent(FilterEditorImages.FilterIcon);
 
 			showFieldsCheckBox.ToolTipText = filterEditor.BuiltInTextList[BuiltInText.ShowFieldsButtonTooltip];
 
@@ -601,11 +601,11 @@ namespace Janus.Windows.FilterEditor
 
 				IJanusTable table = Condition.Field.Table;
 
-				foreach (IJanusField f in table.Fields)
+				foreach (IJanusField tableField in table.Fields)
 
 				{
 
-					if (f != Condition.Field && f.DataTypeCode == Condition.Field.DataTypeCode)
+					if (tableField != Condition.Field && tableField.DataTypeCode == Condition.Field.DataTypeCode)
 
 					{
 
@@ -657,11 +657,11 @@ namespace Janus.Windows.FilterEditor
 
 						name = tableField.Key;
 
-					UICommand com = new UICommand(tableField.DataMember, name);
+					UICommand command = new UICommand(tableField.DataMember, name);
 
-					com.Tag = tableField;
+					command.Tag = tableField;
 
-					fieldsMenu.Commands.Add(com);
+					fieldsMenu.Commands.Add(command);
 
 				}
 
@@ -671,25 +671,25 @@ namespace Janus.Windows.FilterEditor
 
 			{
 
-				String ddn = field.DisplayName;
+				String displayName = field.DisplayName;
 
-				if (ddn.Length == 0)
+				if (displayName.Length == 0)
 
-					ddn = field.Key;
+					displayName = field.Key;
 
 				if (!fieldsMenu.Commands.Contains(field.DataMember))
 
 				{
 
-					UICommand com = new UICommand(field.DataMember, ddn);
+					UICommand command = new UICommand(field.DataMember, displayName);
 
-					com.Tag = field;
+					command.Tag = field;
 
-					fieldsMenu.Commands.Add(com);
+					fieldsMenu.Commands.Add(command);
 
 				}
 
-				fieldButton.Text = ddn;
+				fieldButton.Text = displayName;
 
 			}
 
@@ -977,13 +977,13 @@ namespace Janus.Windows.FilterEditor
 
 			{
 
-				Janus.Data.FilterEditType fet = condition.Field.FilterEditType;
+				Janus.Data.FilterEditType filterEditType = condition.Field.FilterEditType;
 
-				if (fet == Janus.Data.FilterEditType.Default)
+				if (filterEditType == Janus.Data.FilterEditType.Default)
 
-					fet = condition.Field.DefaultFilterEditType;
+					filterEditType = condition.Field.DefaultFilterEditType;
 
-				switch (fet)
+				switch (filterEditType)
 
 				{
 
@@ -1024,7 +1024,7 @@ namespace Janus.Windows.FilterEditor
 
 						combobox.BindingContext = new BindingContext();
 
-						if (fet == Janus.Data.FilterEditType.DropDownList)
+						if (filterEditType == Janus.Data.FilterEditType.DropDownList)
 
 						{
 
@@ -1090,7 +1090,7 @@ namespace Janus.Windows.FilterEditor
 
 								NumericEditBox numeric = new NumericEditBox();
 
-								numeric.ValueType = JNSE.GetNumericValueType(valueTypeCode);
+								numeric.ValueType = ResourceHelper.GetNumericValueType(valueTypeCode);
 
 								numeric.NullBehavior = Janus.Windows.GridEX.NumericEditNullBehavior.AllowDBNullAndNullString;
 
@@ -1234,13 +1234,13 @@ namespace Janus.Windows.FilterEditor
 
 		{
 
-			Janus.Data.FilterEditType fet = condition.Field.FilterEditType;
+			Janus.Data.FilterEditType filterEditType = condition.Field.FilterEditType;
 
-			if (fet == Janus.Data.FilterEditType.Default)
+			if (filterEditType == Janus.Data.FilterEditType.Default)
 
-				fet = condition.Field.DefaultFilterEditType;
+				filterEditType = condition.Field.DefaultFilterEditType;
 
-			if (fet == Janus.Data.FilterEditType.Combo || fet == Janus.Data.FilterEditType.DropDownList || condition.ConditionOperator == ConditionOperator.NotIn || condition.ConditionOperator == ConditionOperator.In)
+			if (filterEditType == Janus.Data.FilterEditType.Combo || filterEditType == Janus.Data.FilterEditType.DropDownList || condition.ConditionOperator == ConditionOperator.NotIn || condition.ConditionOperator == ConditionOperator.In)
 
 			{
 
@@ -1262,7 +1262,7 @@ namespace Janus.Windows.FilterEditor
 
 		}
 
-		private void ShowFieldsCheckBox_CheckedChanged (object s, EventArgs e)
+		private void ShowFieldsCheckBox_CheckedChanged (object sender, EventArgs e)
 
 		{
 
@@ -1320,406 +1320,6 @@ namespace Janus.Windows.FilterEditor
 			this.Size = new System.Drawing.Size(193, 180);
 
 			this.ResumeLayout(false);
-
-		}
-
-	}
-
-}
-
-namespace Janus.Windows.FilterEditor
-
-{
-
-	internal class JNSE
-
-	{
-
-		internal static string GetLogicalOperatorText (LogicalOperator op, bool not, BuiltInTextList blt)
-
-		{
-
-			switch (op)
-
-			{
-
-				case LogicalOperator.Or :
-
-					if (not)
-
-					{
-
-						return blt[BuiltInText.OrNotOperator];
-
-					}
-
-					else
-
-					{
-
-						return blt[BuiltInText.OrOperator];
-
-					}
-
-
-				case LogicalOperator.Xor :
-
-					if (not)
-
-					{
-
-						return blt[BuiltInText.XorNotOperator];
-
-					}
-
-					else
-
-					{
-
-						return blt[BuiltInText.XorOperator];
-
-					}
-
-
-				default :
-
-					if (not)
-
-					{
-
-						return blt[BuiltInText.AndNotOperator];
-
-					}
-
-					else
-
-					{
-
-						return blt[BuiltInText.AndOperator];
-
-					}
-
-
-			}
-
-		}
-
-		internal static string GetConditionOperatorText (ConditionOperator op, BuiltInTextList blt)
-
-		{
-
-			switch (op)
-
-			{
-
-				case ConditionOperator.BeginsWith :
-
-					return blt[BuiltInText.BeginsWith];
-
-				case ConditionOperator.Between :
-
-					return blt[BuiltInText.Between];
-
-				case ConditionOperator.Contains :
-
-					return blt[BuiltInText.Contains];
-
-				case ConditionOperator.EndsWith :
-
-					return blt[BuiltInText.EndsWith];
-
-				case ConditionOperator.Equal :
-
-					return blt[BuiltInText.Equal];
-
-				case ConditionOperator.GreaterThan :
-
-					return blt[BuiltInText.GreaterThan];
-
-				case ConditionOperator.GreaterThanOrEqualTo :
-
-					return blt[BuiltInText.GreaterThanOrEqualTo];
-
-				case ConditionOperator.In :
-
-					return blt[BuiltInText.In];
-
-				case ConditionOperator.IsEmpty :
-
-					return blt[BuiltInText.IsEmpty];
-
-				case ConditionOperator.IsNull :
-
-					return blt[BuiltInText.IsNull];
-
-				case ConditionOperator.LessThan :
-
-					return blt[BuiltInText.LessThan];
-
-				case ConditionOperator.LessThanOrEqualTo :
-
-					return blt[BuiltInText.LessThanOrEqualTo];
-
-				case ConditionOperator.NotBetween :
-
-					return blt[BuiltInText.NotBetween];
-
-				case ConditionOperator.NotContains :
-
-					return blt[BuiltInText.NotContains];
-
-				case ConditionOperator.NotEqual :
-
-					return blt[BuiltInText.NotEqual];
-
-				case ConditionOperator.NotIn :
-
-					return blt[BuiltInText.NotIn];
-
-				case ConditionOperator.NotIsEmpty :
-
-					return blt[BuiltInText.NotIsEmpty];
-
-				case ConditionOperator.NotIsNull :
-
-					return blt[BuiltInText.NotIsNull];
-
-				default :
-
-					return ("");
-
-			}
-
-		}
-
-		internal static int CompareValues (object valueForCompare, object comparands, IComparer comparer, bool caseInsensitive)
-
-		{
-
-			int returnValue = 0; //Returns -1 for less. 0 for equal. 1 for greater.
-
-			if (valueForCompare != null && valueForCompare.GetType().IsArray)
-
-				return 1;
-
-			if (comparands != null && comparands.GetType().IsArray)
-
-				return -1;
-
-			try
-
-			{
-
-				if (comparer == null)
-
-				{
-
-					if (valueForCompare == DBNull.Value)
-
-						valueForCompare = null;
-
-					if (comparands == DBNull.Value)
-
-						comparands = null;
-
-					if (valueForCompare is string && comparands is string)
-
-					{
-
-						returnValue = String.Compare((string) valueForCompare, (string) comparands, caseInsensitive, CultureInfo.CurrentCulture);
-
-					}
-
-					else if (valueForCompare != null)
-
-					{
-
-						if (comparands != null)
-
-						{
-
-							if (valueForCompare is IComparable)
-
-							{
-
-								if (comparands.GetType() == valueForCompare.GetType())
-
-								{
-
-									returnValue = ((IComparable) (valueForCompare)).CompareTo(comparands);
-
-								}
-
-								else
-
-								{
-
-									try
-
-									{
-
-										object newValue = Convert.ChangeType(comparands, valueForCompare.GetType());
-
-										returnValue = ((IComparable) (valueForCompare)).CompareTo(newValue);
-
-									}
-
-									catch
-
-									{
-
-										returnValue = 1;
-
-									}
-
-								}
-
-							}
-
-							else if (valueForCompare == comparands)
-
-							{
-
-								returnValue = 0;
-
-							}
-
-							else
-
-							{
-
-								returnValue = 1;
-
-							}
-
-						}
-
-						else
-
-						{
-
-							returnValue = 1;
-
-						}
-
-					}
-
-					else if (comparands != null)
-
-					{
-
-						returnValue = -1;
-
-					}
-
-				}
-
-				else
-
-				{
-
-					returnValue = comparer.Compare(valueForCompare, comparands);
-
-				}
-
-			}
-
-			catch
-
-			{
-
-				returnValue = 1;
-
-			}
-
-			return returnValue;
-
-		}
-
-		internal static Janus.Windows.GridEX.NumericEditValueType GetNumericValueType (TypeCode tc)
-
-		{
-
-			switch (tc)
-
-			{
-
-				case TypeCode.Decimal :
-
-					return Janus.Windows.GridEX.NumericEditValueType.DecimalType;
-
-				case TypeCode.Double :
-
-					return Janus.Windows.GridEX.NumericEditValueType.DoubleType;
-
-				case TypeCode.Byte :
-
-					return Janus.Windows.GridEX.NumericEditValueType.ByteType;
-
-				case TypeCode.Int16 :
-
-					return Janus.Windows.GridEX.NumericEditValueType.Int16Type;
-
-				case TypeCode.Int32 :
-
-					return Janus.Windows.GridEX.NumericEditValueType.Int32Type;
-
-				case TypeCode.Int64 :
-
-					return Janus.Windows.GridEX.NumericEditValueType.Int64Type;
-
-				case TypeCode.SByte :
-
-					return Janus.Windows.GridEX.NumericEditValueType.SByteType;
-
-				case TypeCode.Single :
-
-					return Janus.Windows.GridEX.NumericEditValueType.SingleType;
-
-				case TypeCode.UInt16 :
-
-					return Janus.Windows.GridEX.NumericEditValueType.UInt16Type;
-
-				case TypeCode.UInt32 :
-
-					return Janus.Windows.GridEX.NumericEditValueType.UInt32Type;
-
-				case TypeCode.UInt64 :
-
-					return Janus.Windows.GridEX.NumericEditValueType.UInt64Type;
-
-				default :
-
-					return Janus.Windows.GridEX.NumericEditValueType.Int32Type;
-
-
-			}
-
-		}
-
-		public static Bitmap MakeTransparent (Bitmap bitmap)
-
-		{
-
-			try
-
-			{
-
-				if (bitmap != null)
-
-					bitmap.MakeTransparent(Color.Magenta);
-
-				return bitmap;
-
-			}
-
-			catch
-
-			{
-
-				return null;
-
-			}
 
 		}
 
