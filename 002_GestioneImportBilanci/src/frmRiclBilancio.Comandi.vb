@@ -28,11 +28,11 @@ Partial Public Class frmRiclBilancio
         If Len(cmbAzienda.Text) > 0 Then
             If (Len(txtBilancio1.Text) > 0) Then
 
-                Dim DescAzienda As String
+                Dim CodAzienda As String
 
                 ' The company code is the trimmed text before the first "-" in the combo, so the
                 ' combo text must contain a "-".
-                DescAzienda = Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))
+                CodAzienda = Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))
 
                 Cursor.Current = Cursors.WaitCursor
 
@@ -44,7 +44,7 @@ Partial Public Class frmRiclBilancio
 
                 ' The index row is keyed by company code and udBilancio. The delete handler
                 ' removes rows by the same key.
-                Base.Execute("INSERT INTO [BilancioJaldarelIndice] ([Azienda],[NIndiceBil],[Descrizione]) VALUES ('" & Replace(DescAzienda, "'", "''") & "'," & udBilancio.Value & ",'" & Replace(txtBilancio1.Text, "'", "''") & "')")
+                Base.Execute("INSERT INTO [BilancioJaldarelIndice] ([Azienda],[NIndiceBil],[Descrizione]) VALUES ('" & Replace(CodAzienda, "'", "''") & "'," & udBilancio.Value & ",'" & Replace(txtBilancio1.Text, "'", "''") & "')")
 
                 RsConto = New Recordset
                 RsConto.Open("SELECT * FROM [ContiJaldarel] WHERE [CodStudio] ='" & Replace(Me.lblStudio0.Text, "'", "''") & "' AND [CodPDC]='" & Replace(Me.lblPDCJaldarel0.Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
@@ -64,7 +64,7 @@ Partial Public Class frmRiclBilancio
                     While Not RsAbbinamenti.EOF
 
                         RsMatrice = New Recordset
-                        RsMatrice.Open("SELECT * FROM [BilancioEsterno] WHERE [CodAzienda] ='" & Replace(DescAzienda, "'", "''") & "' AND [Conto] ='" & Replace(RsAbbinamenti.Fields("ContiEsterno").Value & "", "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                        RsMatrice.Open("SELECT * FROM [BilancioEsterno] WHERE [CodAzienda] ='" & Replace(CodAzienda, "'", "''") & "' AND [Conto] ='" & Replace(RsAbbinamenti.Fields("ContiEsterno").Value & "", "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
                         While Not RsMatrice.EOF
 
@@ -105,7 +105,7 @@ Partial Public Class frmRiclBilancio
                         RsBilancio.AddNew()
                         ' The plain code is stored, as in the index row, so the lookups and deletes,
                         ' which escape it in their WHERE clauses, find it.
-                        RsBilancio.Fields("Azienda").Value = DescAzienda
+                        RsBilancio.Fields("Azienda").Value = CodAzienda
                         RsBilancio.Fields("NIndiceBil").Value = Me.udBilancio.Value
                         RsBilancio.Fields("Conto").Value = RsConto.Fields("Conti").Value
                         RsBilancio.Fields("Descrizione").Value = RsConto.Fields("Descrizione").Value

@@ -6,7 +6,7 @@ Partial Public Class frmRiclBilancio
 	
 	Private Sub CalcolaRisultato()
 		
-		Dim Bil As New Recordset
+		Dim RsConto As New Recordset
 		Dim RisP As Double
 		Dim RisE As Double
 		Dim k As Short
@@ -20,29 +20,29 @@ Partial Public Class frmRiclBilancio
 			
 			' One query runs for each listed account, matched on office, chart of accounts and
 			' account code. Single quotes are doubled to keep them inside the SQL literals.
-			Bil.Open("SELECT * FROM [ContiJaldarel] WHERE [CodStudio] ='" & Replace(lblStudio0.Text, "'", "''") & "' AND [CodPDC]='" & Replace(lblPDCJaldarel0.Text, "'", "''") & "' AND [Conti] = '" & Replace(lstvDatabase.Items.Item(k).Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-			If Bil.EOF = False Then
+			RsConto.Open("SELECT * FROM [ContiJaldarel] WHERE [CodStudio] ='" & Replace(lblStudio0.Text, "'", "''") & "' AND [CodPDC]='" & Replace(lblPDCJaldarel0.Text, "'", "''") & "' AND [Conti] = '" & Replace(lstvDatabase.Items.Item(k).Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+			If RsConto.EOF = False Then
 				' Field 4 of ContiJaldarel holds the section letter; only "P" and "E" are accepted,
 				' and any other value stops the whole calculation.
-				If Bil(4).Value = "P" Then
+				If RsConto(4).Value = "P" Then
 					' SubItems(5) is the balance column, stored as formatted text and turned into
 					' a Double by implicit conversion.
 					RisP = RisP + lstvDatabase.Items.Item(k).SubItems(5).Text
-				ElseIf Bil(4).Value = "E" Then 
+				ElseIf RsConto(4).Value = "E" Then 
 					RisE = RisE + lstvDatabase.Items.Item(k).SubItems(5).Text
 				Else
 					MsgBox("Il conto " & lstvDatabase.Items.Item(k).Text & " non ha la sezione P/E  è impossibile determinare con esattezza il risultato. La procedura viene interrotta.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Controllo")
-					Bil.Close()
+					RsConto.Close()
 					Exit Sub
 				End If
 			Else
 				' A listed account missing from the chart of accounts ends the procedure with no
 				' result.
 				MsgBox("Il conto " & lstvDatabase.Items.Item(k).Text & " non esiste nel PDC " & lblPDCJaldarel0.Text & " dello studio " & lblStudio0.Text & ", è impossibile determinare con esattezza il risultato. La procedura viene interrotta.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Controllo")
-				Bil.Close()
+				RsConto.Close()
 				Exit Sub
 			End If
-			Bil.Close()
+			RsConto.Close()
 		Next k
 		
 		' Both sums are rounded to two decimals before adding, so tiny floating-point leftovers
@@ -309,7 +309,7 @@ ErrGesCon:
 		Dim cnt3 As Short
 		Dim Posizione As Short
 		
-		Dim CodFis As String
+		Dim CodAzienda As String
 		Dim RSVariaImporto As Recordset
 		
 		Posizione = 0
@@ -340,9 +340,9 @@ ErrGesCon:
 			
 			'Aggiorniamo il database
 			RSVariaImporto = New Recordset
-			CodFis = Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))
+			CodAzienda = Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))
 			
-			RSVariaImporto.Open("SELECT * FROM BilancioJaldarel WHERE Azienda='" & FmtSQLPar(CodFis) & "' AND NIndiceBil=" & udBilancio.Value & " AND Conto='" & Replace(RiclBVIConto, "'", "''") & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+			RSVariaImporto.Open("SELECT * FROM BilancioJaldarel WHERE Azienda='" & FmtSQLPar(CodAzienda) & "' AND NIndiceBil=" & udBilancio.Value & " AND Conto='" & Replace(RiclBVIConto, "'", "''") & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 			If RSVariaImporto.EOF = False Then
 				RSVariaImporto("Apertura").Value = CDbl(RiclBVIApertura)
 				RSVariaImporto("ImportoD").Value = CDbl(RiclBVIDare)
