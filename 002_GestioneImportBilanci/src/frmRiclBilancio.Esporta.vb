@@ -20,14 +20,14 @@ Partial Public Class frmRiclBilancio
     Dim NrRiga As Short
     Dim ProtRiga As Short
     Dim RcMovim As Recordset
-    Dim info As Recordset
+    Dim RsCausale As Recordset
     Dim Costanti As Recordset
     Dim Connessione As New Connection
     Dim Cartella As String
 
     RcMovim = New Recordset
     Costanti = New Recordset
-    info = New Recordset
+    RsCausale = New Recordset
 
     ' Any runtime error from here on is reported by errori, which then ends the export.
     On Error GoTo errori
@@ -155,31 +155,31 @@ Partial Public Class frmRiclBilancio
             ' with the counterpart.
             If lstvDatabase.Items(ProtRiga).SubItems(5).Text > 0 Then
               If lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(3).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               ElseIf lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(4).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               Else
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               End If
             Else
-              info = New Recordset
-              info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+              RsCausale = New Recordset
+              RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
             End If
             ' The first matching row is used, and its code gets two leading zeros, so 5 becomes
             ' 005.
-            If info.EOF = False Then
-              RcMovim.Fields(17).Value = "00" & info.Fields(0).Value   ' cocausale 
+            If RsCausale.EOF = False Then
+              RcMovim.Fields(17).Value = "00" & RsCausale.Fields(0).Value   ' cocausale 
             Else
               ' Leaves the export at this point, so no archive is built. The rows already added
               ' stay in MOVIM.txt until the next run deletes and recreates the file.
               MsgBox("La tabella causali non risulta essere compilata correttamente. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
               Exit Sub
             End If
-            info.Close()
-            info = Nothing
+            RsCausale.Close()
+            RsCausale = Nothing
             ' coregiva
             RcMovim.Fields(18).Value = "0"
             ' cocodval
@@ -252,27 +252,27 @@ Partial Public Class frmRiclBilancio
 
             If lstvDatabase.Items(ProtRiga).SubItems(5).Text <= 0 Then
               If lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(3).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               ElseIf lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(4).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               Else
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               End If
             Else
-              info = New Recordset
-              info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+              RsCausale = New Recordset
+              RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
             End If
-            If info.EOF = False Then
-              RcMovim.Fields(17).Value = "00" & info.Fields(0).Value   ' cocausale 
+            If RsCausale.EOF = False Then
+              RcMovim.Fields(17).Value = "00" & RsCausale.Fields(0).Value   ' cocausale 
             Else
               MsgBox("La tabella causali non risulta essere compilata correttamente. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
               Exit Sub
             End If
-            info.Close()
-            info = Nothing
+            RsCausale.Close()
+            RsCausale = Nothing
 
             ' coregiva
             RcMovim.Fields(18).Value = "0"
@@ -352,27 +352,27 @@ Partial Public Class frmRiclBilancio
 
             If lstvDatabase.Items(ProtRiga).SubItems(2).Text > 0 Then
               If lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(3).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Cliente Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Cliente Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               ElseIf lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(4).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Fornitore Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Fornitore Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               Else
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               End If
             Else
-              info = New Recordset
-              info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+              RsCausale = New Recordset
+              RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
             End If
-            If info.EOF = False Then
-              RcMovim.Fields(17).Value = "00" & info.Fields(0).Value   ' cocausale 
+            If RsCausale.EOF = False Then
+              RcMovim.Fields(17).Value = "00" & RsCausale.Fields(0).Value   ' cocausale 
             Else
               MsgBox("La tabella causali non risulta essere compilata correttamente. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
               Exit Sub
             End If
-            info.Close()
-            info = Nothing
+            RsCausale.Close()
+            RsCausale = Nothing
             ' coregiva
             RcMovim.Fields(18).Value = "0"
             ' cocodval
@@ -438,27 +438,27 @@ Partial Public Class frmRiclBilancio
 
             If lstvDatabase.Items(ProtRiga).SubItems(2).Text <= 0 Then
               If lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(3).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Cliente Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Cliente Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               ElseIf lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(4).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Fornitore Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Fornitore Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               Else
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               End If
             Else
-              info = New Recordset
-              info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+              RsCausale = New Recordset
+              RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Apertura'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
             End If
-            If info.EOF = False Then
-              RcMovim.Fields(17).Value = "00" & info.Fields(0).Value   ' cocausale 
+            If RsCausale.EOF = False Then
+              RcMovim.Fields(17).Value = "00" & RsCausale.Fields(0).Value   ' cocausale 
             Else
               MsgBox("La tabella causali non risulta essere compilata correttamente. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
               Exit Sub
             End If
-            info.Close()
-            info = Nothing
+            RsCausale.Close()
+            RsCausale = Nothing
             ' coregiva
             RcMovim.Fields(18).Value = "0"
             ' cocodval
@@ -531,27 +531,27 @@ Partial Public Class frmRiclBilancio
 
             If lstvDatabase.Items(ProtRiga).SubItems(3).Text > 0 Then
               If lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(3).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               ElseIf lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(4).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               Else
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               End If
             Else
-              info = New Recordset
-              info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+              RsCausale = New Recordset
+              RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
             End If
-            If info.EOF = False Then
-              RcMovim.Fields(17).Value = "00" & info.Fields(0).Value   ' cocausale 
+            If RsCausale.EOF = False Then
+              RcMovim.Fields(17).Value = "00" & RsCausale.Fields(0).Value   ' cocausale 
             Else
               MsgBox("La tabella causali non risulta essere compilata correttamente. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
               Exit Sub
             End If
-            info.Close()
-            info = Nothing
+            RsCausale.Close()
+            RsCausale = Nothing
             ' coregiva
             RcMovim.Fields(18).Value = "0"
             ' cocodval
@@ -617,27 +617,27 @@ Partial Public Class frmRiclBilancio
 
             If lstvDatabase.Items(ProtRiga).SubItems(3).Text <= 0 Then
               If lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(3).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               ElseIf lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(4).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               Else
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               End If
             Else
-              info = New Recordset
-              info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+              RsCausale = New Recordset
+              RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
             End If
-            If info.EOF = False Then
-              RcMovim.Fields(17).Value = "00" & info.Fields(0).Value   ' cocausale 
+            If RsCausale.EOF = False Then
+              RcMovim.Fields(17).Value = "00" & RsCausale.Fields(0).Value   ' cocausale 
             Else
               MsgBox("La tabella causali non risulta essere compilata correttamente. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
               Exit Sub
             End If
-            info.Close()
-            info = Nothing
+            RsCausale.Close()
+            RsCausale = Nothing
 
             ' coregiva
             RcMovim.Fields(18).Value = "0"
@@ -714,27 +714,27 @@ Partial Public Class frmRiclBilancio
 
             If lstvDatabase.Items(ProtRiga).SubItems(4).Text <= 0 Then
               If lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(3).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               ElseIf lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(4).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               Else
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               End If
             Else
-              info = New Recordset
-              info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+              RsCausale = New Recordset
+              RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Dare'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
             End If
-            If info.EOF = False Then
-              RcMovim.Fields(17).Value = "00" & info.Fields(0).Value   ' cocausale
+            If RsCausale.EOF = False Then
+              RcMovim.Fields(17).Value = "00" & RsCausale.Fields(0).Value   ' cocausale
             Else
               MsgBox("La tabella causali non risulta essere compilata correttamente. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
               Exit Sub
             End If
-            info.Close()
-            info = Nothing
+            RsCausale.Close()
+            RsCausale = Nothing
             ' coregiva
             RcMovim.Fields(18).Value = "0"
             ' cocodval
@@ -800,26 +800,26 @@ Partial Public Class frmRiclBilancio
 
             If lstvDatabase.Items(ProtRiga).SubItems(4).Text > 0 Then
               If lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(3).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Cliente'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               ElseIf lstvDatabase.Items(ProtRiga).Text = Costanti.Fields(4).Value Then
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere Fornitore'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               Else
-                info = New Recordset
-                info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+                RsCausale = New Recordset
+                RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
               End If
             Else
-              info = New Recordset
-              info.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
+              RsCausale = New Recordset
+              RsCausale.Open("SELECT * FROM [CausaliJaldarel] WHERE [Tipo]='Avere'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdUnspecified)
             End If
-            If info.EOF = False Then
-              RcMovim.Fields(17).Value = "00" & info.Fields(0).Value   ' cocausale 
+            If RsCausale.EOF = False Then
+              RcMovim.Fields(17).Value = "00" & RsCausale.Fields(0).Value   ' cocausale 
             Else
               MsgBox("La tabella causali non risulta essere compilata correttamente. La procedura viene interrotta.", MsgBoxStyle.Critical, "Controllo")
               Exit Sub
             End If
-            info.Close()
+            RsCausale.Close()
             ' coregiva
             RcMovim.Fields(18).Value = "0"
             ' cocodval
@@ -874,7 +874,7 @@ Partial Public Class frmRiclBilancio
       ' Closed before the rename so the driver no longer holds the .txt files.
       Connessione.Close()
       ' Creo il file FCP tramite shell
-      Dim Str As String
+      Dim Percorso As String
       Dim FileBat As System.IO.StreamWriter
 
       ' GetTempPath ends with a backslash, so names are appended to it directly.
@@ -906,11 +906,11 @@ Partial Public Class frmRiclBilancio
         Kill(Cartella & "s2s.fcp")
       End If
 
-      Str = My.Application.Info.DirectoryPath & "\"
+      Percorso = My.Application.Info.DirectoryPath & "\"
 
       ' gzcpio32.exe must sit next to the application executable; any older copy in the temp
       ' folder was removed above.
-      FileCopy(Str & "gzcpio32.exe", Cartella & "gzcpio32.exe")
+      FileCopy(Percorso & "gzcpio32.exe", Cartella & "gzcpio32.exe")
 
       ' Written as ASCII, so any non-ASCII character in the temp path becomes '?' and the CD line
       ' no longer names the real folder.
@@ -943,24 +943,24 @@ Partial Public Class frmRiclBilancio
         Application.DoEvents()
       Loop
 
-      Str = ""
+      Percorso = ""
 
-      Dim Cartella2 As New FolderBrowserDialog
+      Dim SceltaCartella As New FolderBrowserDialog
 
-      Cartella2.Description = "Indicare il percorso dove salvare il file"
+      SceltaCartella.Description = "Indicare il percorso dove salvare il file"
       ' On cancel nothing is copied; the temporary files are removed either way.
-      If Cartella2.ShowDialog = Windows.Forms.DialogResult.OK Then
-        Str = Cartella2.SelectedPath
+      If SceltaCartella.ShowDialog = Windows.Forms.DialogResult.OK Then
+        Percorso = SceltaCartella.SelectedPath
 
-        If Strings.Right(Str, 1) <> "\" Then
-          Str = Str & "\"
+        If Strings.Right(Percorso, 1) <> "\" Then
+          Percorso = Percorso & "\"
         End If
         ' The message follows the copy, so a copy error is reported through errori instead.
-        FileCopy(Cartella & "s2s.fcp", Str & "s2s.fcp")
+        FileCopy(Cartella & "s2s.fcp", Percorso & "s2s.fcp")
         MsgBox("Elaborazione terminata con successo.", MsgBoxStyle.Information, Me.Text)
       Else
         MsgBox("Operazione annullata.", MsgBoxStyle.Exclamation, "Controllo")
-        Str = CartellaDtb
+        Percorso = CartellaDtb
       End If
 
       ' Kill raises an error for a missing file; errori reports it and the export ends there.
