@@ -75,15 +75,12 @@ ErrGesRis:
 		
 		Dim RSRinfr As New Recordset
 		Dim ListItemX As System.Windows.Forms.ListViewItem
-		Dim cnt2 As Integer
 		
 		On Error GoTo ErrGesCon
 		
 		Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		
 		lstvDatabase.Items.Clear()
-		
-		cnt2 = 1
 		
 		RSRinfr.Open(QRY, Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 		lstvDatabase.View = View.Details
@@ -288,9 +285,8 @@ ErrGesCon:
 	End Sub
 	
 	Private Sub udBilancio_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles udBilancio.KeyPress
-		Dim KeyAscii As Short = 0
 		' Every typed character becomes Chr(0), so the value changes only through the arrows.
-		e.KeyChar = Chr(KeyAscii)
+		e.KeyChar = Chr(0)
 	End Sub
 	
 	Private Sub udBilancio_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles udBilancio.ValueChanged
