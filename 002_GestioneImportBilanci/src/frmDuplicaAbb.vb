@@ -12,13 +12,13 @@ Public Class frmDuplicaAbb
     ''' Fills all six drop-downs from three tables. Each item is "code - description" built from the
     ''' first two fields, and the source and target lists hold the same entries.
     ''' </summary>
-    Private Sub CarcaLoad()
+    Private Sub CaricaLoad()
         Dim RsStudio As New ADODB.Recordset
         Dim RsPDC As Recordset
         Dim RsPDCE As Recordset
 
 
-        On Error GoTo ErroreCarcaLoad
+        On Error GoTo ErroreCaricaLoad
         ' The lists are cleared first so that loading again does not add duplicate entries.
         cmbPDC(0).Items.Clear()
         cmbStudio(0).Items.Clear()
@@ -61,7 +61,7 @@ Public Class frmDuplicaAbb
         '---------------------------------------------------------------
         ' GESTIONE ERRORE
         '---------------------------------------------------------------
-ErroreCarcaLoad:
+ErroreCaricaLoad:
         ' The error is reported and loading stops, so a table that failed to open is not read in
         ' a loop.
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
@@ -70,7 +70,7 @@ ErroreCarcaLoad:
 
     Private Sub frmDuplicaAbb_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         On Error GoTo ErroreLoad
-        CarcaLoad()
+        CaricaLoad()
         Exit Sub
         '---------------------------------------------------------------
         ' GESTIONE ERRORE
@@ -198,18 +198,18 @@ ErroreComando:
         ' Counting left the cursor at EOF, so it must rewind before copying.
         RsDa.MoveFirst()
 
-        Dim StudioDA As String = Trim(Microsoft.VisualBasic.Left(cmbStudio(1).Text, InStr(1, cmbStudio(1).Text, "-") - 1))
+        Dim StudioA As String = Trim(Microsoft.VisualBasic.Left(cmbStudio(1).Text, InStr(1, cmbStudio(1).Text, "-") - 1))
         Dim PDCBP As String = Trim(Microsoft.VisualBasic.Left(cmbPDC(1).Text, InStr(1, cmbPDC(1).Text, "-") - 1))
         Dim PDCEST As String = Trim(Microsoft.VisualBasic.Left(cmbPDCE(1).Text, InStr(1, cmbPDCE(1).Text, "-") - 1))
 
-        Call RsA.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & Replace(StudioDA, "'", "''") & "'AND [CodPDCJaldarel] ='" & Replace(PDCBP, "'", "''") & "' AND [CodPDCEsterno] ='" & Replace(PDCEST, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        Call RsA.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & Replace(StudioA, "'", "''") & "'AND [CodPDCJaldarel] ='" & Replace(PDCBP, "'", "''") & "' AND [CodPDCEsterno] ='" & Replace(PDCEST, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
         If Not RsA.EOF Then
             ' DefaultButton2 makes No the default, so pressing Enter keeps the existing links.
-            If MsgBox("Esistono già degli abbinamenti tra il PDC esterno " & PDCEST & " e il PDC B.Point " & PDCBP & " per lo studio " & StudioDA & ", la duplicazione cancellerà questi abbinamenti. Si vuole continare cancellando gli abbinamenti esistenti?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, "Controllo abbinamenti") = MsgBoxResult.Yes Then
+            If MsgBox("Esistono già degli abbinamenti tra il PDC esterno " & PDCEST & " e il PDC B.Point " & PDCBP & " per lo studio " & StudioA & ", la duplicazione cancellerà questi abbinamenti. Si vuole continare cancellando gli abbinamenti esistenti?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, "Controllo abbinamenti") = MsgBoxResult.Yes Then
                 ' Existing target links are deleted before any row is copied, so an error during
                 ' the loop leaves the target with only part of the source set.
-                Base.Execute("DELETE * FROM [Abbinamenti] WHERE [CodStudioJaldarel]='" & Replace(StudioDA, "'", "''") & "'AND [CodPDCJaldarel] ='" & Replace(PDCBP, "'", "''") & "' AND [CodPDCEsterno] ='" & Replace(PDCEST, "'", "''") & "'")
+                Base.Execute("DELETE * FROM [Abbinamenti] WHERE [CodStudioJaldarel]='" & Replace(StudioA, "'", "''") & "'AND [CodPDCJaldarel] ='" & Replace(PDCBP, "'", "''") & "' AND [CodPDCEsterno] ='" & Replace(PDCEST, "'", "''") & "'")
             Else
                 Me.Cursor = Cursors.Default
                 RsA.Close()
@@ -233,7 +233,7 @@ ErroreComando:
                 RsMov.AddNew()
                 ' Fields 0, 1 and 3 take the target selections, while fields 2 and 4 come from the
                 ' source row, so the field order of both tables must match.
-                RsMov.Fields(0).Value = StudioDA
+                RsMov.Fields(0).Value = StudioA
                 RsMov.Fields(1).Value = PDCBP
                 RsMov.Fields(2).Value = RsDa.Fields(2).Value
                 RsMov.Fields(3).Value = PDCEST
