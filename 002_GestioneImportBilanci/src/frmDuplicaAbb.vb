@@ -266,14 +266,10 @@ ErroreDuplica:
     End Sub
 
     Private Sub cmdComando1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdComando1.Click
-        Dim Index As Integer = 1
-
-        cmdComando_Click(Index)
+        cmdComando_Click(1)
     End Sub
 
     Private Sub cmdComando2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdComando2.Click
-        Dim Index As Integer = 2
-
-        cmdComando_Click(Index)
+        cmdComando_Click(2)
     End Sub
 End Class
