@@ -15,7 +15,7 @@ Public Class frmAbbinamentiNew
         Return FmtSQLPar(Valore & "")
     End Function
 
-    Private Sub CreaColenneLista()
+    Private Sub CreaColonneLista()
         Call rptcLista.RootTable.Columns.Clear()
         rptcLista.RootTable.Columns.Add("Matro")
         rptcLista.RootTable.Columns("Matro").Visible = False
@@ -65,7 +65,7 @@ Public Class frmAbbinamentiNew
 
                     ' Adds one grid row per sottoconto. The values fill Matro, Conto, Conti
                     ' B.Point and fulltext in that order, matching the columns made in
-                    ' CreaColenneLista.
+                    ' CreaColonneLista.
                     Call rptcLista.AddItem(M(1), M(2), M(3), Etichetta)
                     rstContiJaldarelS.MoveNext()
                     pgbTempo.Refresh()
@@ -97,8 +97,8 @@ gestioneErrori:
     End Sub
 
     Private Sub cmbAzienda_Click() Handles cmbAzienda.SelectedIndexChanged
-        Dim rstDestinazione As Recordset
-        rstDestinazione = New Recordset
+        Dim rstAzienda As Recordset
+        rstAzienda = New Recordset
         Dim rstStudiJaldarel As Recordset
         rstStudiJaldarel = New Recordset
         Dim rstPDCEsterno As Recordset
@@ -117,8 +117,8 @@ gestioneErrori:
             Me.Enabled = False
             ' The combo text is "CodAzienda - name", as built in CaricaLoad, and the code is taken
             ' back from before the first "-".
-            rstDestinazione.Open("Aziende WHERE [CodAzienda]='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-            If Not rstDestinazione.EOF Then
+            rstAzienda.Open("Aziende WHERE [CodAzienda]='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+            If Not rstAzienda.EOF Then
                 lblStudio0.Text = ""
                 lblStudio1.Text = ""
                 lblPDCEsterno0.Text = ""
@@ -129,7 +129,7 @@ gestioneErrori:
                 rstStudiJaldarel = New ADODB.Recordset
                 ' Aziende is read by ordinal: 0 finds the studio, 5 the B.Point chart and 6 the
                 ' external chart. Reordering its columns changes which records are found.
-                rstStudiJaldarel.Open("StudiJaldarel WHERE [Codice] = '" & ValoreSQL(rstDestinazione.Fields(0).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                rstStudiJaldarel.Open("StudiJaldarel WHERE [Codice] = '" & ValoreSQL(rstAzienda.Fields(0).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
                 'popolo le label
                 If Not rstStudiJaldarel.EOF Then
                     lblStudio0.Text = rstStudiJaldarel.Fields(0).Value
@@ -139,7 +139,7 @@ gestioneErrori:
                 rstStudiJaldarel = Nothing
                 'prelevo il primo pianodeiconti
                 rstPDCEsterno = New Recordset
-                rstPDCEsterno.Open("PDCEsterno WHERE [Codice] = '" & ValoreSQL(rstDestinazione.Fields(6).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                rstPDCEsterno.Open("PDCEsterno WHERE [Codice] = '" & ValoreSQL(rstAzienda.Fields(6).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
                 'popolo le label
                 If Not rstPDCEsterno.EOF Then
                     lblPDCEsterno0.Text = rstPDCEsterno.Fields(0).Value
@@ -149,7 +149,7 @@ gestioneErrori:
                 rstPDCEsterno = Nothing
                 'prelevo il secondo pianodeiconti
                 rstPDCJaldarel = New Recordset
-                rstPDCJaldarel.Open("PDCJaldarel WHERE [Codice] = '" & ValoreSQL(rstDestinazione.Fields(5).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                rstPDCJaldarel.Open("PDCJaldarel WHERE [Codice] = '" & ValoreSQL(rstAzienda.Fields(5).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
                 'popolo le label
                 If Not rstPDCJaldarel.EOF Then
                     lblPDCJaldarel0.Text = rstPDCJaldarel.Fields(0).Value
@@ -161,7 +161,7 @@ gestioneErrori:
                 ' This runs after the labels are set, because RiempiLista and the pairing query
                 ' below read the studio and chart codes from them. If a lookup finds nothing, the
                 ' label stays empty.
-                CreaColenneLista()
+                CreaColonneLista()
                 RiempiLista()
 
                 rstPDCEsterno = Nothing
@@ -169,7 +169,7 @@ gestioneErrori:
                 rstPDCEsterno = New Recordset
                 rstAbbinamenti = New Recordset
                 rstAbbinamenti.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & ValoreSQL(lblStudio0.Text) & "' AND [CodPDCJaldarel] ='" & ValoreSQL(lblPDCJaldarel0.Text) & "' AND [CodPDCEsterno]='" & ValoreSQL(lblPDCEsterno0.Text) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-                rstPDCEsterno.Open("ContiEsterno WHERE [CodPDC]='" & ValoreSQL(rstDestinazione.Fields(6).Value) & "' ORDER BY [Conti]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                rstPDCEsterno.Open("ContiEsterno WHERE [CodPDC]='" & ValoreSQL(rstAzienda.Fields(6).Value) & "' ORDER BY [Conti]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
                 'popolo listaNoAbbinati
                 'visualizzo solo i conti senza abbinamenti
                 Do While Not rstPDCEsterno.EOF
@@ -193,7 +193,7 @@ gestioneErrori:
                 pgbTempo.Value = pgbTempo.Maximum
                 pgbTempo.Refresh()
             End If
-            rstDestinazione.Close()
+            rstAzienda.Close()
             Me.Enabled = True
             pgbTempo.Value = pgbTempo.Minimum
             Refresh()
@@ -338,7 +338,7 @@ gestioneErrori:
         Dim bFlag As Boolean
         Dim rstCheck As Recordset
         Dim rstContiEsterno As Recordset
-        Dim rstDestinazione As Recordset
+        Dim rstAzienda As Recordset
         Dim rstControllo As Recordset
         Dim rstContiJaldarelM As Recordset
         Dim rstContiJaldarelC As Recordset
@@ -347,7 +347,7 @@ gestioneErrori:
         Dim ADOCompact As ADODB.Connection
         rstCheck = New Recordset
         rstContiEsterno = New Recordset
-        rstDestinazione = New Recordset
+        rstAzienda = New Recordset
         rstControllo = New Recordset
         rstContiJaldarelM = New Recordset
         rstContiJaldarelC = New Recordset
@@ -370,7 +370,7 @@ gestioneErrori:
         ADOCompact.Execute("DELETE * FROM [stContiEsternoNonAbb]")
 
         'fine svuotamento
-        rstDestinazione.Open("SELECT * FROM Aziende WHERE CodAzienda='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+        rstAzienda.Open("SELECT * FROM Aziende WHERE CodAzienda='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
         'apro le tabelle con i recordset
         rstControllo.Open("SELECT * FROM stAziende", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         'inserisco il record nella tabella
@@ -378,8 +378,8 @@ gestioneErrori:
         ' stAziende gets a single header row, taken from the labels and the selected company.
         rstControllo.Fields("CodStudio").Value = lblStudio0.Text
         rstControllo.Fields("DescrizioneST").Value = lblStudio1.Text
-        rstControllo.Fields("CodAzienda").Value = rstDestinazione.Fields(1).Value
-        rstControllo.Fields("DescrizioneAZ").Value = rstDestinazione.Fields(2).Value
+        rstControllo.Fields("CodAzienda").Value = rstAzienda.Fields(1).Value
+        rstControllo.Fields("DescrizioneAZ").Value = rstAzienda.Fields(2).Value
         rstControllo.Fields("CodPDCJaldarel").Value = lblPDCJaldarel0.Text
         rstControllo.Fields("DescrizionePDCO").Value = lblPDCJaldarel1.Text
         rstControllo.Fields("CodPDCEsterno").Value = lblPDCEsterno0.Text
@@ -388,7 +388,7 @@ gestioneErrori:
         rstControllo.Close()
 
 
-        rstCheck.Open("SELECT * FROM Abbinamenti WHERE CodStudioJaldarel='" & ValoreSQL(rstDestinazione.Fields("CodStudio").Value) & "' AND CodPDCJaldarel ='" & ValoreSQL(rstDestinazione.Fields("CodPDCJaldarel").Value) & "' AND [CodPDCEsterno] ='" & ValoreSQL(lblPDCEsterno0.Text) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+        rstCheck.Open("SELECT * FROM Abbinamenti WHERE CodStudioJaldarel='" & ValoreSQL(rstAzienda.Fields("CodStudio").Value) & "' AND CodPDCJaldarel ='" & ValoreSQL(rstAzienda.Fields("CodPDCJaldarel").Value) & "' AND [CodPDCEsterno] ='" & ValoreSQL(lblPDCEsterno0.Text) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
         If Not rstCheck.EOF Then
             rstCheck.MoveLast() 'necessario per sapere il numero dei record!!!
             rstCheck.MoveFirst()
@@ -499,7 +499,7 @@ gestioneErrori:
             Next
             rstControllo.Close()
         End If
-        rstDestinazione.Close()
+        rstAzienda.Close()
         ADOCompact.Close()
         pgbTempo.Visible = False
         If bFlag Then
