@@ -1,5 +1,5 @@
 Public Class frmStampaBilancio
-    Dim tmp As New ADODB.Connection
+    Dim ConnStArchivio As New ADODB.Connection
     Dim controllod As Byte
     Dim contoO, codaz As String
     Dim Valore(0 To 2)
@@ -17,7 +17,7 @@ Public Class frmStampaBilancio
 
         Dim I As Short
         Dim Cerca As New ADODB.Recordset
-        Dim stSQL As New ADODB.Recordset
+        Dim Lettura As New ADODB.Recordset
         If Len(cmbAzienda.Text) > 0 Then
             txtBilancio.Item(0).Text = vbNullString
             txtBilancio.Item(1).Text = vbNullString
@@ -36,39 +36,39 @@ Public Class frmStampaBilancio
             If Not Cerca.EOF Then
 
                 'Legge studio
-                stSQL.Open("[StudiJaldarel] WHERE [Codice] = '" & TestoSQL(Cerca.Fields(0).Value) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-                If Not stSQL.EOF Then
-                    lblStudio.Item(0).Text = stSQL.Fields(0).Value
-                    lblStudio.Item(1).Text = stSQL.Fields(1).Value
+                Lettura.Open("[StudiJaldarel] WHERE [Codice] = '" & TestoSQL(Cerca.Fields(0).Value) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+                If Not Lettura.EOF Then
+                    lblStudio.Item(0).Text = Lettura.Fields(0).Value
+                    lblStudio.Item(1).Text = Lettura.Fields(1).Value
                 End If
-                stSQL.Close()
+                Lettura.Close()
                 'Legge PDCEsterno
-                stSQL.Open("[PDCEsterno] WHERE [Codice] = '" & TestoSQL(Cerca.Fields(6).Value) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-                If Not stSQL.EOF Then
-                    lblPDCEsterno.Item(0).Text = stSQL.Fields(0).Value
-                    lblPDCEsterno.Item(1).Text = stSQL.Fields(1).Value
+                Lettura.Open("[PDCEsterno] WHERE [Codice] = '" & TestoSQL(Cerca.Fields(6).Value) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+                If Not Lettura.EOF Then
+                    lblPDCEsterno.Item(0).Text = Lettura.Fields(0).Value
+                    lblPDCEsterno.Item(1).Text = Lettura.Fields(1).Value
                 End If
-                stSQL.Close()
+                Lettura.Close()
                 'Legge PDCJaldarel
-                stSQL.Open("[PDCJaldarel] WHERE [Codice] = '" & TestoSQL(Cerca.Fields(5).Value) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-                If Not stSQL.EOF Then
-                    lblPDCJaldarel.Item(0).Text = stSQL.Fields(0).Value
-                    lblPDCJaldarel.Item(1).Text = stSQL.Fields(1).Value
+                Lettura.Open("[PDCJaldarel] WHERE [Codice] = '" & TestoSQL(Cerca.Fields(5).Value) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+                If Not Lettura.EOF Then
+                    lblPDCJaldarel.Item(0).Text = Lettura.Fields(0).Value
+                    lblPDCJaldarel.Item(1).Text = Lettura.Fields(1).Value
                 End If
-                stSQL.Close()
-                stSQL.Open("[BilancioJaldarelIndice] WHERE [Azienda] ='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "' ORDER BY [NIndiceBil]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+                Lettura.Close()
+                Lettura.Open("[BilancioJaldarelIndice] WHERE [Azienda] ='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "' ORDER BY [NIndiceBil]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 Dim itemx As System.Windows.Forms.ListViewItem
                 ' The list is rebuilt on every company change, so balances of a previously chosen
                 ' company never remain.
                 listvBilacio.Items.Clear()
-                While Not stSQL.EOF
+                While Not Lettura.EOF
                     itemx = New System.Windows.Forms.ListViewItem
-                    itemx.Text = stSQL.Fields(1).Value
-                    itemx.SubItems.Add(stSQL.Fields(2).Value)
+                    itemx.Text = Lettura.Fields(1).Value
+                    itemx.SubItems.Add(Lettura.Fields(2).Value)
                     listvBilacio.Items.Add(itemx)
-                    stSQL.MoveNext()
+                    Lettura.MoveNext()
                 End While
-                stSQL.Close()
+                Lettura.Close()
                 Cerca.Close()
             End If
         End If
@@ -114,8 +114,8 @@ Public Class frmStampaBilancio
         cmdComando0.Enabled = False
 
         ' The local work database stays open for the life of the form and is closed in FormClosed.
-        tmp.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & CartellaDtb & "\StArchivio.mdb;Mode=ReadWrite"
-        tmp.Open()
+        ConnStArchivio.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & CartellaDtb & "\StArchivio.mdb;Mode=ReadWrite"
+        ConnStArchivio.Open()
 
         'CARICA AZIENDE
         cmbAzienda.Items.Clear()
@@ -135,7 +135,7 @@ Public Class frmStampaBilancio
 
 
     Private Sub frmStampaBilancio_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        tmp.Close()
+        ConnStArchivio.Close()
     End Sub
 
     Private Sub listvBilacio_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles listvBilacio.Click
@@ -158,12 +158,12 @@ Public Class frmStampaBilancio
 
         Dim contoE, contoM, contoC, contoS, contoSIndice As String
         Dim lcounter As Short
-        Dim BilOs As New ADODB.Recordset
+        Dim BilJaldarel As New ADODB.Recordset
         Dim Azienda As New ADODB.Recordset
-        Dim BilObsra As New ADODB.Recordset
-        Dim bCerca2 As New ADODB.Recordset
+        Dim BilStampa As New ADODB.Recordset
+        Dim CercaAbbinamenti As New ADODB.Recordset
         Dim BilEst As New ADODB.Recordset
-        Dim bCerca1 As New ADODB.Recordset
+        Dim CercaAzienda As New ADODB.Recordset
         Dim ContiE As New ADODB.Recordset
         Dim contiE2 As New ADODB.Recordset
         Dim ContiM As New ADODB.Recordset
@@ -180,24 +180,24 @@ Public Class frmStampaBilancio
         ProgressBar.Value = 0
         ' All work tables are emptied before each run, so the report only holds rows from this
         ' company and balance.
-        tmp.Execute("DELETE * FROM [stBilancio]")
-        tmp.Execute("DELETE * FROM [stAbbinamenti]")
-        tmp.Execute("DELETE * FROM [stAziende]")
-        tmp.Execute("DELETE * FROM [stContiEsterno]")
-        tmp.Execute("DELETE * FROM [stContiJaldarelC]")
-        tmp.Execute("DELETE * FROM [stContiJaldarelM]")
-        tmp.Execute("DELETE * FROM [stContiJaldarelS]")
+        ConnStArchivio.Execute("DELETE * FROM [stBilancio]")
+        ConnStArchivio.Execute("DELETE * FROM [stAbbinamenti]")
+        ConnStArchivio.Execute("DELETE * FROM [stAziende]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiEsterno]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelC]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelM]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelS]")
 
-        bCerca1.Open("[Aziende] WHERE [CodAzienda]='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
-        Azienda.Open("stAziende", tmp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
+        CercaAzienda.Open("[Aziende] WHERE [CodAzienda]='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
+        Azienda.Open("stAziende", ConnStArchivio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
         Azienda.AddNew()
         ' The work company row is filled from the labels, so the company must have been loaded
         ' through the combo handler first.
         Azienda.Fields(0).Value = lblStudio.Item(0).Text
         Azienda.Fields(1).Value = lblStudio.Item(1).Text
-        Azienda.Fields(2).Value = bCerca1.Fields(1).Value
-        codaz = bCerca1.Fields(1).Value
-        Azienda.Fields(3).Value = bCerca1.Fields(2).Value
+        Azienda.Fields(2).Value = CercaAzienda.Fields(1).Value
+        codaz = CercaAzienda.Fields(1).Value
+        Azienda.Fields(3).Value = CercaAzienda.Fields(2).Value
         Azienda.Fields(4).Value = lblPDCJaldarel.Item(0).Text
         Azienda.Fields(5).Value = lblPDCJaldarel.Item(1).Text
         Azienda.Fields(6).Value = lblPDCEsterno.Item(0).Text
@@ -207,24 +207,24 @@ Public Class frmStampaBilancio
 
         ' Only mappings of this company's studio, internal chart (field 5) and the external chart
         ' shown in the label are used.
-        bCerca2.Open("SELECT * FROM Abbinamenti WHERE CodStudioJaldarel='" & TestoSQL(bCerca1.Fields(0).Value) & "' AND CodPDCJaldarel='" & TestoSQL(bCerca1.Fields(5).Value) & "' AND CodPDCEsterno='" & TestoSQL(lblPDCEsterno.Item(0).Text) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        CercaAbbinamenti.Open("SELECT * FROM Abbinamenti WHERE CodStudioJaldarel='" & TestoSQL(CercaAzienda.Fields(0).Value) & "' AND CodPDCJaldarel='" & TestoSQL(CercaAzienda.Fields(5).Value) & "' AND CodPDCEsterno='" & TestoSQL(lblPDCEsterno.Item(0).Text) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         lblstampa.Text = "Ricerca abbinamenti in corso..."
         Application.DoEvents()
 
-        While Not bCerca2.EOF
+        While Not CercaAbbinamenti.EOF
             ' The internal account code is split by position into three levels, assuming one
             ' character, a dot, two characters, a dot, three characters; for example "1.02.003"
             ' gives M "1", C "02", S "003". The lookups below rebuild the codes with dots.
-            contoM = Microsoft.VisualBasic.Left(bCerca2.Fields(2).Value, 1)
-            contoC = Microsoft.VisualBasic.Mid(bCerca2.Fields(2).Value, 3, 2)
-            contoS = Microsoft.VisualBasic.Right(bCerca2.Fields(2).Value, 3)
-            contoE = bCerca2.Fields(4).Value
+            contoM = Microsoft.VisualBasic.Left(CercaAbbinamenti.Fields(2).Value, 1)
+            contoC = Microsoft.VisualBasic.Mid(CercaAbbinamenti.Fields(2).Value, 3, 2)
+            contoS = Microsoft.VisualBasic.Right(CercaAbbinamenti.Fields(2).Value, 3)
+            contoE = CercaAbbinamenti.Fields(4).Value
             ' Each level is copied into its work table only if not already there, so accounts
             ' shared by many mappings appear once.
-            contiM2.Open("SELECT * FROM stContiJaldarelM WHERE ContoM='" & TestoSQL(contoM) & "'", tmp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            contiM2.Open("SELECT * FROM stContiJaldarelM WHERE ContoM='" & TestoSQL(contoM) & "'", ConnStArchivio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If contiM2.EOF Then
                 'Aggiunta Conti Jaldarel Maschro
-                ContiM.Open("SELECT * FROM ContiJaldarelM WHERE CodStudio='" & TestoSQL(bCerca2.Fields(0).Value) & "' AND CodPDC='" & TestoSQL(bCerca2.Fields(1).Value) & "' AND Conti='" & TestoSQL(contoM) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                ContiM.Open("SELECT * FROM ContiJaldarelM WHERE CodStudio='" & TestoSQL(CercaAbbinamenti.Fields(0).Value) & "' AND CodPDC='" & TestoSQL(CercaAbbinamenti.Fields(1).Value) & "' AND Conti='" & TestoSQL(contoM) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not ContiM.EOF Then
                     contiM2.AddNew()
                     contiM2.Fields("ContoM").Value = ContiM.Fields(2).Value
@@ -236,9 +236,9 @@ Public Class frmStampaBilancio
             contiM2.Close()
 
             'Aggiunta Conti Jaldarel Conti
-            contiC2.Open("SELECT * FROM stContiJaldarelC WHERE ContoM='" & TestoSQL(contoM) & "' AND ContoC='" & TestoSQL(contoC) & "'", tmp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            contiC2.Open("SELECT * FROM stContiJaldarelC WHERE ContoM='" & TestoSQL(contoM) & "' AND ContoC='" & TestoSQL(contoC) & "'", ConnStArchivio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If contiC2.EOF Then
-                ContiC.Open("SELECT * FROM ContiJaldarelC WHERE CodStudio='" & TestoSQL(bCerca2.Fields(0).Value) & "' AND CodPDC='" & TestoSQL(bCerca2.Fields(1).Value) & "' AND Conti='" & TestoSQL(contoM) & "." & TestoSQL(contoC) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                ContiC.Open("SELECT * FROM ContiJaldarelC WHERE CodStudio='" & TestoSQL(CercaAbbinamenti.Fields(0).Value) & "' AND CodPDC='" & TestoSQL(CercaAbbinamenti.Fields(1).Value) & "' AND Conti='" & TestoSQL(contoM) & "." & TestoSQL(contoC) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not ContiC.EOF Then
                     contiC2.AddNew()
                     contiC2.Fields("ContoM").Value = contoM
@@ -251,9 +251,9 @@ Public Class frmStampaBilancio
             contiC2.Close()
 
             'Aggiunta Conti Jaldarel Sottoconti
-            contiS2.Open("SELECT * FROM [stContiJaldarelS] WHERE [ContoM]='" & TestoSQL(contoM) & "' AND [ContoC]='" & TestoSQL(contoC) & "' AND [ContoS]='" & TestoSQL(contoS) & "'", tmp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            contiS2.Open("SELECT * FROM [stContiJaldarelS] WHERE [ContoM]='" & TestoSQL(contoM) & "' AND [ContoC]='" & TestoSQL(contoC) & "' AND [ContoS]='" & TestoSQL(contoS) & "'", ConnStArchivio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If contiS2.EOF Then
-                ContiS.Open("SELECT * FROM [ContiJaldarel] WHERE [CodStudio]='" & TestoSQL(bCerca2.Fields(0).Value) & "' AND [CodPDC]='" & TestoSQL(bCerca2.Fields(1).Value) & "' AND [Conti]='" & TestoSQL(contoM) & "." & TestoSQL(contoC) & "." & TestoSQL(contoS) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                ContiS.Open("SELECT * FROM [ContiJaldarel] WHERE [CodStudio]='" & TestoSQL(CercaAbbinamenti.Fields(0).Value) & "' AND [CodPDC]='" & TestoSQL(CercaAbbinamenti.Fields(1).Value) & "' AND [Conti]='" & TestoSQL(contoM) & "." & TestoSQL(contoC) & "." & TestoSQL(contoS) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not ContiS.EOF Then
                     contiS2.AddNew()
                     contiS2.Fields("CONTOM").Value = contoM
@@ -266,9 +266,9 @@ Public Class frmStampaBilancio
                 ContiS.Close()
             End If
             contiS2.Close()
-            contiE2.Open("SELECT * FROM [stContiEsterno] WHERE [ContoE]='" & TestoSQL(contoE) & "'", tmp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            contiE2.Open("SELECT * FROM [stContiEsterno] WHERE [ContoE]='" & TestoSQL(contoE) & "'", ConnStArchivio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If contiE2.EOF Then
-                ContiE.Open("SELECT * FROM [ContiEsterno] WHERE [CodPDC]='" & TestoSQL(bCerca2.Fields(3).Value) & "' AND [Conti]='" & TestoSQL(contoE) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+                ContiE.Open("SELECT * FROM [ContiEsterno] WHERE [CodPDC]='" & TestoSQL(CercaAbbinamenti.Fields(3).Value) & "' AND [Conti]='" & TestoSQL(contoE) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not ContiE.EOF Then
                     contiE2.AddNew()
                     contiE2.Fields("ContoE").Value = contoE
@@ -280,7 +280,7 @@ Public Class frmStampaBilancio
             contiE2.Close()
 
             'Fine aggiunta contisottoconti
-            Azienda.Open("SELECT * FROM stabbinamenti WHERE [ContoE]='" & TestoSQL(contoE) & "' AND [ContoS]='" & TestoSQL(contoS) & "' AND [ContoC]='" & TestoSQL(contoC) & "' AND [ContoM]='" & TestoSQL(contoM) & "'", tmp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            Azienda.Open("SELECT * FROM stabbinamenti WHERE [ContoE]='" & TestoSQL(contoE) & "' AND [ContoS]='" & TestoSQL(contoS) & "' AND [ContoC]='" & TestoSQL(contoC) & "' AND [ContoM]='" & TestoSQL(contoM) & "'", ConnStArchivio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
             ' If the same internal/external pair is already present, the existing row is rewritten
             ' with identical values, so duplicate mappings yield a single row.
@@ -302,65 +302,65 @@ Public Class frmStampaBilancio
             End If
             ' Lets the form repaint so the status text and the bar move during the loop.
             Application.DoEvents()
-            bCerca2.MoveNext()
+            CercaAbbinamenti.MoveNext()
         End While
 
-        bCerca2.Close()
+        CercaAbbinamenti.Close()
 
-        bCerca2.Open("SELECT * FROM stAbbinamenti", tmp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        BilObsra.Open("SELECT * FROM stBilancio", tmp, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        CercaAbbinamenti.Open("SELECT * FROM stAbbinamenti", ConnStArchivio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+        BilStampa.Open("SELECT * FROM stBilancio", ConnStArchivio, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         lcounter = 0
         lblstampa.Text = ""
         lblstampa.Text = "Stampa in corso..."
         ProgressBar.Value = lcounter
         Application.DoEvents()
 
-        While Not bCerca2.EOF
+        While Not CercaAbbinamenti.EOF
 
-            contoM = bCerca2.Fields(0).Value
-            contoC = bCerca2.Fields(1).Value
-            contoS = bCerca2.Fields(2).Value
+            contoM = CercaAbbinamenti.Fields(0).Value
+            contoC = CercaAbbinamenti.Fields(1).Value
+            contoS = CercaAbbinamenti.Fields(2).Value
 
-            contoO = bCerca2.Fields(0).Value & "." & bCerca2.Fields(1).Value & "." & bCerca2.Fields(2).Value
-            contoE = bCerca2.Fields(3).Value
+            contoO = CercaAbbinamenti.Fields(0).Value & "." & CercaAbbinamenti.Fields(1).Value & "." & CercaAbbinamenti.Fields(2).Value
+            contoE = CercaAbbinamenti.Fields(3).Value
 
             ' The balance number box must hold a number; other text raises an error that is
             ' handled under errori.
-            BilOs.Open("SELECT * FROM BilancioJaldarel where Azienda='" & TestoSQL(codaz) & "' and NIndiceBil=" & Int(CDbl(txtBilancio.Item(0).Text)) & " and Conto='" & TestoSQL(contoO) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            BilJaldarel.Open("SELECT * FROM BilancioJaldarel where Azienda='" & TestoSQL(codaz) & "' and NIndiceBil=" & Int(CDbl(txtBilancio.Item(0).Text)) & " and Conto='" & TestoSQL(contoO) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             BilEst.Open("SELECT * FROM BilancioEsterno where CodAzienda ='" & TestoSQL(codaz) & "' and Conto ='" & TestoSQL(contoE) & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-            While Not BilOs.EOF
+            While Not BilJaldarel.EOF
                 ' An internal balance row is written only when the mapped external account has at
                 ' least one row in the external balance.
                 If Not BilEst.EOF Then
                     ' One row per external balance row of the mapped account.
                     While Not BilEst.EOF
-                        BilObsra.AddNew()
-                        BilObsra.Fields("DescBilancio").Value = txtBilancio.Item(1).Text
-                        BilObsra.Fields("ContoM").Value = contoM
-                        BilObsra.Fields("ContoC").Value = contoC
-                        BilObsra.Fields("ContoS").Value = contoS
-                        BilObsra.Fields("ImportoS").Value = BilOs.Fields("ImportoS").Value
+                        BilStampa.AddNew()
+                        BilStampa.Fields("DescBilancio").Value = txtBilancio.Item(1).Text
+                        BilStampa.Fields("ContoM").Value = contoM
+                        BilStampa.Fields("ContoC").Value = contoC
+                        BilStampa.Fields("ContoS").Value = contoS
+                        BilStampa.Fields("ImportoS").Value = BilJaldarel.Fields("ImportoS").Value
                         ' Defaults for the external columns before they are overwritten from the
                         ' external row below.
-                        BilObsra.Fields("ContoE").Value = ""
-                        BilObsra.Fields("ImportoSAC").Value = 0
-                        BilObsra.Fields("ContoE").Value = BilEst.Fields("Conto").Value
+                        BilStampa.Fields("ContoE").Value = ""
+                        BilStampa.Fields("ImportoSAC").Value = 0
+                        BilStampa.Fields("ContoE").Value = BilEst.Fields("Conto").Value
                         ' External amount is opening plus debit minus credit; for example 100 + 50
                         ' - 30 gives 120.
-                        BilObsra.Fields("ImportoSAC").Value = BilEst.Fields("Apertura").Value + BilEst.Fields("Dare").Value - BilEst.Fields("Avere").Value
-                        BilObsra.Update()
+                        BilStampa.Fields("ImportoSAC").Value = BilEst.Fields("Apertura").Value + BilEst.Fields("Dare").Value - BilEst.Fields("Avere").Value
+                        BilStampa.Update()
                         BilEst.MoveNext()
                     End While
                     ' Back to the first external row for the next internal row.
                     BilEst.MoveFirst()
                 End If
-                BilOs.MoveNext()
+                BilJaldarel.MoveNext()
             End While
             ' The mapping cursor is advanced before the two per-mapping recordsets are closed;
             ' both are reopened on the next pass.
-            bCerca2.MoveNext()
+            CercaAbbinamenti.MoveNext()
             BilEst.Close()
-            BilOs.Close()
+            BilJaldarel.Close()
             lcounter = lcounter + 1
             If lcounter < ProgressBar.Maximum Then ProgressBar.Value = lcounter
             If ProgressBar.Value = ProgressBar.Maximum - 1 Then
@@ -370,8 +370,8 @@ Public Class frmStampaBilancio
             Application.DoEvents()
         End While
 
-        bCerca2.Close()
-        BilObsra.Close()
+        CercaAbbinamenti.Close()
+        BilStampa.Close()
 
         ' Shows a full bar before the report opens, since the cycling counter rarely ends at
         ' Maximum.
