@@ -10,18 +10,18 @@ Public Class frmVerAbbinamenti
 
     Private Sub CaricaLoad()
         On Error GoTo errBeep
-        Dim Rs0 As New ADODB.Recordset
+        Dim RsAziende As New ADODB.Recordset
 
         lstvDatabase.Items.Clear()
         cmbAzienda.Items.Clear()
 
-        Rs0.Open("[Aziende] ORDER BY [CodAzienda]", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        RsAziende.Open("[Aziende] ORDER BY [CodAzienda]", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
-        While Not Rs0.EOF()
-            cmbAzienda.Items.Add(Rs0.Fields(1).Value & " - " & Rs0.Fields(2).Value)
-            Rs0.MoveNext()
+        While Not RsAziende.EOF()
+            cmbAzienda.Items.Add(RsAziende.Fields(1).Value & " - " & RsAziende.Fields(2).Value)
+            RsAziende.MoveNext()
         End While
-        Rs0.Close()
+        RsAziende.Close()
 
         ' A single company is selected automatically, which also fills the labels; with more
         ' companies the user must choose one.
@@ -52,10 +52,10 @@ errBeep:
     End Function
 
     Private Sub cmbAzienda_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbAzienda.SelectedIndexChanged
-        Dim Rs0 As New ADODB.Recordset
-        Dim Rs1 As New ADODB.Recordset
-        Dim Rs2 As New ADODB.Recordset
-        Dim Rs3 As New ADODB.Recordset
+        Dim RsAzienda As New ADODB.Recordset
+        Dim RsStudio As New ADODB.Recordset
+        Dim RsPDCEsterno As New ADODB.Recordset
+        Dim RsPDCJaldarel As New ADODB.Recordset
 
         On Error GoTo errBeep
         lstvDatabase.Items.Clear()
@@ -69,45 +69,45 @@ errBeep:
         If Len(cmbAzienda.Text) > 0 Then
             ' The company code is the text before the first hyphen, matching the "code - name"
             ' format that CaricaLoad puts in the combo.
-            Rs0.Open("[Aziende] WHERE [CodAzienda]='" & FmtSQLPar(Trim(VB.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+            RsAzienda.Open("[Aziende] WHERE [CodAzienda]='" & FmtSQLPar(Trim(VB.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
-            If Not Rs0.EOF Then
-                Rs1 = New ADODB.Recordset
+            If Not RsAzienda.EOF Then
+                RsStudio = New ADODB.Recordset
                 ' The company's field 0 is the studio code, field 6 the external chart and field 5
                 ' the internal chart.
-                Rs1.Open("[StudiJaldarel] WHERE [Codice] = '" & SqlText(Rs0.Fields(0).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                RsStudio.Open("[StudiJaldarel] WHERE [Codice] = '" & SqlText(RsAzienda.Fields(0).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
-                If Not Rs1.EOF Then
-                    lblStudio(0).Text = Rs1.Fields(0).Value
-                    lblStudio(1).Text = Rs1.Fields(1).Value
+                If Not RsStudio.EOF Then
+                    lblStudio(0).Text = RsStudio.Fields(0).Value
+                    lblStudio(1).Text = RsStudio.Fields(1).Value
                 End If
-                Rs1.Close()
+                RsStudio.Close()
 
-                Rs2 = New ADODB.Recordset
-                Rs2.Open("[PDCEsterno] WHERE [Codice] = '" & SqlText(Rs0.Fields(6).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                RsPDCEsterno = New ADODB.Recordset
+                RsPDCEsterno.Open("[PDCEsterno] WHERE [Codice] = '" & SqlText(RsAzienda.Fields(6).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
-                If Not Rs2.EOF Then
-                    lblPDCEsterno(0).Text = Rs2.Fields(0).Value
-                    lblPDCEsterno(1).Text = Rs2.Fields(1).Value
+                If Not RsPDCEsterno.EOF Then
+                    lblPDCEsterno(0).Text = RsPDCEsterno.Fields(0).Value
+                    lblPDCEsterno(1).Text = RsPDCEsterno.Fields(1).Value
                 End If
-                Rs2.Close()
+                RsPDCEsterno.Close()
 
-                Rs3 = New ADODB.Recordset
-                Rs3.Open("[PDCJaldarel] WHERE [Codice] = '" & SqlText(Rs0.Fields(5).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                RsPDCJaldarel = New ADODB.Recordset
+                RsPDCJaldarel.Open("[PDCJaldarel] WHERE [Codice] = '" & SqlText(RsAzienda.Fields(5).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
-                If Not Rs3.EOF Then
-                    lblPDCJaldarel(0).Text = Rs3.Fields(0).Value
-                    lblPDCJaldarel(1).Text = Rs3.Fields(1).Value
+                If Not RsPDCJaldarel.EOF Then
+                    lblPDCJaldarel(0).Text = RsPDCJaldarel.Fields(0).Value
+                    lblPDCJaldarel(1).Text = RsPDCJaldarel.Fields(1).Value
                 End If
-                Rs3.Close()
+                RsPDCJaldarel.Close()
             End If
-            Rs0.Close()
+            RsAzienda.Close()
         End If
 
-        Rs0 = Nothing
-        Rs1 = Nothing
-        Rs2 = Nothing
-        Rs3 = Nothing
+        RsAzienda = Nothing
+        RsStudio = Nothing
+        RsPDCEsterno = Nothing
+        RsPDCJaldarel = Nothing
         Exit Sub
 errBeep:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
@@ -119,8 +119,8 @@ errBeep:
     ''' </summary>
     Private Sub cmdComando_Click(ByVal Index As Short)
         Dim objx As ListViewItem
-        Dim Rs0 As New ADODB.Recordset
-        Dim Rs1 As New ADODB.Recordset
+        Dim RsContiEsterno As New ADODB.Recordset
+        Dim RsAbbinamenti As New ADODB.Recordset
         Dim Contr As Boolean
 
         On Error GoTo errBeep
@@ -133,32 +133,32 @@ errBeep:
                 lstvDatabase.Items.Clear()
                 Me.Cursor = Cursors.WaitCursor
 
-                Rs0.Open("[ContiEsterno] WHERE [CodPDC]='" & SqlText(Trim(lblPDCEsterno(0).Text)) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                RsContiEsterno.Open("[ContiEsterno] WHERE [CodPDC]='" & SqlText(Trim(lblPDCEsterno(0).Text)) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
-                While Not Rs0.EOF
-                    Rs1 = New ADODB.Recordset
+                While Not RsContiEsterno.EOF
+                    RsAbbinamenti = New ADODB.Recordset
                     ' An external account counts as matched only if a row has the same studio,
                     ' internal chart, external chart and account code; one query runs per account.
-                    Rs1.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & SqlText(lblStudio(0).Text) & "' AND [CodPDCJaldarel] ='" & SqlText(lblPDCJaldarel(0).Text) & "' AND [CodPDCEsterno]='" & SqlText(lblPDCEsterno(0).Text) & "' AND [ContiEsterno]='" & SqlText(Rs0.Fields(1).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-                    If Rs1.EOF Then
+                    RsAbbinamenti.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & SqlText(lblStudio(0).Text) & "' AND [CodPDCJaldarel] ='" & SqlText(lblPDCJaldarel(0).Text) & "' AND [CodPDCEsterno]='" & SqlText(lblPDCEsterno(0).Text) & "' AND [ContiEsterno]='" & SqlText(RsContiEsterno.Fields(1).Value) & "'", Base, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                    If RsAbbinamenti.EOF Then
                         objx = New ListViewItem
-                        objx.Text = Rs0.Fields(1).Value
+                        objx.Text = RsContiEsterno.Fields(1).Value
                         ' A subitem is always added, empty for a null description, so Stampa can
                         ' read SubItems(1) on every row.
-                        If Not IsDBNull(Rs0.Fields(2).Value) Then
-                            objx.SubItems.Add(Rs0.Fields(2).Value)
+                        If Not IsDBNull(RsContiEsterno.Fields(2).Value) Then
+                            objx.SubItems.Add(RsContiEsterno.Fields(2).Value)
                         Else
                             objx.SubItems.Add("")
                         End If
                         lstvDatabase.Items.Add(objx)
                         Contr = False
                     End If
-                    Rs1.Close()
-                    Rs1 = Nothing
-                    Rs0.MoveNext()
+                    RsAbbinamenti.Close()
+                    RsAbbinamenti = Nothing
+                    RsContiEsterno.MoveNext()
                 End While
-                Rs0.Close()
-                Rs0 = Nothing
+                RsContiEsterno.Close()
+                RsContiEsterno = Nothing
                 If Contr Then MsgBox("Non esistono conti non abbinati.", MsgBoxStyle.Information, "Controllo")
                 Me.Cursor = Cursors.Default
 
