@@ -116,8 +116,8 @@ ErrGest:
 	Private Sub Importa()
 		Dim ConnCliente As ADODB.Connection
 		
-        Dim NumCC, codice, Descrizione, Pdc As String
-		Dim i As String
+        Dim Studio, codice, Descrizione, Pdc As String
+		Dim CodConto As String
 		Dim pp As Boolean
 		
         Dim rsTmp As New ADODB.Recordset
@@ -148,7 +148,7 @@ ErrGest:
 
         ' The code is the text before the first hyphen, so this relies on the "Codice -
         ' Descrizione" format built in Attiva. A code containing a hyphen would be cut short.
-        NumCC = Trim(Microsoft.VisualBasic.Left(cmbStudio.Text, InStr(1, cmbStudio.Text, "-") - 1))
+        Studio = Trim(Microsoft.VisualBasic.Left(cmbStudio.Text, InStr(1, cmbStudio.Text, "-") - 1))
         Pdc = Trim(Microsoft.VisualBasic.Left(cmbPDC.Text, InStr(1, cmbPDC.Text, "-") - 1))
 		
         pgbTempo.Minimum = 0
@@ -178,9 +178,9 @@ ErrGest:
 
                 ' Account key is the single char at position 6, and the description starts after
                 ' the dot at 7.
-                i = Mid(codice, 6, 1)
+                CodConto = Mid(codice, 6, 1)
                 Descrizione = RTrim(Mid(codice, 9, 50))
-                Conto.Open(ComandoConti("SELECT * FROM [ContiJaldarelM] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", NumCC, Pdc, i), , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                Conto.Open(ComandoConti("SELECT * FROM [ContiJaldarelM] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", Studio, Pdc, CodConto), , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 ' ok becomes True only once a line matches a level. A file with no recognised
                 ' lines reports failure even if nothing raised an error.
                 ok = True
@@ -188,13 +188,13 @@ ErrGest:
                     ' With the box checked the row is deleted and inserted again with the new
                     ' description. Unchecked, an existing row is left as it is.
                     If chkAggiorna.CheckState = CheckState.Checked Then
-                        ComandoConti("DELETE * FROM [ContiJaldarelM] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", NumCC, Pdc, i).Execute()
+                        ComandoConti("DELETE * FROM [ContiJaldarelM] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", Studio, Pdc, CodConto).Execute()
                         rsTmp1 = New ADODB.Recordset
                         rsTmp1.Open("SELECT * FROM [ContiJaldarelM]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         rsTmp1.AddNew()
-                        rsTmp1.Fields(0).Value = NumCC
+                        rsTmp1.Fields(0).Value = Studio
                         rsTmp1.Fields(1).Value = Pdc
-                        rsTmp1.Fields(2).Value = i
+                        rsTmp1.Fields(2).Value = CodConto
                         rsTmp1.Fields(3).Value = Descrizione
                         rsTmp1.Update()
                         rsTmp1.Close()
@@ -203,9 +203,9 @@ ErrGest:
                     rsTmp1 = New ADODB.Recordset
                     rsTmp1.Open("SELECT * FROM [ContiJaldarelM]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                     rsTmp1.AddNew()
-                    rsTmp1.Fields(0).Value = NumCC
+                    rsTmp1.Fields(0).Value = Studio
                     rsTmp1.Fields(1).Value = Pdc
-                    rsTmp1.Fields(2).Value = i
+                    rsTmp1.Fields(2).Value = CodConto
                     rsTmp1.Fields(3).Value = Descrizione
                     rsTmp1.Update()
                     rsTmp1.Close()
@@ -217,22 +217,22 @@ ErrGest:
             If InStr(7, codice, ".", CompareMethod.Text) = 7 And InStr(14, codice, ".", CompareMethod.Text) = 14 Then
                 If (InStr(22, codice, ".", CompareMethod.Text) <> 22) Or (IsNumeric(Mid(codice, 18, 3)) = False) Then
                     '----------------- Sottoconto mastro
-                    i = Mid(codice, 6, 2) & Mid(codice, 12, 2)
+                    CodConto = Mid(codice, 6, 2) & Mid(codice, 12, 2)
                     Descrizione = RTrim(Mid(codice, 16, 50))
 
                     Conto = New ADODB.Recordset
-                    Conto.Open(ComandoConti("SELECT * FROM [ContiJaldarelC] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", NumCC, Pdc, i), , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                    Conto.Open(ComandoConti("SELECT * FROM [ContiJaldarelC] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", Studio, Pdc, CodConto), , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
                     ok = True
                     If Not Conto.EOF Then
                         If chkAggiorna.CheckState = CheckState.Checked Then
-                            ComandoConti("DELETE * FROM [ContiJaldarelC] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", NumCC, Pdc, i).Execute()
+                            ComandoConti("DELETE * FROM [ContiJaldarelC] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", Studio, Pdc, CodConto).Execute()
                             rsTmp1 = New ADODB.Recordset
                             rsTmp1.Open("SELECT * FROM [ContiJaldarelC]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                             rsTmp1.AddNew()
-                            rsTmp1.Fields(0).Value = NumCC
+                            rsTmp1.Fields(0).Value = Studio
                             rsTmp1.Fields(1).Value = Pdc
-                            rsTmp1.Fields(2).Value = i
+                            rsTmp1.Fields(2).Value = CodConto
                             rsTmp1.Fields(3).Value = Descrizione
                             rsTmp1.Update()
                             rsTmp1.Close()
@@ -241,9 +241,9 @@ ErrGest:
                         rsTmp1 = New ADODB.Recordset
                         rsTmp1.Open("SELECT * FROM [ContiJaldarelC]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         rsTmp1.AddNew()
-                        rsTmp1.Fields(0).Value = NumCC
+                        rsTmp1.Fields(0).Value = Studio
                         rsTmp1.Fields(1).Value = Pdc
-                        rsTmp1.Fields(2).Value = i
+                        rsTmp1.Fields(2).Value = CodConto
                         rsTmp1.Fields(3).Value = Descrizione
                         rsTmp1.Update()
                         rsTmp1.Close()
@@ -257,25 +257,25 @@ ErrGest:
                 If IsNumeric(Mid(codice, 19, 3)) Then
                     ' Key is chars 6-7, 12-14 and 19-21. For example "1." + "05." + "010" gives
                     ' "1.05.010", with the separator dots kept in the key.
-                    i = Mid(codice, 6, 2) & Mid(codice, 12, 3) & Mid(codice, 19, 3)
+                    CodConto = Mid(codice, 6, 2) & Mid(codice, 12, 3) & Mid(codice, 19, 3)
                     Descrizione = RTrim((Mid(codice, 24, 50)))
 
                     Conto = New ADODB.Recordset
-                    Conto.Open(ComandoConti("SELECT * FROM [ContiJaldarel] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", NumCC, Pdc, i), , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                    Conto.Open(ComandoConti("SELECT * FROM [ContiJaldarel] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", Studio, Pdc, CodConto), , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                     ok = True
                     If Not Conto.EOF Then
                         If chkAggiorna.CheckState = CheckState.Checked Then
-                            ComandoConti("DELETE * FROM [ContiJaldarel] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", NumCC, Pdc, i).Execute()
+                            ComandoConti("DELETE * FROM [ContiJaldarel] WHERE [CodStudio]=? AND [CodPDC]=? AND [Conti]=?", Studio, Pdc, CodConto).Execute()
                             rsTmp1 = New ADODB.Recordset
                             rsTmp1.Open("SELECT * FROM [ContiJaldarel]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                             rsTmp1.AddNew()
-                            rsTmp1.Fields(0).Value = NumCC
+                            rsTmp1.Fields(0).Value = Studio
                             rsTmp1.Fields(1).Value = Pdc
-                            rsTmp1.Fields(2).Value = i
+                            rsTmp1.Fields(2).Value = CodConto
                             rsTmp1.Fields(3).Value = Descrizione
                             ' The type in field 4 follows the first char of the key: 0 gives O,
                             ' 1-7 give P, 8-9 give E, and anything else falls back to P.
-                            Select Case Mid(i, 1, 1)
+                            Select Case Mid(CodConto, 1, 1)
                                 Case "0"
                                     rsTmp1.Fields(4).Value = "O"
                                 Case "1", "2", "3", "4", "5", "6", "7"
@@ -292,11 +292,11 @@ ErrGest:
                         rsTmp1 = New ADODB.Recordset
                         rsTmp1.Open("SELECT * FROM [ContiJaldarel]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                         rsTmp1.AddNew()
-                        rsTmp1.Fields(0).Value = NumCC
+                        rsTmp1.Fields(0).Value = Studio
                         rsTmp1.Fields(1).Value = Pdc
-                        rsTmp1.Fields(2).Value = i
+                        rsTmp1.Fields(2).Value = CodConto
                         rsTmp1.Fields(3).Value = Descrizione
-                        Select Case Mid(i, 1, 1)
+                        Select Case Mid(CodConto, 1, 1)
                             Case "0"
                                 rsTmp1.Fields(4).Value = "O"
                             Case "1", "2", "3", "4", "5", "6", "7"
