@@ -90,7 +90,6 @@ Module basModulo
     Public Sub ApriLink(ByVal ILink As String)
 
         Dim myProcess As New Process
-        Dim FolderPath As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
 
         Try
 

@@ -303,8 +303,6 @@ gestioneErrori:
 
     Private Sub cmdComando_Click(ByVal Index As Integer)
 
-        Dim rstContiEsterno As New Recordset
-
         On Error GoTo gestioneErrori
         Select Case Index
             Case 1  'stampa

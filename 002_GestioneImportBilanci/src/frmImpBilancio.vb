@@ -129,7 +129,7 @@ BelvozaDBErr:
         cmdComando_Click(2)
     End Sub
     Private Sub ImportaBilancioCSV()
-        Dim sPathSrc, sPathDst As String
+        Dim sPathSrc As String
         Dim idx As Integer
         Dim conn As ADODB.Connection
         Dim sFileIn As String
@@ -138,7 +138,6 @@ BelvozaDBErr:
         Dim bFirstRecord As Boolean = True
         Dim Values(5) As String
         sPathSrc = System.Environment.GetFolderPath(Environment.SpecialFolder.Templates) & "\"
-        sPathDst = My.Application.Info.DirectoryPath & "\"
         conn = New ADODB.Connection
         Dim rs, rsConti As New ADODB.Recordset
 

@@ -32,7 +32,6 @@ Public Class frmImportP
 		rsTmp.Close()
 		
 		rsTmp = Nothing
-		rsTmp = Nothing
 		
 		rsTmp = New ADODB.Recordset
 		rsTmp.Open("SELECT * FROM [PDCJaldarel] ORDER BY [Codice]", basModulo.Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)

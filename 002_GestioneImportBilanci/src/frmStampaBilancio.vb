@@ -2,8 +2,6 @@ Public Class frmStampaBilancio
     Dim ConnStArchivio As New ADODB.Connection
     Dim controllod As Byte
     Dim contoO, codaz As String
-    Dim Valore(0 To 2)
-    Dim SearchUtente, SearchString, SearchChar, MyPos
 
     ''' <summary>
     ''' Doubles single quotes so a value can sit inside a quoted SQL literal; concatenating with ""
@@ -15,7 +13,6 @@ Public Class frmStampaBilancio
 
     Private Sub cmbAzienda_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbAzienda.SelectedIndexChanged
 
-        Dim I As Short
         Dim Cerca As New ADODB.Recordset
         Dim Lettura As New ADODB.Recordset
         If Len(cmbAzienda.Text) > 0 Then
@@ -106,7 +103,6 @@ Public Class frmStampaBilancio
     End Sub
 
     Private Sub frmStampaBilancio_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        Dim I As Integer
         Dim RsCerca As New ADODB.Recordset
         'Nell'annebbiamento... non ricordo a cosa servisse
         controllod = 0

@@ -6,7 +6,6 @@ Imports ADODB
 Public Class frmVerAbbinamenti
     Inherits System.Windows.Forms.Form
     Private lvwColumnSorter As ListViewColumnSorter
-    Private Contr As Boolean
 
     Private Sub CaricaLoad()
         On Error GoTo errBeep
