@@ -46,30 +46,30 @@ Module basModulo
 
     End Function
 
-    Public Function VarToDouble(ByRef Val_Renamed As Object) As Double
+    Public Function VarToDouble(ByRef Valore As Object) As Double
         'Converte un valore numerico senza separatore
         'delle migliaia nel tipo Double
 
-        Dim f As String, Val_String As String
+        Dim f As String, ValoreTesto As String
 
         f = "0." & New String("0"c, 2)
-        Val_String = Format(Val_Renamed, f)
+        ValoreTesto = Format(Valore, f)
         ' Format rounds to two decimals and Round then keeps two, e.g. 12.5 gives "12.50" and then
         ' 12.5.
-        VarToDouble = Math.Round(CDbl(Val_String) * 100.0#) / 100.0#
+        VarToDouble = Math.Round(CDbl(ValoreTesto) * 100.0#) / 100.0#
 
     End Function
 
     'restituisce il formato americano con il decimale il punto e non la virgola
-    Public Function ItaToAng(ByRef Val_Renamed As String) As String
+    Public Function ItaToAng(ByRef Valore As String) As String
 
         ' Every comma becomes a dot, e.g. "12,50" gives "12.50". The argument is ByRef, so the
         ' caller's string changes as well.
-        If InStr(1, Val_Renamed, ",") <> 0 Then
-            Val_Renamed = Replace(Val_Renamed, ",", ".")
+        If InStr(1, Valore, ",") <> 0 Then
+            Valore = Replace(Valore, ",", ".")
         End If
 
-        ItaToAng = Val_Renamed
+        ItaToAng = Valore
 
     End Function
 
@@ -112,12 +112,12 @@ Module basModulo
 
     End Sub
 
-    Public Sub AttivaStampa(ByVal NomeFIleReportSt As String, ByVal AnteprimaSt As Boolean, ByVal NomeStampaSt As String, ByVal NumeroCopieSt As Integer, ByVal VersioneDemoSt As Boolean, ByVal StringaQSt As String)
+    Public Sub AttivaStampa(ByVal NomeFileReportSt As String, ByVal AnteprimaSt As Boolean, ByVal NomeStampaSt As String, ByVal NumeroCopieSt As Integer, ByVal VersioneDemoSt As Boolean, ByVal StringaQSt As String)
 
         'Setto i valori in base ai quali il report funzionerà'
         VersioneDemo = VersioneDemoSt
         ' These are module-wide values, so each call overwrites the ones set by the previous call.
-        NomeFileReport = NomeFIleReportSt
+        NomeFileReport = NomeFileReportSt
         Anteprima = AnteprimaSt
         Nomestampa = NomeStampaSt
         NumeroCopie = NumeroCopieSt
