@@ -342,7 +342,7 @@ gestioneErrori:
         Dim rstContiJaldarelC As Recordset
         Dim rstContiJaldarelS As Recordset
 
-        Dim ADOCompact As ADODB.Connection
+        Dim ConnStArchivio As ADODB.Connection
         rstCheck = New Recordset
         rstContiEsterno = New Recordset
         rstAzienda = New Recordset
@@ -350,27 +350,27 @@ gestioneErrori:
         rstContiJaldarelM = New Recordset
         rstContiJaldarelC = New Recordset
         rstContiJaldarelS = New Recordset
-        ADOCompact = New ADODB.Connection
+        ConnStArchivio = New ADODB.Connection
 
         'svuoto le tabelle temporanee prima di riempirle
         On Error GoTo gestioneerrori
-        ADOCompact.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & CartellaDtb & "\StArchivio.mdb;Mode=ReadWrite"
-        ADOCompact.Open()
+        ConnStArchivio.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & CartellaDtb & "\StArchivio.mdb;Mode=ReadWrite"
+        ConnStArchivio.Open()
 
         ' The temporary tables in StArchivio.mdb are emptied first, so the report holds only the
         ' company being printed now.
-        ADOCompact.Execute("DELETE * FROM [stAbbinamenti]")
-        ADOCompact.Execute("DELETE * FROM [stAziende]")
-        ADOCompact.Execute("DELETE * FROM [stContiEsterno]")
-        ADOCompact.Execute("DELETE * FROM [stContiJaldarelC]")
-        ADOCompact.Execute("DELETE * FROM [stContiJaldarelM]")
-        ADOCompact.Execute("DELETE * FROM [stContiJaldarelS]")
-        ADOCompact.Execute("DELETE * FROM [stContiEsternoNonAbb]")
+        ConnStArchivio.Execute("DELETE * FROM [stAbbinamenti]")
+        ConnStArchivio.Execute("DELETE * FROM [stAziende]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiEsterno]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelC]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelM]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelS]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiEsternoNonAbb]")
 
         'fine svuotamento
         rstAzienda.Open("SELECT * FROM Aziende WHERE CodAzienda='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
         'apro le tabelle con i recordset
-        rstControllo.Open("SELECT * FROM stAziende", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        rstControllo.Open("SELECT * FROM stAziende", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         'inserisco il record nella tabella
         rstControllo.AddNew()
         ' stAziende gets a single header row, taken from the labels and the selected company.
@@ -410,7 +410,7 @@ gestioneErrori:
             rstContiJaldarelM.Open("SELECT * FROM ContiJaldarelM WHERE CodStudio='" & ValoreSQL(rstCheck.Fields("CodStudioJaldarel").Value) & "' AND CodPDC='" & ValoreSQL(rstCheck.Fields("CodPDCJaldarel").Value) & "' AND Conti='" & ValoreSQL(sContoJaldarelM) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstContiJaldarelM.EOF Then
                 'qui cerco il contoM, se non lo trovo lo inserisco
-                rstControllo.Open("SELECT * FROM stContiJaldarelM WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                rstControllo.Open("SELECT * FROM stContiJaldarelM WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rstControllo.EOF Then    'non esiste lo inserisco
                     rstControllo.AddNew()
                     rstControllo.Fields("ContoM").Value = sContoJaldarelM
@@ -423,7 +423,7 @@ gestioneErrori:
             'qui passo alla ricerca dei conti
             rstContiJaldarelC.Open("SELECT * FROM ContiJaldarelC WHERE CodStudio='" & ValoreSQL(rstCheck.Fields("CodStudioJaldarel").Value) & "' AND CodPDC='" & ValoreSQL(rstCheck.Fields("CodPDCJaldarel").Value) & "' AND Conti='" & ValoreSQL(sContoJaldarelM & "." & sContoJaldarelC) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstContiJaldarelC.EOF Then
-                rstControllo.Open("SELECT * FROM stContiJaldarelC WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND ContoC='" & ValoreSQL(sContoJaldarelC) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                rstControllo.Open("SELECT * FROM stContiJaldarelC WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND ContoC='" & ValoreSQL(sContoJaldarelC) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rstControllo.EOF Then
                     rstControllo.AddNew()
                     rstControllo.Fields("ContoM").Value = sContoJaldarelM
@@ -437,7 +437,7 @@ gestioneErrori:
             'qua passo alla ricerca dei contiosrasottoconto
             rstContiJaldarelS.Open("SELECT * FROM ContiJaldarel WHERE CodStudio='" & ValoreSQL(rstCheck.Fields("CodStudioJaldarel").Value) & "' AND CodPDC='" & ValoreSQL(rstCheck.Fields("CodPDCJaldarel").Value) & "' AND Conti='" & ValoreSQL(sContoJaldarelM & "." & sContoJaldarelC & "." & sContoJaldarelS) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstContiJaldarelS.EOF Then
-                rstControllo.Open("SELECT * FROM stContiJaldarelS WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND ContoC='" & ValoreSQL(sContoJaldarelC) & "' AND ContoS='" & ValoreSQL(sContoJaldarelS) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                rstControllo.Open("SELECT * FROM stContiJaldarelS WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND ContoC='" & ValoreSQL(sContoJaldarelC) & "' AND ContoS='" & ValoreSQL(sContoJaldarelS) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rstControllo.EOF Then
                     rstControllo.AddNew()
                     rstControllo.Fields("CONTOM").Value = sContoJaldarelM
@@ -453,7 +453,7 @@ gestioneErrori:
             'qua passo alla ricerca dei conti del pianodeiconti ESTERNO
             rstContiEsterno.Open("SELECT * FROM ContiEsterno WHERE CodPDC='" & ValoreSQL(rstCheck.Fields("CodPDCEsterno").Value) & "' AND Conti='" & ValoreSQL(sContoE) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstContiEsterno.EOF Then
-                rstControllo.Open("SELECT * FROM stContiEsterno WHERE ContoE='" & ValoreSQL(sContoE) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                rstControllo.Open("SELECT * FROM stContiEsterno WHERE ContoE='" & ValoreSQL(sContoE) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rstControllo.EOF Then
                     rstControllo.AddNew()
                     rstControllo.Fields("ContoE").Value = sContoE
@@ -464,7 +464,7 @@ gestioneErrori:
             End If
             rstContiEsterno.Close()
             'inserisco effettivamente l'abbinamento
-            rstControllo.Open("SELECT * FROM stabbinamenti WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND  ContoC='" & ValoreSQL(sContoJaldarelC) & "' AND  ContoS='" & ValoreSQL(sContoJaldarelS) & "' AND  ContoE='" & ValoreSQL(sContoE) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            rstControllo.Open("SELECT * FROM stabbinamenti WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND  ContoC='" & ValoreSQL(sContoJaldarelC) & "' AND  ContoS='" & ValoreSQL(sContoJaldarelS) & "' AND  ContoE='" & ValoreSQL(sContoE) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rstControllo.EOF Then
                 rstControllo.AddNew()
                 rstControllo.Fields("ContoM").Value = sContoJaldarelM
@@ -484,7 +484,7 @@ gestioneErrori:
         ' Unpaired external accounts are copied from lstvNoAbbinati only when at least one pairing
         ' exists; otherwise no report is printed.
         If bFlag Then 'questa variabile indica se ho inserito qualche abbinamento
-            rstControllo.Open("SELECT * FROM stContiEsternoNonAbb", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            rstControllo.Open("SELECT * FROM stContiEsternoNonAbb", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             For i = 0 To lstvNoAbbinati.Items.Count - 1
                 With rstControllo
                     .AddNew()
@@ -498,7 +498,7 @@ gestioneErrori:
             rstControllo.Close()
         End If
         rstAzienda.Close()
-        ADOCompact.Close()
+        ConnStArchivio.Close()
         pgbTempo.Visible = False
         If bFlag Then
             Call AttivaStampa(CartellaDtb & "\rptAbbinamenti.rpt", True, "Stampa abbinamenti", 1, False, "")
