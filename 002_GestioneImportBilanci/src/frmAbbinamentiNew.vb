@@ -15,7 +15,7 @@ Public Class frmAbbinamentiNew
         Return FmtSQLPar(Valore & "")
     End Function
 
-    Private Sub CreaColenneLista()
+    Private Sub CreaColonneLista()
         Call rptcLista.RootTable.Columns.Clear()
         rptcLista.RootTable.Columns.Add("Matro")
         rptcLista.RootTable.Columns("Matro").Visible = False
@@ -65,7 +65,7 @@ Public Class frmAbbinamentiNew
 
                     ' Adds one grid row per sottoconto. The values fill Matro, Conto, Conti
                     ' B.Point and fulltext in that order, matching the columns made in
-                    ' CreaColenneLista.
+                    ' CreaColonneLista.
                     Call rptcLista.AddItem(M(1), M(2), M(3), Etichetta)
                     rstContiJaldarelS.MoveNext()
                     pgbTempo.Refresh()
@@ -97,8 +97,8 @@ gestioneErrori:
     End Sub
 
     Private Sub cmbAzienda_Click() Handles cmbAzienda.SelectedIndexChanged
-        Dim rstDestinazione As Recordset
-        rstDestinazione = New Recordset
+        Dim rstAzienda As Recordset
+        rstAzienda = New Recordset
         Dim rstStudiJaldarel As Recordset
         rstStudiJaldarel = New Recordset
         Dim rstPDCEsterno As Recordset
@@ -117,8 +117,8 @@ gestioneErrori:
             Me.Enabled = False
             ' The combo text is "CodAzienda - name", as built in CaricaLoad, and the code is taken
             ' back from before the first "-".
-            rstDestinazione.Open("Aziende WHERE [CodAzienda]='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-            If Not rstDestinazione.EOF Then
+            rstAzienda.Open("Aziende WHERE [CodAzienda]='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+            If Not rstAzienda.EOF Then
                 lblStudio0.Text = ""
                 lblStudio1.Text = ""
                 lblPDCEsterno0.Text = ""
@@ -129,7 +129,7 @@ gestioneErrori:
                 rstStudiJaldarel = New ADODB.Recordset
                 ' Aziende is read by ordinal: 0 finds the studio, 5 the B.Point chart and 6 the
                 ' external chart. Reordering its columns changes which records are found.
-                rstStudiJaldarel.Open("StudiJaldarel WHERE [Codice] = '" & ValoreSQL(rstDestinazione.Fields(0).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                rstStudiJaldarel.Open("StudiJaldarel WHERE [Codice] = '" & ValoreSQL(rstAzienda.Fields(0).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
                 'popolo le label
                 If Not rstStudiJaldarel.EOF Then
                     lblStudio0.Text = rstStudiJaldarel.Fields(0).Value
@@ -139,7 +139,7 @@ gestioneErrori:
                 rstStudiJaldarel = Nothing
                 'prelevo il primo pianodeiconti
                 rstPDCEsterno = New Recordset
-                rstPDCEsterno.Open("PDCEsterno WHERE [Codice] = '" & ValoreSQL(rstDestinazione.Fields(6).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                rstPDCEsterno.Open("PDCEsterno WHERE [Codice] = '" & ValoreSQL(rstAzienda.Fields(6).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
                 'popolo le label
                 If Not rstPDCEsterno.EOF Then
                     lblPDCEsterno0.Text = rstPDCEsterno.Fields(0).Value
@@ -149,7 +149,7 @@ gestioneErrori:
                 rstPDCEsterno = Nothing
                 'prelevo il secondo pianodeiconti
                 rstPDCJaldarel = New Recordset
-                rstPDCJaldarel.Open("PDCJaldarel WHERE [Codice] = '" & ValoreSQL(rstDestinazione.Fields(5).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                rstPDCJaldarel.Open("PDCJaldarel WHERE [Codice] = '" & ValoreSQL(rstAzienda.Fields(5).Value) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
                 'popolo le label
                 If Not rstPDCJaldarel.EOF Then
                     lblPDCJaldarel0.Text = rstPDCJaldarel.Fields(0).Value
@@ -161,7 +161,7 @@ gestioneErrori:
                 ' This runs after the labels are set, because RiempiLista and the pairing query
                 ' below read the studio and chart codes from them. If a lookup finds nothing, the
                 ' label stays empty.
-                CreaColenneLista()
+                CreaColonneLista()
                 RiempiLista()
 
                 rstPDCEsterno = Nothing
@@ -169,7 +169,7 @@ gestioneErrori:
                 rstPDCEsterno = New Recordset
                 rstAbbinamenti = New Recordset
                 rstAbbinamenti.Open("[Abbinamenti] WHERE [CodStudioJaldarel]='" & ValoreSQL(lblStudio0.Text) & "' AND [CodPDCJaldarel] ='" & ValoreSQL(lblPDCJaldarel0.Text) & "' AND [CodPDCEsterno]='" & ValoreSQL(lblPDCEsterno0.Text) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-                rstPDCEsterno.Open("ContiEsterno WHERE [CodPDC]='" & ValoreSQL(rstDestinazione.Fields(6).Value) & "' ORDER BY [Conti]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+                rstPDCEsterno.Open("ContiEsterno WHERE [CodPDC]='" & ValoreSQL(rstAzienda.Fields(6).Value) & "' ORDER BY [Conti]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
                 'popolo listaNoAbbinati
                 'visualizzo solo i conti senza abbinamenti
                 Do While Not rstPDCEsterno.EOF
@@ -193,7 +193,7 @@ gestioneErrori:
                 pgbTempo.Value = pgbTempo.Maximum
                 pgbTempo.Refresh()
             End If
-            rstDestinazione.Close()
+            rstAzienda.Close()
             Me.Enabled = True
             pgbTempo.Value = pgbTempo.Minimum
             Refresh()
@@ -303,8 +303,6 @@ gestioneErrori:
 
     Private Sub cmdComando_Click(ByVal Index As Integer)
 
-        Dim rstContiEsterno As New Recordset
-
         On Error GoTo gestioneErrori
         Select Case Index
             Case 1  'stampa
@@ -338,48 +336,48 @@ gestioneErrori:
         Dim bFlag As Boolean
         Dim rstCheck As Recordset
         Dim rstContiEsterno As Recordset
-        Dim rstDestinazione As Recordset
+        Dim rstAzienda As Recordset
         Dim rstControllo As Recordset
         Dim rstContiJaldarelM As Recordset
         Dim rstContiJaldarelC As Recordset
         Dim rstContiJaldarelS As Recordset
 
-        Dim ADOCompact As ADODB.Connection
+        Dim ConnStArchivio As ADODB.Connection
         rstCheck = New Recordset
         rstContiEsterno = New Recordset
-        rstDestinazione = New Recordset
+        rstAzienda = New Recordset
         rstControllo = New Recordset
         rstContiJaldarelM = New Recordset
         rstContiJaldarelC = New Recordset
         rstContiJaldarelS = New Recordset
-        ADOCompact = New ADODB.Connection
+        ConnStArchivio = New ADODB.Connection
 
         'svuoto le tabelle temporanee prima di riempirle
         On Error GoTo gestioneerrori
-        ADOCompact.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & CartellaDtb & "\StArchivio.mdb;Mode=ReadWrite"
-        ADOCompact.Open()
+        ConnStArchivio.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & CartellaDtb & "\StArchivio.mdb;Mode=ReadWrite"
+        ConnStArchivio.Open()
 
         ' The temporary tables in StArchivio.mdb are emptied first, so the report holds only the
         ' company being printed now.
-        ADOCompact.Execute("DELETE * FROM [stAbbinamenti]")
-        ADOCompact.Execute("DELETE * FROM [stAziende]")
-        ADOCompact.Execute("DELETE * FROM [stContiEsterno]")
-        ADOCompact.Execute("DELETE * FROM [stContiJaldarelC]")
-        ADOCompact.Execute("DELETE * FROM [stContiJaldarelM]")
-        ADOCompact.Execute("DELETE * FROM [stContiJaldarelS]")
-        ADOCompact.Execute("DELETE * FROM [stContiEsternoNonAbb]")
+        ConnStArchivio.Execute("DELETE * FROM [stAbbinamenti]")
+        ConnStArchivio.Execute("DELETE * FROM [stAziende]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiEsterno]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelC]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelM]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiJaldarelS]")
+        ConnStArchivio.Execute("DELETE * FROM [stContiEsternoNonAbb]")
 
         'fine svuotamento
-        rstDestinazione.Open("SELECT * FROM Aziende WHERE CodAzienda='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+        rstAzienda.Open("SELECT * FROM Aziende WHERE CodAzienda='" & FmtSQLPar(Trim(Microsoft.VisualBasic.Left(cmbAzienda.Text, InStr(1, cmbAzienda.Text, "-") - 1))) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
         'apro le tabelle con i recordset
-        rstControllo.Open("SELECT * FROM stAziende", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+        rstControllo.Open("SELECT * FROM stAziende", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
         'inserisco il record nella tabella
         rstControllo.AddNew()
         ' stAziende gets a single header row, taken from the labels and the selected company.
         rstControllo.Fields("CodStudio").Value = lblStudio0.Text
         rstControllo.Fields("DescrizioneST").Value = lblStudio1.Text
-        rstControllo.Fields("CodAzienda").Value = rstDestinazione.Fields(1).Value
-        rstControllo.Fields("DescrizioneAZ").Value = rstDestinazione.Fields(2).Value
+        rstControllo.Fields("CodAzienda").Value = rstAzienda.Fields(1).Value
+        rstControllo.Fields("DescrizioneAZ").Value = rstAzienda.Fields(2).Value
         rstControllo.Fields("CodPDCJaldarel").Value = lblPDCJaldarel0.Text
         rstControllo.Fields("DescrizionePDCO").Value = lblPDCJaldarel1.Text
         rstControllo.Fields("CodPDCEsterno").Value = lblPDCEsterno0.Text
@@ -388,7 +386,7 @@ gestioneErrori:
         rstControllo.Close()
 
 
-        rstCheck.Open("SELECT * FROM Abbinamenti WHERE CodStudioJaldarel='" & ValoreSQL(rstDestinazione.Fields("CodStudio").Value) & "' AND CodPDCJaldarel ='" & ValoreSQL(rstDestinazione.Fields("CodPDCJaldarel").Value) & "' AND [CodPDCEsterno] ='" & ValoreSQL(lblPDCEsterno0.Text) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+        rstCheck.Open("SELECT * FROM Abbinamenti WHERE CodStudioJaldarel='" & ValoreSQL(rstAzienda.Fields("CodStudio").Value) & "' AND CodPDCJaldarel ='" & ValoreSQL(rstAzienda.Fields("CodPDCJaldarel").Value) & "' AND [CodPDCEsterno] ='" & ValoreSQL(lblPDCEsterno0.Text) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
         If Not rstCheck.EOF Then
             rstCheck.MoveLast() 'necessario per sapere il numero dei record!!!
             rstCheck.MoveFirst()
@@ -412,7 +410,7 @@ gestioneErrori:
             rstContiJaldarelM.Open("SELECT * FROM ContiJaldarelM WHERE CodStudio='" & ValoreSQL(rstCheck.Fields("CodStudioJaldarel").Value) & "' AND CodPDC='" & ValoreSQL(rstCheck.Fields("CodPDCJaldarel").Value) & "' AND Conti='" & ValoreSQL(sContoJaldarelM) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstContiJaldarelM.EOF Then
                 'qui cerco il contoM, se non lo trovo lo inserisco
-                rstControllo.Open("SELECT * FROM stContiJaldarelM WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                rstControllo.Open("SELECT * FROM stContiJaldarelM WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rstControllo.EOF Then    'non esiste lo inserisco
                     rstControllo.AddNew()
                     rstControllo.Fields("ContoM").Value = sContoJaldarelM
@@ -425,7 +423,7 @@ gestioneErrori:
             'qui passo alla ricerca dei conti
             rstContiJaldarelC.Open("SELECT * FROM ContiJaldarelC WHERE CodStudio='" & ValoreSQL(rstCheck.Fields("CodStudioJaldarel").Value) & "' AND CodPDC='" & ValoreSQL(rstCheck.Fields("CodPDCJaldarel").Value) & "' AND Conti='" & ValoreSQL(sContoJaldarelM & "." & sContoJaldarelC) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstContiJaldarelC.EOF Then
-                rstControllo.Open("SELECT * FROM stContiJaldarelC WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND ContoC='" & ValoreSQL(sContoJaldarelC) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                rstControllo.Open("SELECT * FROM stContiJaldarelC WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND ContoC='" & ValoreSQL(sContoJaldarelC) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rstControllo.EOF Then
                     rstControllo.AddNew()
                     rstControllo.Fields("ContoM").Value = sContoJaldarelM
@@ -439,7 +437,7 @@ gestioneErrori:
             'qua passo alla ricerca dei contiosrasottoconto
             rstContiJaldarelS.Open("SELECT * FROM ContiJaldarel WHERE CodStudio='" & ValoreSQL(rstCheck.Fields("CodStudioJaldarel").Value) & "' AND CodPDC='" & ValoreSQL(rstCheck.Fields("CodPDCJaldarel").Value) & "' AND Conti='" & ValoreSQL(sContoJaldarelM & "." & sContoJaldarelC & "." & sContoJaldarelS) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstContiJaldarelS.EOF Then
-                rstControllo.Open("SELECT * FROM stContiJaldarelS WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND ContoC='" & ValoreSQL(sContoJaldarelC) & "' AND ContoS='" & ValoreSQL(sContoJaldarelS) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                rstControllo.Open("SELECT * FROM stContiJaldarelS WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND ContoC='" & ValoreSQL(sContoJaldarelC) & "' AND ContoS='" & ValoreSQL(sContoJaldarelS) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rstControllo.EOF Then
                     rstControllo.AddNew()
                     rstControllo.Fields("CONTOM").Value = sContoJaldarelM
@@ -455,7 +453,7 @@ gestioneErrori:
             'qua passo alla ricerca dei conti del pianodeiconti ESTERNO
             rstContiEsterno.Open("SELECT * FROM ContiEsterno WHERE CodPDC='" & ValoreSQL(rstCheck.Fields("CodPDCEsterno").Value) & "' AND Conti='" & ValoreSQL(sContoE) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
             If Not rstContiEsterno.EOF Then
-                rstControllo.Open("SELECT * FROM stContiEsterno WHERE ContoE='" & ValoreSQL(sContoE) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+                rstControllo.Open("SELECT * FROM stContiEsterno WHERE ContoE='" & ValoreSQL(sContoE) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
                 If rstControllo.EOF Then
                     rstControllo.AddNew()
                     rstControllo.Fields("ContoE").Value = sContoE
@@ -466,7 +464,7 @@ gestioneErrori:
             End If
             rstContiEsterno.Close()
             'inserisco effettivamente l'abbinamento
-            rstControllo.Open("SELECT * FROM stabbinamenti WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND  ContoC='" & ValoreSQL(sContoJaldarelC) & "' AND  ContoS='" & ValoreSQL(sContoJaldarelS) & "' AND  ContoE='" & ValoreSQL(sContoE) & "'", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            rstControllo.Open("SELECT * FROM stabbinamenti WHERE ContoM='" & ValoreSQL(sContoJaldarelM) & "' AND  ContoC='" & ValoreSQL(sContoJaldarelC) & "' AND  ContoS='" & ValoreSQL(sContoJaldarelS) & "' AND  ContoE='" & ValoreSQL(sContoE) & "'", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rstControllo.EOF Then
                 rstControllo.AddNew()
                 rstControllo.Fields("ContoM").Value = sContoJaldarelM
@@ -486,7 +484,7 @@ gestioneErrori:
         ' Unpaired external accounts are copied from lstvNoAbbinati only when at least one pairing
         ' exists; otherwise no report is printed.
         If bFlag Then 'questa variabile indica se ho inserito qualche abbinamento
-            rstControllo.Open("SELECT * FROM stContiEsternoNonAbb", ADOCompact, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            rstControllo.Open("SELECT * FROM stContiEsternoNonAbb", ConnStArchivio, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             For i = 0 To lstvNoAbbinati.Items.Count - 1
                 With rstControllo
                     .AddNew()
@@ -499,8 +497,8 @@ gestioneErrori:
             Next
             rstControllo.Close()
         End If
-        rstDestinazione.Close()
-        ADOCompact.Close()
+        rstAzienda.Close()
+        ConnStArchivio.Close()
         pgbTempo.Visible = False
         If bFlag Then
             Call AttivaStampa(CartellaDtb & "\rptAbbinamenti.rpt", True, "Stampa abbinamenti", 1, False, "")
