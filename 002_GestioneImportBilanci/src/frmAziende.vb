@@ -146,7 +146,6 @@ ErrorHandler:
 	Private Sub cmdComando_Click(ByVal Index As Short)
 		
     Dim rs As New ADODB.Recordset
-  ' Holds the raw MsgBox result, where 6 is MsgBoxResult.Yes.
   Dim Risposta As Byte
     Dim Buffer(7) As Object
 
@@ -203,7 +202,7 @@ ErrorHandler:
             ' edits.
             If cmdComando2.Enabled = True Then
                 Risposta = MsgBox("Salvo le modifiche?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton3, "Controllo:")
-                If Risposta = 6 Then cmdComando_Click(2)
+                If Risposta = MsgBoxResult.Yes Then cmdComando_Click(2)
             End If
             txtDato(0).Text = ""
             txtDato(1).Text = ""

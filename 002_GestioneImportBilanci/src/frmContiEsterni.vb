@@ -135,8 +135,7 @@ Errore:
 			Case 3
 				 If cmdComando2.Enabled Then
 					risposta = MsgBox("Salvo le modifiche?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3, "Controllo:")
-					' 6 is the value of MsgBoxResult.Yes.
-					If risposta = 6 Then
+					If risposta = MsgBoxResult.Yes Then
 						Call cmdComando_Click(2)
 					End If
 				End If

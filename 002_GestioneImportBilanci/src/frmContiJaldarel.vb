@@ -161,8 +161,8 @@ ErrLbl:
 
 
                     If Not rec.EOF Then
-                        ' 7 is the No answer, so the row is left unchanged and the method exits.
-                        If MsgBox("Confermi modifica?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Controllo") = 7 Then
+                        ' Answering No leaves the row unchanged and the method exits.
+                        If MsgBox("Confermi modifica?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
                             rec.Close()
                             GoTo EndLbl
                         End If
@@ -202,8 +202,7 @@ ErrLbl:
 
                 If cmdComando2.Enabled Then
                     scelta = MsgBox("Salvo le modifiche?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3, "Controllo:")
-                    ' 6 is the Yes answer.
-                    If scelta = 6 Then cmdComando_Click(2)
+                    If scelta = MsgBoxResult.Yes Then cmdComando_Click(2)
                 End If
 
 
