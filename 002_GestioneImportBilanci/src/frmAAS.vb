@@ -38,7 +38,7 @@ gesterr:
 
             Cursor.Current = Cursors.WaitCursor
 
-            Call ConnRis.Open("SELECT * FROM ContiJaldarel WHERE [CodStudio]='" & Replace(Parametri(0), "'", "''") & "' AND [CodPDC]='" & Replace(Parametri(1), "'", "''") & "'", Base, 1, 3)
+            Call ConnRis.Open("SELECT * FROM ContiJaldarel WHERE [CodStudio]='" & Replace(Parametri(0), "'", "''") & "' AND [CodPDC]='" & Replace(Parametri(1), "'", "''") & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
             While Not ConnRis.EOF
                 ' Fields(2) is the column written back as [Conti] below, so the third column of

@@ -158,8 +158,7 @@ ErrorHandler:
                     If MsgBox("Confermi eliminazione?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo:") = vbYes Then
                         rstemp.Open("[ContiJaldarelC] WHERE [CodStudio]='" & SqlTesto(Trim(Strings.Left(cmbDato(0).Text, InStr(1, cmbDato(0).Text, "-") - 1))) & "' AND [CodPDC]='" & SqlTesto(Trim(Strings.Left(cmbDato(1).Text, InStr(1, cmbDato(1).Text, "-") - 1))) & "' AND [Conti]='" & SqlTesto(Strings.Left(txtDato(0).Text, 1) & "." & Mid(txtDato(0).Text, 2, 2)) & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
                         If rstemp.EOF = False Then
-                            ' 1 is adAffectCurrent, so only the matched row is deleted.
-                            rstemp.Delete(1)
+                            rstemp.Delete(AffectEnum.adAffectCurrent)
                             txtDato(0).Text = ""
                             txtDato(1).Text = ""
                             'caricamento listview
