@@ -23,7 +23,7 @@ gesterr:
     End Sub
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
-        Dim ConnRis As New ADODB.Recordset
+        Dim rsConti As New ADODB.Recordset
         Dim Parametri(4) As String
 
         On Error GoTo gesterr
@@ -38,17 +38,17 @@ gesterr:
 
             Cursor.Current = Cursors.WaitCursor
 
-            Call ConnRis.Open("SELECT * FROM ContiJaldarel WHERE [CodStudio]='" & Replace(Parametri(0), "'", "''") & "' AND [CodPDC]='" & Replace(Parametri(1), "'", "''") & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+            Call rsConti.Open("SELECT * FROM ContiJaldarel WHERE [CodStudio]='" & Replace(Parametri(0), "'", "''") & "' AND [CodPDC]='" & Replace(Parametri(1), "'", "''") & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
-            While Not ConnRis.EOF
+            While Not rsConti.EOF
                 ' Fields(2) is the column written back as [Conti] below, so the third column of
                 ' ContiJaldarel must stay the account code. Its first character is compared as a
                 ' number; a code that does not start with a digit is in no range and is skipped.
-                If IsNumeric(Strings.Left(ConnRis.Fields(2).Value, 1)) AndAlso CInt(Strings.Left(ConnRis.Fields(2).Value, 1)) >= CInt(Parametri(2)) Then
+                If IsNumeric(Strings.Left(rsConti.Fields(2).Value, 1)) AndAlso CInt(Strings.Left(rsConti.Fields(2).Value, 1)) >= CInt(Parametri(2)) Then
                     ' Both bounds are inclusive: Da 1, A 3 updates codes starting 1, 2 or 3; Da
                     ' greater than A updates nothing.
-                    If CInt(Strings.Left(ConnRis.Fields(2).Value, 1)) <= CInt(Parametri(3)) Then
-                        Call Base.Execute("UPDATE [ContiJaldarel] SET [Sezione]='" & Replace(Parametri(4), "'", "''") & "' WHERE [CodStudio]='" & Replace(Parametri(0), "'", "''") & "' AND [CodPDC]='" & Replace(Parametri(1), "'", "''") & "' AND [Conti]='" & Replace(CStr(ConnRis.Fields(2).Value), "'", "''") & "'")
+                    If CInt(Strings.Left(rsConti.Fields(2).Value, 1)) <= CInt(Parametri(3)) Then
+                        Call Base.Execute("UPDATE [ContiJaldarel] SET [Sezione]='" & Replace(Parametri(4), "'", "''") & "' WHERE [CodStudio]='" & Replace(Parametri(0), "'", "''") & "' AND [CodPDC]='" & Replace(Parametri(1), "'", "''") & "' AND [Conti]='" & Replace(CStr(rsConti.Fields(2).Value), "'", "''") & "'")
                         ' Adds one per matching row read, not per row the UPDATE changed.
                         lblDato1.Text = lblDato1.Text + 1
                         ' Refresh repaints the count while the loop keeps the form busy.
@@ -56,10 +56,10 @@ gesterr:
                     End If
                 End If
 
-                ConnRis.MoveNext()
+                rsConti.MoveNext()
             End While
 
-            ConnRis.Close()
+            rsConti.Close()
 
             Parametri(0) = ""
             Parametri(1) = ""

@@ -18,45 +18,45 @@ Public Class frmAgg
     End Sub
 
     Private Sub cmdRicorda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRicorda.Click
-        Dim rsCosDup As New ADODB.Recordset
-        rsCosDup.Open("COSTANTIUFF WHERE CODICE='AGGIORNAMENTO'", Base, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        Dim rsCostanti As New ADODB.Recordset
+        rsCostanti.Open("COSTANTIUFF WHERE CODICE='AGGIORNAMENTO'", Base, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         ' With no AGGIORNAMENTO row, one is added instead of failing.
-        If rsCosDup.EOF Then
-            rsCosDup.AddNew()
+        If rsCostanti.EOF Then
+            rsCostanti.AddNew()
         End If
-        rsCosDup.Fields(0).Value = "AGGIORNAMENTO"
+        rsCostanti.Fields(0).Value = "AGGIORNAMENTO"
         ' chkAnag starts hidden, so MAI is written only once it is shown and checked.
         If chkAnag.Checked = True Then
-            rsCosDup.Fields(1).Value = "MAI"
+            rsCostanti.Fields(1).Value = "MAI"
         Else
             ' Stores only tomorrow's date, without the time, as text in the current culture's
             ' short date format. A click at 23:59 still means the next calendar day.
-            rsCosDup.Fields(1).Value = CStr(CDate(FormatDateTime(DateAdd("d", 1, Now), DateFormat.ShortDate)))
+            rsCostanti.Fields(1).Value = CStr(CDate(FormatDateTime(DateAdd("d", 1, Now), DateFormat.ShortDate)))
         End If
-        rsCosDup.Update()
-        rsCosDup.Close()
-        rsCosDup = Nothing
+        rsCostanti.Update()
+        rsCostanti.Close()
+        rsCostanti = Nothing
         Me.Close()
         Me.Dispose()
     End Sub
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        Dim rsCosDup As New ADODB.Recordset
-        rsCosDup.Open("COSTANTIUFF WHERE CODICE='AGGIORNAMENTO'", Base, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        If rsCosDup.EOF Then
-            rsCosDup.AddNew()
+        Dim rsCostanti As New ADODB.Recordset
+        rsCostanti.Open("COSTANTIUFF WHERE CODICE='AGGIORNAMENTO'", Base, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        If rsCostanti.EOF Then
+            rsCostanti.AddNew()
         End If
-        rsCosDup.Fields(0).Value = "AGGIORNAMENTO"
+        rsCostanti.Fields(0).Value = "AGGIORNAMENTO"
         If chkAnag.Checked = True Then
-            rsCosDup.Fields(1).Value = "MAI"
+            rsCostanti.Fields(1).Value = "MAI"
         ElseIf cmdRicorda.Visible = True Then
             ' When cmdRicorda is hidden the value is left untouched, so an existing reminder stays
             ' and a newly added row gets no value.
-            rsCosDup.Fields(1).Value = CStr(CDate(FormatDateTime(Now, DateFormat.ShortDate)))
+            rsCostanti.Fields(1).Value = CStr(CDate(FormatDateTime(Now, DateFormat.ShortDate)))
         End If
-        rsCosDup.Update()
-        rsCosDup.Close()
-        rsCosDup = Nothing
+        rsCostanti.Update()
+        rsCostanti.Close()
+        rsCostanti = Nothing
         Me.Close()
         Me.Dispose()
 

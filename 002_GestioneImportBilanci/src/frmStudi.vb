@@ -62,9 +62,9 @@ ErrH:
 
     Private Sub cmdComando_Click(ByVal Index As Short)
 
-        Dim RsAlt As Recordset
+        Dim RsStudi As Recordset
 
-        RsAlt = New Recordset
+        RsStudi = New Recordset
 
         On Error GoTo ErrH
 
@@ -75,27 +75,27 @@ ErrH:
                     ' Quotes in the code are doubled so a code containing an apostrophe still
                     ' matches itself. A found row means the entry already exists and gets updated;
                     ' no row means a new one is added.
-                    RsAlt.Open("[StudiJaldarel] WHERE [Codice]='" & Replace(txtDato.Item(0).Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
-                    If Not RsAlt.EOF Then
+                    RsStudi.Open("[StudiJaldarel] WHERE [Codice]='" & Replace(txtDato.Item(0).Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
+                    If Not RsStudi.EOF Then
                         ' Answering No closes the recordset, skips the write and only returns focus
                         ' to the code box.
                         If MsgBox("Confermi modifica?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Controllo") = MsgBoxResult.No Then
-                            RsAlt.Close()
+                            RsStudi.Close()
                             GoTo 1
                         End If
                     Else
-                        RsAlt.AddNew()
+                        RsStudi.AddNew()
                     End If
 
                     ' Fields are taken by position, so the table's first column must be the code
                     ' and its second the description.
-                    RsAlt.Fields(0).Value = txtDato.Item(0).Text
-                    RsAlt.Fields(1).Value = txtDato.Item(1).Text
+                    RsStudi.Fields(0).Value = txtDato.Item(0).Text
+                    RsStudi.Fields(1).Value = txtDato.Item(1).Text
 
-                    RsAlt.Update()
+                    RsStudi.Update()
 
-                    RsAlt.Close()
-                    RsAlt = Nothing
+                    RsStudi.Close()
+                    RsStudi = Nothing
 
                     With txtDato
                         .Item(0).Text = ""
@@ -138,11 +138,11 @@ ErrH:
                 ' With no code entered, Delete does nothing and asks nothing.
                 If Len(txtDato.Item(0).Text) > 0 Then
                     If MsgBox("Confermi eliminazione?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "") = MsgBoxResult.Yes Then
-                        RsAlt.Open("[StudiJaldarel] WHERE [Codice]='" & Replace(txtDato.Item(0).Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
+                        RsStudi.Open("[StudiJaldarel] WHERE [Codice]='" & Replace(txtDato.Item(0).Text, "'", "''") & "'", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
                         ' If the code is not in the table, nothing is removed and the boxes keep
                         ' their text.
-                        If Not RsAlt.EOF Then
-                            RsAlt.Delete()
+                        If Not RsStudi.EOF Then
+                            RsStudi.Delete()
                             With txtDato
                                 .Item(0).Text = ""
                                 .Item(1).Text = ""
@@ -155,8 +155,8 @@ ErrH:
 
                             Call AbilitaControlli(2)
                         End If
-                        RsAlt.Close()
-                        RsAlt = Nothing
+                        RsStudi.Close()
+                        RsStudi = Nothing
                     End If
                 End If
 
@@ -209,13 +209,13 @@ EndSub:
     End Sub
 
     Private Function ControllaDati() As Boolean
-        Dim RsAlt As Recordset
+        Dim RsStudi As Recordset
         On Error GoTo ErrH
 
         ' Only an empty code is rejected; an empty description is accepted.
         ControllaDati = True
 
-        RsAlt = New Recordset
+        RsStudi = New Recordset
 
         If ControllaDati Then
             If Len(txtDato.Item(0).Text) <= 0 Then
