@@ -4,14 +4,14 @@ Public Class frmBilanci
      ByVal e As Janus.Windows.UI.CommandBars.CommandEventArgs) _
      Handles UiCommandManager1.CommandClick
 
-        Dim strC As String
+        Dim strComando As String
 
         ' Dispatch is by displayed Text with the mnemonic "&" removed, not by Key. The update
         ' command's Key is spelled differently from its Text, so the case labels must match the
         ' Text.
-        strC = Replace(e.Command.Text, "&", "")
+        strComando = Replace(e.Command.Text, "&", "")
 
-        Select Case strC
+        Select Case strComando
 
             Case "Esci dal programma"
                 ' Errors from closing Base are ignored so the exit still goes ahead.

@@ -18,7 +18,7 @@ Errore:
 	End Sub
 	
 	Private Sub lstvDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstvDatabase.Click
-		Dim l As Short
+		Dim i As Short
 		
 		On Error GoTo Errore
         If cmdComando2.Enabled Then
@@ -27,11 +27,11 @@ Errore:
             End If
         End If
 		 
-		 For l = 0 To cmbDato(1).Items.Count - 1
+		 For i = 0 To cmbDato(1).Items.Count - 1
 			' Combo entries are built as "code - description", so the chart code is the trimmed
 			' text before the first hyphen. For example, "A01 - Attivo" gives "A01". The loop does
 			' not stop at a match, so the last matching entry is the one selected.
-			If lstvDatabase.FocusedItem.Text = Trim(VB.Left(VB6.GetItemString(cmbDato(1), l), InStr(1, VB6.GetItemString(cmbDato(1), l), "-") - 1)) Then cmbDato(1).SelectedIndex = l
+			If lstvDatabase.FocusedItem.Text = Trim(VB.Left(VB6.GetItemString(cmbDato(1), i), InStr(1, VB6.GetItemString(cmbDato(1), i), "-") - 1)) Then cmbDato(1).SelectedIndex = i
 		Next 
 		
 		' SubItems(0) is the item text (CodPDC), so 1 is Conti and 2 is the description, matching

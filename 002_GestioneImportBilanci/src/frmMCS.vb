@@ -39,7 +39,7 @@ errPreparaForm:
         Resume Next
     End Sub
 
-    Private Function ControllaDati(ByRef TabellaNN As Int16) As Boolean
+    Private Function ControllaDati(ByRef Tabella As Int16) As Boolean
         ' The checks run in order and stop at the first failure, which focuses the field that
         ' needs fixing.
         ControllaDati = True
@@ -57,7 +57,7 @@ errPreparaForm:
                 txtDato(1).Focus()
                 Exit Function
             End If
-            If TabellaNN = 1 Then   'conti
+            If Tabella = 1 Then   'conti
                 If Len(txtDato(0).Text) < 3 Then
                     MsgBox("Campo incompleto.", MsgBoxStyle.Exclamation, "Controllo Dati")
                     ControllaDati = False
@@ -65,7 +65,7 @@ errPreparaForm:
                     Exit Function
                 End If
             End If
-            If TabellaNN = 2 Then   'sottoconti
+            If Tabella = 2 Then   'sottoconti
                 If Len(txtDato(0).Text) < 6 Then
                     MsgBox("Campo incompleto.", MsgBoxStyle.Exclamation, "Controllo Dati")
                     ControllaDati = False

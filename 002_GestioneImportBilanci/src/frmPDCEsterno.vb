@@ -197,7 +197,7 @@ L0:
 
     Private Sub RinfrescaLista()
         Dim i As Integer
-        Dim Y As ListViewItem
+        Dim lstItem As ListViewItem
         Dim rs As New ADODB.Recordset
 
         On Error GoTo L0
@@ -210,16 +210,16 @@ L0:
 
         lstvDatabase.View = View.Details
         Do While Not rs.EOF
-            Y = New ListViewItem
+            lstItem = New ListViewItem
             ' Null descriptions become an empty sub-item, so every row has a second column for the
             ' click handler to read.
-            Y.Text = rs.Fields(0).Value
+            lstItem.Text = rs.Fields(0).Value
             If Not IsDBNull(rs.Fields(1).Value) Then
-                Y.SubItems.Add(rs.Fields(1).Value)
+                lstItem.SubItems.Add(rs.Fields(1).Value)
             Else
-                Y.SubItems.Add("")
+                lstItem.SubItems.Add("")
             End If
-            lstvDatabase.Items.Add(Y)
+            lstvDatabase.Items.Add(lstItem)
             rs.MoveNext()
         Loop
 
