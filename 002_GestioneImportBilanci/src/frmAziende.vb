@@ -170,10 +170,10 @@ ErrorHandler:
             ' The field order here must match RinfrescaLista and lstvDatabase_Click. For the combo
             ' fields, only the part before the first hyphen is stored.
             rs.Fields(0).Value = Trim(Strings.Left(cmbDato(0).Text, InStr(1, cmbDato(0).Text, "-") - 1))
-            rs.Fields(1).Value = CStr(txtDato(0).Text)
-            rs.Fields(2).Value = CStr(txtDato(1).Text)
-            rs.Fields(3).Value = CStr(txtDato(2).Text)
-            rs.Fields(4).Value = CStr(txtDato(3).Text)
+            rs.Fields(1).Value = txtDato(0).Text
+            rs.Fields(2).Value = txtDato(1).Text
+            rs.Fields(3).Value = txtDato(2).Text
+            rs.Fields(4).Value = txtDato(3).Text
             rs.Fields(5).Value = Trim(Strings.Left(cmbDato(1).Text, InStr(1, cmbDato(1).Text, "-") - 1))
             rs.Fields(6).Value = Trim(Strings.Left(cmbDato(2).Text, InStr(1, cmbDato(2).Text, "-") - 1))
             rs.Update()
