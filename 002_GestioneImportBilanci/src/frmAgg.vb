@@ -2,8 +2,6 @@ Public Class frmAgg
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Dim redirect As New Process
-        Dim strPath As String
-        strPath = System.Environment.GetFolderPath(Environment.SpecialFolder.System)
         Try
             redirect.StartInfo.FileName = LinkLabel1.Text
             redirect.StartInfo.Arguments = ""

@@ -147,7 +147,6 @@ ErrorHandler:
 		
     Dim rs As New ADODB.Recordset
   Dim Risposta As Byte
-    Dim Buffer(7) As Object
 
   On Error GoTo ErrorHandler
 
@@ -360,14 +359,12 @@ ErrorHandler:
 	''' </summary>
 	Private Sub RinfrescaLista()
 		
-        Dim X As Integer
         Dim Articolo As System.Windows.Forms.ListViewItem
         Dim rstListView As New ADODB.Recordset
   On Error GoTo ErrorHandler
 
   Me.Cursor = Cursors.WaitCursor
   lstvDatabase.Items.Clear()
-  X = 1
 
     rstListView.Open("SELECT * FROM [Aziende] ORDER BY [CodAzienda]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 

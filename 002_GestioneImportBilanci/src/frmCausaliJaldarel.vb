@@ -211,7 +211,6 @@ L0:
 
         Dim LI As System.Windows.Forms.ListViewItem
         Dim rsCausali As New ADODB.Recordset
-        Dim Indice As Integer
 
         On Error GoTo L0
 
@@ -219,7 +218,6 @@ L0:
 
         ' The list is emptied first so reloading never duplicates rows.
         Me.lstvDatabase.Items.Clear()
-        Indice = 1
 
         rsCausali.Open("[CausaliJaldarel] ORDER BY [Codice]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
 

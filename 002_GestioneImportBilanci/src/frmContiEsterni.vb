@@ -95,7 +95,6 @@ Errore:
  
 	Private Sub cmdComando_Click(ByVal index As Short)
 		Dim rsAppoggio As New ADODB.Recordset
-		Dim Query As String
 		Dim risposta As Byte
 		
 		On Error GoTo Errore
@@ -165,7 +164,6 @@ Errore:
 	
 	Private Sub txtDato_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtDato.KeyPress
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-		Dim v As Short
 		Dim Index As Short = txtDato.GetIndex(eventSender)
 		Select Case Index
 			Case 0

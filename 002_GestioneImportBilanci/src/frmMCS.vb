@@ -129,7 +129,6 @@ EventExitSub:
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         Dim RecCheck As Recordset = New ADODB.Recordset
         Dim RecPdc As Recordset = New ADODB.Recordset
-        Dim sql(4) As Object
         On Error GoTo errcmdOk_Click
         If ControllaDati(TabellaN) = False Then
             Exit Sub

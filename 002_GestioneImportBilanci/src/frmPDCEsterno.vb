@@ -196,7 +196,6 @@ L0:
 
 
     Private Sub RinfrescaLista()
-        Dim i As Integer
         Dim lstItem As ListViewItem
         Dim rs As New ADODB.Recordset
 
@@ -204,7 +203,6 @@ L0:
 
         Me.Cursor = Cursors.WaitCursor
         lstvDatabase.Items.Clear()
-        i = 1
 
         rs.Open("SELECT * FROM [PDCEsterno] ORDER BY [Codice]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 

@@ -231,7 +231,6 @@ ERR_lstvDatabase_Click:
 
     Private Sub RinfrescaLista()
         Dim objItem As System.Windows.Forms.ListViewItem
-        Dim xc As Integer
         Dim rsTb As New ADODB.Recordset
 
         On Error GoTo ERR_RinfrescaLista
@@ -239,8 +238,6 @@ ERR_lstvDatabase_Click:
         Me.Cursor = Cursors.WaitCursor
 
         lstvDatabase.Items.Clear()
-
-        xc = 1
 
         rsTb.Open("[PDCJaldarel] ORDER BY [Codice]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
 

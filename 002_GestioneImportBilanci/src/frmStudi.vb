@@ -209,13 +209,10 @@ EndSub:
     End Sub
 
     Private Function ControllaDati() As Boolean
-        Dim RsStudi As Recordset
         On Error GoTo ErrH
 
         ' Only an empty code is rejected; an empty description is accepted.
         ControllaDati = True
-
-        RsStudi = New Recordset
 
         If ControllaDati Then
             If Len(txtDato.Item(0).Text) <= 0 Then
@@ -286,8 +283,6 @@ ErrH:
     End Sub
 
     Private Sub RinfrescaLista()
-        Dim Ind As Integer
-
         Dim Item As ListViewItem
         Dim Rs As Recordset
 
@@ -299,7 +294,6 @@ ErrH:
 
         lstvDatabase.Items.Clear()
 
-        Ind = 1
         Rs.Open("[StudiJaldarel] ORDER BY [Codice]", Base, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTable)
 
         lstvDatabase.View = View.Details
