@@ -249,7 +249,7 @@ ErrLbl:
         Exit Sub
     End Sub
     Private Sub lstvDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstvDatabase.Click
-        Dim rc1 As Short
+        Dim i As Short
         On Error GoTo ErrLbl
 
         ' Loading a row overwrites the fields, so pending input is offered for saving first.
@@ -260,19 +260,19 @@ ErrLbl:
         End If
 
 
-        For rc1 = 0 To cmbDato(0).Items.Count - 1
+        For i = 0 To cmbDato(0).Items.Count - 1
 
 
             ' Selecting the combos may fire SelectedIndexChanged, which clears the text boxes and
             ' reloads the list. The boxes are therefore filled only after both combos are set.
-            If lstvDatabase.FocusedItem.Text = Trim(VB.Left(VB6.GetItemString(cmbDato(0), rc1), InStr(1, VB6.GetItemString(cmbDato(0), rc1), "-", CompareMethod.Binary) - 1)) Then
-                cmbDato(0).SelectedIndex = rc1
+            If lstvDatabase.FocusedItem.Text = Trim(VB.Left(VB6.GetItemString(cmbDato(0), i), InStr(1, VB6.GetItemString(cmbDato(0), i), "-", CompareMethod.Binary) - 1)) Then
+                cmbDato(0).SelectedIndex = i
             End If
         Next
 
-        For rc1 = 0 To cmbDato(1).Items.Count - 1
-            If lstvDatabase.FocusedItem.SubItems(1).Text = Trim(VB.Left(VB6.GetItemString(cmbDato(1), rc1), InStr(1, VB6.GetItemString(cmbDato(1), rc1), "-", CompareMethod.Binary) - 1)) Then
-                cmbDato(1).SelectedIndex = rc1
+        For i = 0 To cmbDato(1).Items.Count - 1
+            If lstvDatabase.FocusedItem.SubItems(1).Text = Trim(VB.Left(VB6.GetItemString(cmbDato(1), i), InStr(1, VB6.GetItemString(cmbDato(1), i), "-", CompareMethod.Binary) - 1)) Then
+                cmbDato(1).SelectedIndex = i
             End If
         Next
 
