@@ -146,9 +146,7 @@ ErrorHandler:
 	Private Sub cmdComando_Click(ByVal Index As Short)
 		
     Dim rs As New ADODB.Recordset
-  ' Holds the raw MsgBox result, where 6 is MsgBoxResult.Yes.
   Dim Risposta As Byte
-    Dim Buffer(7) As Object
 
   On Error GoTo ErrorHandler
 
@@ -171,10 +169,10 @@ ErrorHandler:
             ' The field order here must match RinfrescaLista and lstvDatabase_Click. For the combo
             ' fields, only the part before the first hyphen is stored.
             rs.Fields(0).Value = Trim(Strings.Left(cmbDato(0).Text, InStr(1, cmbDato(0).Text, "-") - 1))
-            rs.Fields(1).Value = CStr(txtDato(0).Text)
-            rs.Fields(2).Value = CStr(txtDato(1).Text)
-            rs.Fields(3).Value = CStr(txtDato(2).Text)
-            rs.Fields(4).Value = CStr(txtDato(3).Text)
+            rs.Fields(1).Value = txtDato(0).Text
+            rs.Fields(2).Value = txtDato(1).Text
+            rs.Fields(3).Value = txtDato(2).Text
+            rs.Fields(4).Value = txtDato(3).Text
             rs.Fields(5).Value = Trim(Strings.Left(cmbDato(1).Text, InStr(1, cmbDato(1).Text, "-") - 1))
             rs.Fields(6).Value = Trim(Strings.Left(cmbDato(2).Text, InStr(1, cmbDato(2).Text, "-") - 1))
             rs.Update()
@@ -203,7 +201,7 @@ ErrorHandler:
             ' edits.
             If cmdComando2.Enabled = True Then
                 Risposta = MsgBox("Salvo le modifiche?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton3, "Controllo:")
-                If Risposta = 6 Then cmdComando_Click(2)
+                If Risposta = MsgBoxResult.Yes Then cmdComando_Click(2)
             End If
             txtDato(0).Text = ""
             txtDato(1).Text = ""
@@ -361,14 +359,12 @@ ErrorHandler:
 	''' </summary>
 	Private Sub RinfrescaLista()
 		
-        Dim X As Integer
         Dim Articolo As System.Windows.Forms.ListViewItem
         Dim rstListView As New ADODB.Recordset
   On Error GoTo ErrorHandler
 
   Me.Cursor = Cursors.WaitCursor
   lstvDatabase.Items.Clear()
-  X = 1
 
     rstListView.Open("SELECT * FROM [Aziende] ORDER BY [CodAzienda]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
