@@ -11,7 +11,7 @@ Partial Public Class frmAziende
     Private lvwColumnSorter As ListViewColumnSorter
 	
 	Private Sub frmAziende_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        CarcaLoad()
+        CaricaLoad()
     End Sub
 	
 	''' <summary>
@@ -19,7 +19,7 @@ Partial Public Class frmAziende
 	''' item is "code - description" from fields 0 and 1 of its table, and the rest of the form
 	''' finds the code by cutting at the first hyphen.
 	''' </summary>
-	Private Sub CarcaLoad()
+	Private Sub CaricaLoad()
         Dim i As Short
 		Dim rs As New ADODB.Recordset
   On Error GoTo ErrorHandler

@@ -5,7 +5,7 @@
 Public Class frmPDCJaldarel
     Private lvwColumnSorter As ListViewColumnSorter
 
-    Private Sub CarcaLoad()
+    Private Sub CaricaLoad()
         txtDato(0).Text = ""
         txtDato(1).Text = ""
 
@@ -18,7 +18,7 @@ Public Class frmPDCJaldarel
 
     Private Sub frmPDCJaldarel_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        CarcaLoad()
+        CaricaLoad()
         Exit Sub
 ERR_frmPDCJaldarel_Load:
         GestioneErrore(Err.Number, Err.Description, Me.Text, False)
